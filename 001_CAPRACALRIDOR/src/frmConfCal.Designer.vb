@@ -1,0 +1,67 @@
+Partial Class frmConfCAL
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tvETAPA As System.Windows.Forms.TreeView
+    Friend WithEvents btBuscRecor As System.Windows.Forms.Button
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents tbSHPRecor As System.Windows.Forms.TextBox
+    Friend WithEvents btElimRecor As System.Windows.Forms.Button
+    Friend WithEvents pnPaso2 As System.Windows.Forms.Panel
+    Friend WithEvents pnPaso3 As System.Windows.Forms.Panel
+    Friend WithEvents pnPaso4 As System.Windows.Forms.Panel
+    Friend WithEvents pnPaso5 As System.Windows.Forms.Panel
+
+    Friend WithEvents rbTipoAnal1 As System.Windows.Forms.RadioButton
+    Friend WithEvents gbTipoAnal As System.Windows.Forms.GroupBox
+    Friend WithEvents rbTipoAnal2 As System.Windows.Forms.RadioButton
+    Friend WithEvents dgTempor As System.Windows.Forms.DataGrid
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents clbInfraestructura As System.Windows.Forms.CheckedListBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents cbAmeDeter As System.Windows.Forms.ComboBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents bFileAme As System.Windows.Forms.Button
+    Friend WithEvents tbFileVul As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents lbEscenario As System.Windows.Forms.ListBox
+    Friend WithEvents pfdVulner As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents btTemp As System.Windows.Forms.Button
+    Friend WithEvents TtMensaje As System.Windows.Forms.ToolTip
+    Friend WithEvents btDelTemp As System.Windows.Forms.Button
+    Friend WithEvents bVulner As System.Windows.Forms.Button
+    Friend WithEvents rtbProyPros As System.Windows.Forms.RichTextBox
+    Friend WithEvents pbProgreso2 As System.Windows.Forms.ProgressBar
+    Friend WithEvents btCAPPAUSE As System.Windows.Forms.Button
+    Friend WithEvents btCAPSTOP As System.Windows.Forms.Button
+    Friend WithEvents btCAPPLAY As System.Windows.Forms.Button
+    Friend WithEvents gbProTot As System.Windows.Forms.GroupBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lbFecIni As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents lbTieTot As System.Windows.Forms.Label
+    Friend WithEvents lbTieAct As System.Windows.Forms.Label
+    Friend WithEvents tmFinCal As System.Windows.Forms.Timer
+    Friend WithEvents btReiniciar As System.Windows.Forms.Button
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents pbProgreso1 As System.Windows.Forms.ProgressBar
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents btVerLog As System.Windows.Forms.Button
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents cbArcResul As System.Windows.Forms.ComboBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents pbGrafEst As System.Windows.Forms.PictureBox
+    Friend WithEvents cbDatAnal As System.Windows.Forms.ComboBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents tbDesSt As System.Windows.Forms.TextBox
+    Friend WithEvents tbProm As System.Windows.Forms.TextBox
+    Friend WithEvents tbMin As System.Windows.Forms.TextBox
+    Friend WithEvents tbMax As System.Windows.Forms.TextBox
+    Friend WithEvents gbFigura As System.Windows.Forms.GroupBox
+    Friend WithEvents nudNumClases As System.Windows.Forms.NumericUpDown
+End Class

@@ -1,0 +1,55 @@
+Partial Class frmPrincipal
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents pcFondHerr As System.Windows.Forms.PictureBox
+    Friend WithEvents PanCon4 As System.Windows.Forms.Panel
+    Friend WithEvents cbVisAME2 As System.Windows.Forms.CheckBox
+    Friend WithEvents gbGrafAme As System.Windows.Forms.GroupBox
+    Friend WithEvents cbArcAME As System.Windows.Forms.ComboBox
+    Friend WithEvents btApliPunCal As System.Windows.Forms.Button
+    Friend WithEvents tbLatPunCal As System.Windows.Forms.TextBox
+    Friend WithEvents lbPRIN17 As System.Windows.Forms.Label
+    Friend WithEvents tbLonPunCal As System.Windows.Forms.TextBox
+    Friend WithEvents lbPRIN16 As System.Windows.Forms.Label
+    Friend WithEvents cbEscAME As System.Windows.Forms.ComboBox
+    Friend WithEvents cbIntAME As System.Windows.Forms.ComboBox
+    Friend WithEvents cbMomAME As System.Windows.Forms.ComboBox
+    Friend WithEvents pbGrafEspectro As System.Windows.Forms.PictureBox
+    Friend WithEvents btCopGraAme As System.Windows.Forms.Button
+    Friend WithEvents btCopDatAme As System.Windows.Forms.Button
+    Friend WithEvents TempCopy As System.Windows.Forms.PictureBox
+    Friend WithEvents tsHerramientas As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsVisualAME As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbAMEAnt As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbAMESig As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tslAmeFile As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents tscAMEFile As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents tslAMEEsc As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents tscAMEEsc As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents tslAMEInt As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents tscAMEInt As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents tslAMEMom As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents tscAMEMom As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbAMEAct As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbAMEBaj As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbAMEMed As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbAMEAlt As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tstAMEPaso As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tsbAMElin As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tslAMEPal As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents tscAMEPal As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbAMEProp As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsVisualizacion As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbModoGraf As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbModoInf As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbSep4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbZoomMAS As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbZoomMENOS As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbZoomDina As System.Windows.Forms.ToolStripButton
+End Class
