@@ -306,4 +306,8 @@ Public Class PointType
         'Se ha parametrizado el elipse para calcular su area a partir del centro hasta un punto dado. Ese punto es el origen
         Return Math.PI * eta * H ^ 2 * (Math.Sin(theta) ^ 2 + (Math.Cos(theta) ^ 2 / eta ^ 2))
     End Function
+    ''' <summary> Distancia mínima del punto a un segmento; PCercano recibe el punto del segmento más cercano</summary>
+    Public Function MinDistToSegment(ByVal S As Segmento, ByRef PCercano As PointType) As Double
+        Return S.MinDistToSite(Me, PCercano)
+    End Function
 End Class

@@ -458,9 +458,9 @@ Partial Public Class AnimeOBJs
         LocWin.Visible = False
         VenPrin.Refresh()
 
-        ' Windows major version 6 and above use a GDI copy of the desktop. Older versions take the
-        ' capture through a keystroke and the clipboard.
-        If Environment.OSVersion.Version.Major >= 6 Then
+        ' Windows major version 6 and above, and other systems, copy the screen. Older Windows
+        ' versions take the capture through a keystroke and the clipboard.
+        If Environment.OSVersion.Platform <> PlatformID.Win32NT OrElse Environment.OSVersion.Version.Major >= 6 Then
             Fondo = ObjCapScr.CaptureScreen
         Else
             Fondo = ObjCapScr.CaptureScreenXP
@@ -609,7 +609,7 @@ Partial Public Class AnimeOBJs
         LocWin.Visible = False
         VenPrin.Refresh()
 
-        If Environment.OSVersion.Version.Major >= 6 Then
+        If Environment.OSVersion.Platform <> PlatformID.Win32NT OrElse Environment.OSVersion.Version.Major >= 6 Then
             Fondo = ObjCapScr.CaptureScreen
         Else
             Fondo = ObjCapScr.CaptureScreenXP
@@ -658,7 +658,12 @@ Partial Public Class AnimeOBJs
     Private Class ScreenCapture
 
         Public Function CaptureScreen() As System.Drawing.Image
-            Return CaptureWindow(User32.GetDesktopWindow())
+            Dim Pantalla As Rectangle = SystemInformation.VirtualScreen
+            Dim img As New Bitmap(Pantalla.Right, Pantalla.Bottom)
+            Using g As Graphics = Graphics.FromImage(img)
+                g.CopyFromScreen(0, 0, 0, 0, img.Size)
+            End Using
+            Return img
         End Function
 
         Public Function CaptureScreenXP() As System.Drawing.Image
