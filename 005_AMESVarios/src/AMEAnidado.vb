@@ -15,13 +15,18 @@ Public Class AMEAnidado
     Implements IAME
 
 #Region "Campos internos"
-    Private mvarSubAmes() As AMENormal
+    Private mvarSubAmes() As AMEGeneral
     Private mvarActive As Boolean
     Private mvarFileName As String
 #End Region
 
 #Region "Constructores/destructores"
     Sub New()
+    End Sub
+
+    ' Un AME solo visto como conjunto anidado: AMEGeneral hace con él sus cálculos sobre las mallas.
+    Friend Sub New(ByVal ame As AMEGeneral)
+        mvarSubAmes = New AMEGeneral() {ame}
     End Sub
 #End Region
 
@@ -94,7 +99,7 @@ Public Class AMEAnidado
     Public Sub ReadScenario(ByVal NumScenario As Integer) Implements IAME.ReadScenario
 
         ' ejemplo ejecutado por el AME ANIDADO
-        Dim ame As AMENormal
+        Dim ame As AMEGeneral
         For Each ame In Me.mvarSubAmes
             ame.ReadScenario(NumScenario)
         Next ame
@@ -131,7 +136,7 @@ Public Class AMEAnidado
 
                 ' Keys are sub-AME indexes, with 0 for the master. Only files with data for
                 ' intensity 1, moment 1 are added, so keys may have gaps.
-                If TieneInfoAME(Me.mvarSubAmes(J), 1, 1) Then salida.Add(J, Me.mvarSubAmes(J).CurrentScenario)
+                If TieneInfoAME(Me.mvarSubAmes(J), 1, 1) Then salida.Add(J, DirectCast(Me.mvarSubAmes(J), IAMEParticular).CurrentScenario)
 
             Next J
 
@@ -188,7 +193,7 @@ Public Class AMEAnidado
             Else
                 ' Relative names are resolved against the folder of the nested file, not the
                 ' working directory.
-                Fich = DirFich + "\" + Fich
+                Fich = DirFich + IO.Path.DirectorySeparatorChar + Fich
             End If
 
             ame = New AMENormal
@@ -405,14 +410,14 @@ Public Class AMEAnidado
 
         ' si llegamos hasta aquí, hemos calculado los valores en cada punto del grid de la probabilidad de excedencia del 
         ' para las intensidades 1...
-        ReDim ComputeHazardMaps(maxNumIntensity)
+        Dim Mapas(maxNumIntensity) As ModGRN
 
 
         For k = 1 To maxNumIntensity
             ' Periods of zero or less leave their slot Nothing, and slot 0 is never filled, so
             ' callers must check each entry.
             If ReturnPeriod(k) > 0 Then
-                ComputeHazardMaps(k) = New ModGRN(Enumeraciones.TipoVariable.generica, ComputationGrid.Nlo, ComputationGrid.Nla,
+                Mapas(k) = New ModGRN(Enumeraciones.TipoVariable.generica, ComputationGrid.Nlo, ComputationGrid.Nla,
                      ComputationGrid.Loi, ComputationGrid.Lof, ComputationGrid.Lai, ComputationGrid.Laf, 0, 0)
 
                 For i = 1 To ComputationGrid.Nlo
@@ -431,16 +436,16 @@ Public Class AMEAnidado
                         ' the natural log of the intensity levels, so 475 years gives about
                         ' 0.0021.
                         currentProb = Crisis.GeneralFunctions.Interpolation.AInterpola(intensities, probEscenario, NumIntensityPoints, 1 / ReturnPeriod(k), llamadasResI)
-                        ComputeHazardMaps(k).SetZValue(i, j, currentProb)
+                        Mapas(k).SetZValue(i, j, currentProb)
 
                     Next j
                 Next i
             Else
                 ' si el periodo de retorno es menor de 0 , no metemos en el vector
-                ComputeHazardMaps(k) = Nothing
+                Mapas(k) = Nothing
             End If
         Next k
-
+        Return Mapas
     End Function
     Public ReadOnly Property currentScenarioFrequency() As Double Implements IAME.currentScenarioFrequency
         Get
@@ -732,7 +737,7 @@ Public Class AMEAnidado
         Return UBound(mvarSubAmes)
     End Function
 
-    Private Shared Function TieneInfoAME(ByVal ame As AMENormal, ByVal numIntensity As Integer, ByVal numMoment As Integer) As Boolean
+    Private Shared Function TieneInfoAME(ByVal ame As AMEGeneral, ByVal numIntensity As Integer, ByVal numMoment As Integer) As Boolean
         ' Zhi above zero is the only sign of data used in this class; a grid whose maximum is zero
         ' or negative is treated as absent.
         If ame.CurrentScenarioGridHeader(numIntensity, numMoment).Zhi > 0 Then

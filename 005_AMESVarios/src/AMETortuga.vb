@@ -125,7 +125,7 @@ Public Class AMETortuga
             mvarMetaDatos = newRWAME.METADATOS
             ' Grid paths that are not rooted are resolved against the folder holding the index
             ' file.
-            Dim tmpPath As String = IO.Path.GetDirectoryName(Archivo) & "\"
+            Dim tmpPath As String = IO.Path.GetDirectoryName(Archivo) & IO.Path.DirectorySeparatorChar
             mvarArchivos.Clear()
 
             ReDim mvarFrecuencias(newRWAME.NumScenarios)
@@ -182,7 +182,7 @@ Public Class AMETortuga
             If fNames.Count > 0 Then
                 ' The log goes next to the application and is overwritten on each failure; a
                 ' successful open leaves any earlier log in place.
-                Dim errFilePath As String = My.Application.Info.DirectoryPath & "\ErrorsReadingTortuga.err"
+                Dim errFilePath As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "ErrorsReadingTortuga.err")
                 Dim SWriter As New IO.StreamWriter(errFilePath, False)
                 For Each str As String In fNames
                     SWriter.WriteLine(str)
@@ -203,7 +203,7 @@ Public Class AMETortuga
                 Return True
             End If
         Catch ex As Exception
-            Dim errFilePath As String = My.Application.Info.DirectoryPath & "\ErrorsReadingTortuga.err"
+            Dim errFilePath As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "ErrorsReadingTortuga.err")
             Dim SWriter As New IO.StreamWriter(errFilePath, False)
             SWriter.WriteLine(ex.Message)
             SWriter.Flush()
@@ -218,6 +218,7 @@ Public Class AMETortuga
         ' An upper bound of -1 leaves the first dimension empty, which drops the loaded grids.
         ReDim mvarMallas(-1, 1)
         mvarArchivos.Clear()
+        mvarCurrentScenarioNumber = 0
 
     End Sub
     ''' <summary>
@@ -269,7 +270,7 @@ Public Class AMETortuga
     Public Shared Sub CovertToTortuga(ByVal Ame As IAME, ByVal directory As String, ByVal baseFileName As String)
         If Not IO.Directory.Exists(directory) Then IO.Directory.CreateDirectory(directory)
         ' The extension of baseFileName is replaced, so "set.txt" becomes directory\set.AME.
-        Dim newAME_FileName As String = directory & "\" & IO.Path.GetFileNameWithoutExtension(baseFileName) & ".AME"
+        Dim newAME_FileName As String = directory & IO.Path.DirectorySeparatorChar & IO.Path.GetFileNameWithoutExtension(baseFileName) & ".AME"
         Dim newAME As New AMETortugaRW
         newAME.NumScenarios = Ame.NumScenarios
         newAME.NumIntensities = Ame.NumIntensities
@@ -295,7 +296,7 @@ Public Class AMETortuga
                     ' This can load the scenario from its source, so converting reads every
                     ' scenario in order.
                     Dim tmpGrid As ModGRN = Ame.GetIntensityGRN(K, NumInt, NumMom)
-                    tmpGrid.WriteToFile(directory & "\" & fName, VersionesGRNSoportadas.V8)
+                    tmpGrid.WriteToFile(directory & IO.Path.DirectorySeparatorChar & fName, VersionesGRNSoportadas.V8)
                     cont += 1
                     newAME.ESCENARIOS(K - 1).Malla(cont) = New Malla
                     newAME.ESCENARIOS(K - 1).Malla(cont).fileName = fName
@@ -317,7 +318,7 @@ Public Class AMETortuga
     Public Sub WriteInNewDirectory(ByVal directory As String)
         Dim oldFileName As String = Me.FileName
         If Not IO.Directory.Exists(directory) Then IO.Directory.CreateDirectory(directory)
-        Dim newAME_FileName As String = directory & "\" & IO.Path.GetFileNameWithoutExtension(oldFileName) & ".AME"
+        Dim newAME_FileName As String = directory & IO.Path.DirectorySeparatorChar & IO.Path.GetFileNameWithoutExtension(oldFileName) & ".AME"
         ' Every file already in the target folder is deleted first, so the target must not be the
         ' folder that holds the source grids or the index.
         For Each oldFile As String In IO.Directory.GetFiles(directory)
@@ -329,7 +330,7 @@ Public Class AMETortuga
                     Dim oldGRN_FileName As String = GridFileName(scen, intensity, moment)
                     ' Only the file name is kept. Two grids with the same name from different
                     ' folders collide, and File.Copy throws because it does not overwrite.
-                    Dim newGRN_FileName As String = directory & "\" & IO.Path.GetFileName(oldGRN_FileName)
+                    Dim newGRN_FileName As String = directory & IO.Path.DirectorySeparatorChar & IO.Path.GetFileName(oldGRN_FileName)
                     IO.File.Copy(oldGRN_FileName, newGRN_FileName)
                 Next
             Next
