@@ -474,8 +474,9 @@ Partial Public Class frmConfCAL
                 Print(MiCPR, vbCrLf)
             Next
         Else
-            ' Without multi-hazard a single "1" line takes the place of the step matrix.
-            PrintLine(MiCPR, "1")
+            ' Without multi-hazard a single line with the 1-based number of the chosen scenario takes
+            ' the place of the step matrix.
+            PrintLine(MiCPR, CStr(CInt(Proyecto.MultiRiesgo) + 1))
         End If
 
         'Exposición

@@ -90,7 +90,7 @@ Public Class frmResultados
 
         NV = FreeFile()
 
-        archivo = archivoBase & "_" & clase.ToString() & ".res"
+        archivo = archivoBase & "_" & If(clase = ClaseDePerdida.Fisica, "Total", clase.ToString()) & ".res"
 
         Try
             FileOpen(NV, archivo, OpenMode.Input, OpenAccess.Read)

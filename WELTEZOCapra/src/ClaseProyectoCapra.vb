@@ -142,7 +142,8 @@ Namespace WELTEZO.Capra
             End While
             Dim Esc As Integer
             If Pasos.Count = 1 AndAlso Not Pasos(0).EndsWith(" ") AndAlso Integer.TryParse(Pasos(0).Trim(), Esc) Then
-                If Esc < 1 Then Errores.Add("Número de escenario no válido: " & Pasos(0).Trim())
+                ' 0 (sin escenario): todos los escenarios en una sola temporalidad
+                If Esc < 0 Then Errores.Add("Número de escenario no válido: " & Pasos(0).Trim())
                 mvarEscenario = Esc
                 mvarNumTemporalidades = 1
                 ReDim mvarActiva(N, 1)
