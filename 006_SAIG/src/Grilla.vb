@@ -401,8 +401,8 @@ Partial Public Class SAIGView
                     For r = Graficos_Isolinea To CapIso.CapPoliLineas.Count
                         Pol = CapIso.CapPoliLineas.Item(r)
 
-                        Rec1 = (X - Pol.Item(Pol.TotalPuntos).X) ^ 2
-                        Rec1 += (Y - Pol.Item(Pol.TotalPuntos).Y) ^ 2
+                        Rec1 = (X - Pol.Punto(Pol.TotalPuntos).X) ^ 2
+                        Rec1 += (Y - Pol.Punto(Pol.TotalPuntos).Y) ^ 2
 
                         If Rec1 <= Diag Then
 
@@ -444,8 +444,8 @@ Partial Public Class SAIGView
                     For r = i + 1 To CapIso.CapPoliLineas.Count
 
                         Pol1 = CapIso.CapPoliLineas.Item(r)
-                        Rec1 = (Pol.Item(0).X - Pol1.Item(0).X) ^ 2
-                        Rec1 += (Pol.Item(0).Y - Pol1.Item(0).Y) ^ 2
+                        Rec1 = (Pol.Punto(0).X - Pol1.Punto(0).X) ^ 2
+                        Rec1 += (Pol.Punto(0).Y - Pol1.Punto(0).Y) ^ 2
 
                         If Rec1 <= Diag Then
                             ' Each point of Pol1 is inserted at the front in turn, so Pol1 ends up
@@ -455,10 +455,10 @@ Partial Public Class SAIGView
                                 Pol.Add(New PointF(0, 0))
 
                                 For Z = Pol.TotalPuntos To 1 Step -1
-                                    Pol.Item(Z) = Pol.Item(Z - 1)
+                                    Pol.Punto(Z) = Pol.Punto(Z - 1)
                                 Next Z
 
-                                Pol.Item(0) = Pol1.Item(j)
+                                Pol.Punto(0) = Pol1.Punto(j)
 
                             Next j
                             CapIso.CapPoliLineas.RemoveAt(r)
@@ -467,13 +467,13 @@ Partial Public Class SAIGView
 
                         Else
 
-                            Rec1 = (Pol.Item(0).X - Pol1.Item(Pol1.TotalPuntos).X) ^ 2
-                            Rec1 += (Pol.Item(0).Y - Pol1.Item(Pol1.TotalPuntos).Y) ^ 2
+                            Rec1 = (Pol.Punto(0).X - Pol1.Punto(Pol1.TotalPuntos).X) ^ 2
+                            Rec1 += (Pol.Punto(0).Y - Pol1.Punto(Pol1.TotalPuntos).Y) ^ 2
 
                             If Rec1 <= Diag Then
 
                                 For j = 0 To Pol.TotalPuntos
-                                    Pol1.Add(Pol.Item(j))
+                                    Pol1.Add(Pol.Punto(j))
                                 Next j
 
                                 ' Here Pol itself is removed, so the scan starts again from this
@@ -486,26 +486,26 @@ Partial Public Class SAIGView
 
                             Else
 
-                                Rec1 = (Pol.Item(Pol.TotalPuntos).X - Pol1.Item(0).X) ^ 2
-                                Rec1 += (Pol.Item(Pol.TotalPuntos).Y - Pol1.Item(0).Y) ^ 2
+                                Rec1 = (Pol.Punto(Pol.TotalPuntos).X - Pol1.Punto(0).X) ^ 2
+                                Rec1 += (Pol.Punto(Pol.TotalPuntos).Y - Pol1.Punto(0).Y) ^ 2
 
                                 If Rec1 <= Diag Then
 
                                     For j = 0 To Pol1.TotalPuntos
-                                        Pol.Add(Pol1.Item(j))
+                                        Pol.Add(Pol1.Punto(j))
                                     Next j
 
                                     CapIso.CapPoliLineas.RemoveAt(r)
                                     Exit For
 
                                 Else
-                                    Rec1 = (Pol.Item(Pol.TotalPuntos).X - Pol1.Item(Pol1.TotalPuntos).X) ^ 2
-                                    Rec1 += (Pol.Item(Pol.TotalPuntos).Y - Pol1.Item(Pol1.TotalPuntos).Y) ^ 2
+                                    Rec1 = (Pol.Punto(Pol.TotalPuntos).X - Pol1.Punto(Pol1.TotalPuntos).X) ^ 2
+                                    Rec1 += (Pol.Punto(Pol.TotalPuntos).Y - Pol1.Punto(Pol1.TotalPuntos).Y) ^ 2
                                     If Rec1 <= Diag Then
 
                                         ' The two ends meet, so Pol1 is appended in reverse order.
                                         For j = Pol1.TotalPuntos To 0 Step -1
-                                            Pol.Add(Pol1.Item(j))
+                                            Pol.Add(Pol1.Punto(j))
                                         Next j
 
                                         CapIso.CapPoliLineas.RemoveAt(r)
@@ -571,8 +571,8 @@ Partial Public Class SAIGView
                             End If
 
                             If r >= 0 Then
-                                x4 += Pol.Item(r).X
-                                y4 += Pol.Item(r).Y
+                                x4 += Pol.Punto(r).X
+                                y4 += Pol.Punto(r).Y
                                 NumP += 1
                             End If
                         Next j
@@ -581,7 +581,7 @@ Partial Public Class SAIGView
                             ' unsmoothed coordinates.
                             TCor(Z) = New PointF(x4 / NumP, y4 / NumP)
                         Else
-                            TCor(Z) = Pol.Item(Z)
+                            TCor(Z) = Pol.Punto(Z)
                         End If
                     Next Z
 
@@ -589,14 +589,14 @@ Partial Public Class SAIGView
                         If Pol.TotalPuntos < Z Then
                             Pol.Add(TCor(Z))
                         Else
-                            Pol.Item(Z) = TCor(Z)
+                            Pol.Punto(Z) = TCor(Z)
                         End If
                     Next Z
 
                     ' Appending a copy of the first point closes the polyline under the same Rec1
                     ' test used for wrapping.
                     If Rec1 <= Diag Then
-                        Pol.Add(New PointF(Pol.Item(0).X, Pol.Item(0).Y))
+                        Pol.Add(New PointF(Pol.Punto(0).X, Pol.Punto(0).Y))
                     End If
 
                     If Pol.TotalPuntos < 10 Then

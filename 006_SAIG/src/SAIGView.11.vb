@@ -4,7 +4,7 @@ Imports System.ComponentModel
 Imports WELTEZO_GeoSAIG.HazardGrid
 Imports WELTEZO.Capra
 Imports System.Drawing.Imaging.ImageAttributes
-Imports System.Data.OleDb
+Imports OleDb
 Imports WELTEZO.FileTypes
 
 Partial Public Class SAIGView
@@ -365,7 +365,7 @@ Partial Public Class SAIGView
                 AplicarDatos(True)
                 BoolSaveUndo = True
                 If EsVis = True Then
-                    Redibujar(True, True, True)
+                    SAIGView.Redibujar(True, True, True)
                 End If
             End Set
         End Property
@@ -516,7 +516,7 @@ Partial Public Class SAIGView
                     ImaOrig = Nothing
                     BoolSaveUndo = True
                     If EsVis = True Then
-                        Redibujar(True, True, True)
+                        SAIGView.Redibujar(True, True, True)
                     End If
                 End If
             End Set
@@ -537,7 +537,7 @@ Partial Public Class SAIGView
                 CamCONF = True
                 BoolSaveUndo = True
                 If EsVis = True Then
-                    Redibujar(True, True, True)
+                    SAIGView.Redibujar(True, True, True)
                 End If
             End Set
         End Property
@@ -553,7 +553,7 @@ Partial Public Class SAIGView
                 AplicarDatos(True)
                 BoolSaveUndo = True
                 If EsVis = True Then
-                    Redibujar(True, True, True)
+                    SAIGView.Redibujar(True, True, True)
                 End If
             End Set
         End Property
@@ -611,7 +611,7 @@ Partial Public Class SAIGView
                 AplicarDatos(True)
                 BoolSaveUndo = True
                 If EsVis = True Then
-                    Redibujar(True, True, True)
+                    SAIGView.Redibujar(True, True, True)
                 End If
             End Set
         End Property

@@ -85,7 +85,7 @@ Partial Public Class SAIGView
                 AplicarDatos(True)
                 BoolSaveUndo = True
 
-                If EsVis Then Redibujar(True, True, True)
+                If EsVis Then SAIGView.Redibujar(True, True, True)
             End Set
         End Property
         <SAIGView.SRCategory("VisualDatos"), _
@@ -112,7 +112,7 @@ Partial Public Class SAIGView
                 AplicarDatos(True)
                 BoolSaveUndo = True
 
-                If EsVis Then Redibujar(True, True, True)
+                If EsVis Then SAIGView.Redibujar(True, True, True)
             End Set
         End Property
         <SAIGView.SRCategory("VisualDatos"), _
@@ -146,7 +146,7 @@ Partial Public Class SAIGView
                 AplicarDatos(True)
                 BoolSaveUndo = True
 
-                If EsVis Then Redibujar(True, True, True)
+                If EsVis Then SAIGView.Redibujar(True, True, True)
             End Set
         End Property
         <SAIGView.SRCategory("VisualDatos"), _
@@ -177,7 +177,7 @@ Partial Public Class SAIGView
                 AplicarDatos(True)
                 BoolSaveUndo = True
 
-                If EsVis Then Redibujar(True, True, True)
+                If EsVis Then SAIGView.Redibujar(True, True, True)
             End Set
         End Property
         <SAIGView.SRCategory("VisualDatos"), _
@@ -210,7 +210,7 @@ Partial Public Class SAIGView
                 AplicarDatos(True)
                 BoolSaveUndo = True
 
-                If EsVis Then Redibujar(True, True, True)
+                If EsVis Then SAIGView.Redibujar(True, True, True)
             End Set
         End Property
 #End Region
@@ -329,7 +329,7 @@ Partial Public Class SAIGView
 
                 BoolSaveUndo = True
 
-                If EsVis Then Redibujar(True, True, True)
+                If EsVis Then SAIGView.Redibujar(True, True, True)
             End Set
         End Property
         <SAIGView.SRCategory("Visualizacion"), SAIGView.SRDescription("ProGriTxt272"), SAIGView.SRDisplayName("ProGriTxt273"), System.ComponentModel.Browsable(True)> _
@@ -353,7 +353,7 @@ Partial Public Class SAIGView
                 ' ExpRan runs last, after the palette has its new radii and its owning layer.
                 PalESC.ExpRan()
                 BoolSaveUndo = True
-                If EsVis Then Redibujar(True, True, True)
+                If EsVis Then SAIGView.Redibujar(True, True, True)
             End Set
         End Property
 
@@ -378,7 +378,7 @@ Partial Public Class SAIGView
                 CamCONF = True
                 BoolSaveUndo = True
 
-                If EsVis Then Redibujar(True, True, True)
+                If EsVis Then SAIGView.Redibujar(True, True, True)
             End Set
         End Property
 
@@ -403,7 +403,7 @@ Partial Public Class SAIGView
 
                 ' The pen width is applied whether or not the layer is visible, so the redraw here
                 ' does not check EsVis.
-                Redibujar(True, True, True)
+                SAIGView.Redibujar(True, True, True)
 
                 ' The overview gets the current visible extent. Pixel corners are converted to
                 ' geographic coordinates, with the bottom row AltoGraf passed before the top row
@@ -492,7 +492,7 @@ Partial Public Class SAIGView
                 End If
                 BoolSaveUndo = True
                 If EsVis Then
-                    Redibujar(True, True, True)
+                    SAIGView.Redibujar(True, True, True)
                     ' DoEvents lets pending paint messages run, so the map repaints before the
                     ' overview is redrawn.
                     Application.DoEvents()
@@ -514,7 +514,7 @@ Partial Public Class SAIGView
                 CapLap.Color = value
                 BoolSaveUndo = True
 
-                Redibujar(True, True, True)
+                SAIGView.Redibujar(True, True, True)
                 Application.DoEvents()
                 ' The border colour also appears in the overview, which is refreshed for the
                 ' current visible extent.
@@ -549,7 +549,7 @@ Partial Public Class SAIGView
                 BoolSaveUndo = True
 
                 If EsVis Then
-                    Redibujar(True, True, True)
+                    SAIGView.Redibujar(True, True, True)
                     Application.DoEvents()
                 End If
                 If Not IsNothing(VistaAerea) Then VistaAerea.DibAreaVis(Dib2GeoX(0), Dib2GeoY(AltoGraf), Dib2GeoX(AnchoGraf), Dib2GeoY(0), False)
@@ -571,7 +571,7 @@ Partial Public Class SAIGView
                 BoolSaveUndo = True
 
                 If EsVis Then
-                    Redibujar(True, True, True)
+                    SAIGView.Redibujar(True, True, True)
                     Application.DoEvents()
                 End If
             End Set
@@ -596,7 +596,7 @@ Partial Public Class SAIGView
                 BoolSaveUndo = True
 
                 If EsVis Then
-                    Redibujar(True, True, True)
+                    SAIGView.Redibujar(True, True, True)
                     Application.DoEvents()
                 End If
             End Set
@@ -627,7 +627,7 @@ Partial Public Class SAIGView
                 CamCONF = True
                 BoolSaveUndo = True
 
-                If EsVis Then Redibujar(True, True, True)
+                If EsVis Then SAIGView.Redibujar(True, True, True)
             End Set
         End Property
         ''' <summary>

@@ -129,7 +129,7 @@ Partial Public Class SAIGView
             Shape = New clsShapeFile
             CapCar = True
             ' Asignamos una palabra por defecto
-            CapNam = VB.Mid(OrigenShape, InStrRev(OrigenShape, "\") + 1)
+            CapNam = NombreFILE(OrigenShape)
             CapNam = VB.Mid(CapNam, 1, InStrRev(CapNam, ".") - 1)
             If Shape.Open(OrigenShape, Me) Then
                 LimMinX = Shape.ShapeMIN.X

@@ -1,6 +1,6 @@
 Imports SAIG.modSQL
 Imports SAIG.SAIGSQL
-Imports System.Data.OleDb
+Imports OleDb
 Imports SAIG.modManFiles
 Imports SAIG.Semaforo
 Imports System.Runtime.InteropServices
@@ -103,14 +103,14 @@ Partial Public Class SAIGView
                         If Not DatTip(Iz).IsValueType Then
                             If Ij = 3 Or Ij = 5 Then PalCOL.Visible = SiNO.No
                         Else
-                            If Not LeerMAXMIN(SETDatos.Tables(0), DatCol.Item(Iz), ValMax, ValMin) Then GoTo Sig
+                            If Not LeerMAXMIN(SETDatos.Tables(0), DatCol(Iz), ValMax, ValMin) Then GoTo Sig
 
                             Dim l As Integer
                             ' From here on, Iz indexes the columns of SETDatos.Tables(0), not
                             ' DatCol. Names are matched ignoring case, and without a match Iz
                             ' keeps the DatCol index.
                             For l = 0 To SETDatos.Tables(0).Columns.Count - 1
-                                If UCase(DatCol.Item(Iz)) = UCase(SETDatos.Tables(0).Columns.Item(l).ColumnName) Then
+                                If UCase(DatCol(Iz)) = UCase(SETDatos.Tables(0).Columns.Item(l).ColumnName) Then
                                     Iz = l
                                     Exit For
                                 End If
@@ -124,7 +124,7 @@ Partial Public Class SAIGView
                             If Ij = 3 Or Ij = 5 Then 'Paleta usada para el color de Objetos
                                 numInt = PalCOL.TotalRangos - 1
                                 For l = 0 To numInt
-                                    PalCOL.Lapiz(l).Brush = PalCOL.Item(l)
+                                    PalCOL.Lapiz(l).Brush = PalCOL.Brocha(l)
                                     PalCOL.Lapiz(l).Width = Ancho
                                 Next
                                 ' With CamPalFondo False the palette keeps its current bounds, and
@@ -209,11 +209,11 @@ Partial Public Class SAIGView
                                     ' pen. BorFon makes each one also set the other from the same
                                     ' class.
                                     If Ij = 3 Then
-                                        Fig.Brocha = PalCOL.Item(j)
+                                        Fig.Brocha = PalCOL.Brocha(j)
                                         If BorFon = True Then Fig.Lapiz = PalCOL.Lapiz(j)
                                     ElseIf Ij = 5 Then
                                         Fig.Lapiz = PalCOL.Lapiz(j)
-                                        If BorFon = True Then Fig.Brocha = PalCOL.Item(j)
+                                        If BorFon = True Then Fig.Brocha = PalCOL.Brocha(j)
                                     End If
 
 
@@ -248,7 +248,7 @@ Sig:
                         PalESC.MinRAD = MinRAD
                         PalESC.ExpRan()
                         If EsVis Then PalCOL.Visible = SiNO.Si
-                        PalESC.Descripcion = My.Resources.ContRes.ContSAIGTxt31 & NomDirCorto(CapNam, 10) & My.Resources.ContRes.ContSAIGTxt33 & NomDirCorto(DatCol.Item(IDCampoEsc), 10)
+                        PalESC.Descripcion = My.Resources.ContRes.ContSAIGTxt31 & NomDirCorto(CapNam, 10) & My.Resources.ContRes.ContSAIGTxt33 & NomDirCorto(DatCol(IDCampoEsc), 10)
                         PalESC.Nombre = CapNam
                         PalESC.Redibujar()
                     End If
@@ -464,14 +464,14 @@ Salir:
             Try
                 ' If the field index has no entry in DatCol, the lookup fails and the associated
                 ' name is set to empty.
-                AuxB = DatCol.Item(IDCampoCenX)
+                AuxB = DatCol(IDCampoCenX)
             Catch
                 AuxB = ""
             End Try
 
             If Not BacCenX = IDCampoCenX Then CenXAsoc = AuxB
             Try
-                AuxB = DatCol.Item(IDCampoCenY)
+                AuxB = DatCol(IDCampoCenY)
             Catch
                 AuxB = ""
             End Try
@@ -479,7 +479,7 @@ Salir:
             If Not BacCenY = IDCampoCenY Then CenYAsoc = AuxB
 
             Try
-                AuxB = DatCol.Item(IDCampoEsc)
+                AuxB = DatCol(IDCampoEsc)
             Catch
                 AuxB = ""
             End Try
@@ -487,7 +487,7 @@ Salir:
             If Not BacEsc = IDCampoEsc Then EscalaAsoc = AuxB
 
             Try
-                AuxB = DatCol.Item(IDCampoColor)
+                AuxB = DatCol(IDCampoColor)
             Catch
                 AuxB = ""
             End Try
@@ -495,7 +495,7 @@ Salir:
             If Not BacCol = IDCampoColor Then FondoAsoc = AuxB
 
             Try
-                AuxB = DatCol.Item(IDCampoTag)
+                AuxB = DatCol(IDCampoTag)
             Catch
                 AuxB = ""
             End Try
@@ -503,7 +503,7 @@ Salir:
             If Not BacTag = IDCampoTag Then TextoAsoc = AuxB
 
             Try
-                AuxB = DatCol.Item(IDCampoBorde)
+                AuxB = DatCol(IDCampoBorde)
             Catch
                 AuxB = ""
             End Try

@@ -574,12 +574,8 @@ Partial Public Class SAIGView
         'Fin Circulo
         'Texto 
         Partial Public Class Texto
-            Private TAng As Single = 0, InX, InY As Single
-            Private Fuen As System.Drawing.Font = Control.DefaultFont
-            Private Cadena As String = "" : Private Cap As SAIGView.Capa
+            Private Cap As SAIGView.Capa
             Public Const Tipo As TipoDato = TipoDato.Texto
-            Private RelX As Single = 0, RelY As Single = 0
-            Private EscTxt As Single = 1
 
             ''' <summary>
             ''' Defaults: black brush and pen, no angle, empty text at the origin, height 1.

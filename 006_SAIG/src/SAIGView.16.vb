@@ -37,7 +37,6 @@ Partial Public Class SAIGView
 
 
 
-			Dim RelY As Single ' y en Y. Son factor de conversion geo <> dib
 
 
 #End Region
@@ -420,6 +419,26 @@ Partial Public Class SAIGView
 						FilePut(Archivo, Puntos(i).Y)
 					Next
 				End If
+			End Sub
+
+			''' <summary>
+			''' Reads what Save wrote, in the same order.
+			''' </summary>
+			Protected Friend Sub Open(ByVal Archivo As Integer)
+				FileGet(Archivo, Me.ID)
+				Me.Tag = LeerSTR(Archivo)
+
+				If Me.ShapAso Is Nothing Then
+					Dim Cuantos As Integer
+					FileGet(Archivo, Cuantos)
+					If Cuantos >= 0 Then ReDim Me.Puntos(Cuantos) Else Me.Puntos = Nothing
+					For i As Integer = 0 To Cuantos
+						FileGet(Archivo, Puntos(i).X)
+						FileGet(Archivo, Puntos(i).Y)
+					Next
+					Me.ContPun = Cuantos
+				End If
+				CalLimites()
 			End Sub
 
 #End Region

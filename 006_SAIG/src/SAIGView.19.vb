@@ -10,11 +10,6 @@ Partial Public Class SAIGView
 
 #Region "GRILLA"
     Partial Public Class Grilla
-        Public Const Tipo As TipoDato = SAIGView.TipoDato.Grilla
-        Private GriNam As String = "", GriDes As String = ""
-        Private Vis As Boolean = True, DirUbi As String = ""
-        Public NivPon As Integer = 1, NivRef As Integer = 1
-        Private TransFondo As Single = 1.0F
 
         Sub New()
             GrillPal = New Paleta
@@ -32,7 +27,6 @@ Partial Public Class SAIGView
 
 #Region "PROPIEDADES"
 
-        Friend WithEvents GrillPal As New Paleta
 
         <SRCategory("Visualizacion"), Browsable(True), SRDescription("ProGriTxt221"), SRDisplayName("Visible")> _
         Public Property Visible() As SiNO
@@ -167,7 +161,7 @@ Partial Public Class SAIGView
                     GrillPal(i) = COLI
                 Next
                 BoolSaveUndo = True
-                Redibujar(True)
+                SAIGView.Redibujar(True)
                 ' Lets the pending repaint run before the setter returns.
                 Application.DoEvents()
             End Set
@@ -309,7 +303,7 @@ Partial Public Class SAIGView
             Set(ByVal value As SiNO)
                 VistaRef = value
                 BoolSaveUndo = True
-                Call Redibujar(True, True, True)
+                Call SAIGView.Redibujar(True, True, True)
                 CamCONF = True
             End Set
         End Property
@@ -318,6 +312,11 @@ Partial Public Class SAIGView
                 ' Returns an empty string when no data object is attached.
                 If IsNothing(ObjVis) Then Return ""
                 Return ObjVis.NomEscenario(Escenario)
+            End Get
+        End Property
+        ReadOnly Property Item_NomEscenario(ByVal Escenario As Integer) As String
+            Get
+                Return NomEscenario(Escenario)
             End Get
         End Property
 
@@ -418,10 +417,10 @@ Partial Public Class SAIGView
                 ' A step of 0 removes the existing contour lines instead of recalculating them.
                 If value = 0 Then
                     CapIso.CapPoliLineas.Clear()
-                    Call Redibujar(True, True, True)
+                    Call SAIGView.Redibujar(True, True, True)
                 Else
                     Call RecalISOlineas()
-                    Call Redibujar(True, True, True)
+                    Call SAIGView.Redibujar(True, True, True)
                 End If
                 CamCONF = True
             End Set
@@ -439,7 +438,7 @@ Partial Public Class SAIGView
                 BoolSaveUndo = True
                 ' Labels are rebuilt with the new format before the redraw.
                 Call RecalISOlineas()
-                Redibujar(True, True, True)
+                SAIGView.Redibujar(True, True, True)
                 CamCONF = True
             End Set
         End Property
@@ -458,7 +457,7 @@ Partial Public Class SAIGView
                 CapIso.TextoColor = value
                 BoolSaveUndo = True
                 ActivarREDIB = estado
-                Redibujar(True, True, True)
+                SAIGView.Redibujar(True, True, True)
                 CamCONF = True
             End Set
         End Property
@@ -489,7 +488,7 @@ Partial Public Class SAIGView
                 ' The pen width is a Single, so the getter converts it back to Integer.
                 CapIso.Lapiz.Width = value
                 BoolSaveUndo = True
-                Redibujar(True, True, True)
+                SAIGView.Redibujar(True, True, True)
                 CamCONF = True
             End Set
         End Property
@@ -507,7 +506,7 @@ Partial Public Class SAIGView
                 CapIso.Fuente = value
                 BoolSaveUndo = True
                 ActivarREDIB = estado
-                Call Redibujar(True, True, True)
+                Call SAIGView.Redibujar(True, True, True)
                 CamCONF = True
             End Set
         End Property

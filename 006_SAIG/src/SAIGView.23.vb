@@ -181,6 +181,8 @@ Enum ColDist
         Amarillo_Rojo
         Verde_Rojo
         Verde_Amarillo
+        Inter_2C
+        Inter_2C_M
     End Enum 'ColDis
 
     Public Enum Comandos
@@ -203,6 +205,20 @@ Enum ColDist
 #End Region
 
         MedirDistancia
+#Region " Nombres de versiones anteriores "
+        NO_ASIGNADA = Ninguno
+        Selecg = Seleccion
+        Inform = Seleccion
+        ZoomWin = ZoomVentana
+        ZoomTotal = ZoomExtender
+        ZoomAnimado = ZoomDinamico
+        Zoomdn = ZoomDinamico
+        PanEncuadre = MoverVenta
+        PAN = MoverVenta
+        Maneje = MoverVenta
+        Medir = MedirDistancia
+        Medirn = MedirDistancia
+#End Region
     End Enum 'Comando
 
     Public Enum EscPlano
@@ -220,7 +236,19 @@ Enum ColDist
         ''' </summary>
         Si = -1
         No = 0
+        Sí = Si
     End Enum 'SiNO
+
+    ''' <summary>
+    ''' Names of older versions for the SiNO values of Grilla.RefVista and Capa.DatosAsociados.
+    ''' </summary>
+    Public Enum ModoDeGrillaVista
+        POR_TIPO_PONDERACION = SiNO.Si
+    End Enum
+
+    Public Enum TipoTabla
+        NOASIGNADO = SiNO.No
+    End Enum
 
     Public Enum TipoDato
         ''' <summary>
@@ -233,17 +261,20 @@ Enum ColDist
         Grilla = 4
         Paleta = 5
         PalEscala = 6
+        CapaVect = Capa
     End Enum 'TipoDato
 
     Public Enum TipoEscala
+        ESC_CONSTANTE = 0 'Nombre de versiones anteriores; declarado antes para que 0 se muestre como Circulos
 #Region " TiposDeGraficosPoscion "
-        Circulos
+        Circulos = 0
         Cuadrados
         Cruces
         Flechas
         Pentagono
         Triangulos
 #End Region
+        ESC_LOGARITMICA = Triangulos
     End Enum 'TipoEscala
 
     Public Enum TipoPaleta
@@ -253,12 +284,20 @@ Enum ColDist
         Lineal_Máximo_Mínimo
         Exponencial_Creciente
         Exponencial_Decreciente
+        Parcial = Lineal_Máximo_Mínimo
+        Expandir_Lineal = Lineal_Máximo_Mínimo
+        Min_Max = Lineal_Máximo_Mínimo
+        RangCom = Lineal_Extremos
     End Enum 'TipoColores
 
     Public Enum TipoSelección
         Ninguno
         Borde
         Lleno
+        NoSeleccionado = Ninguno
+        Seleccionado = Borde
+        SeleccionadaTotal = Lleno
+        Inicio = Lleno
     End Enum 'TipoSel
 
 

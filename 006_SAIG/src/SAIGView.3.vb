@@ -707,27 +707,27 @@ Partial Public Class SAIGView
         ' Inicializar Variables Almacenadas
         Seek(numfile, OrgLect)
 
-        FilePut(numfile, OrigX, RecordNum:=-1)
-        FilePut(numfile, OrigY, RecordNum:=-1)
-        FilePut(numfile, MaxX, RecordNum:=-1)
-        FilePut(numfile, MaxY, RecordNum:=-1)
+        FilePut(numfile, OrigX, RecordNumber:=-1)
+        FilePut(numfile, OrigY, RecordNumber:=-1)
+        FilePut(numfile, MaxX, RecordNumber:=-1)
+        FilePut(numfile, MaxY, RecordNumber:=-1)
 
         ' Each count is written before its items so a reader knows how many to read.
-        FilePut(numfile, Capas.Count, RecordNum:=-1)
+        FilePut(numfile, Capas.Count, RecordNumber:=-1)
 
         If Capas.Count >= 0 Then
             Capas.Save(numfile)
         End If
-        FilePut(numfile, Grillas.Count, RecordNum:=-1)
+        FilePut(numfile, Grillas.Count, RecordNumber:=-1)
         If Grillas.Count >= 0 Then
             Grillas.Save(numfile)
         End If
 
-        FilePut(numfile, Esc, RecordNum:=-1)
-        FilePut(numfile, ZMax, RecordNum:=-1)
-        FilePut(numfile, ZMin, RecordNum:=-1)
-        FilePut(numfile, TablaAuto, RecordNum:=-1)
-        FilePut(numfile, TipEsc, RecordNum:=-1)
+        FilePut(numfile, Esc, RecordNumber:=-1)
+        FilePut(numfile, ZMax, RecordNumber:=-1)
+        FilePut(numfile, ZMin, RecordNumber:=-1)
+        FilePut(numfile, TablaAuto, RecordNumber:=-1)
+        FilePut(numfile, TipEsc, RecordNumber:=-1)
 
         CapObjs.Save(numfile)
 
@@ -735,17 +735,17 @@ Partial Public Class SAIGView
 
         Dim Ind As Integer
         For Ind = 0 To Grillas.Count
-            FilePut(numfile, Grillas.Item(Ind).PosIniArc, RecordNum:=-1)
-            FilePut(numfile, Grillas.Item(Ind).PosFinArc, RecordNum:=-1)
+            FilePut(numfile, Grillas.Item(Ind).PosIniArc, RecordNumber:=-1)
+            FilePut(numfile, Grillas.Item(Ind).PosFinArc, RecordNumber:=-1)
         Next
 
         For Ind = 0 To Capas.Count
-            FilePut(numfile, Capas.Item(Ind).PosIniArc, RecordNum:=-1)
-            FilePut(numfile, Capas.Item(Ind).PosFinArc, RecordNum:=-1)
+            FilePut(numfile, Capas.Item(Ind).PosIniArc, RecordNumber:=-1)
+            FilePut(numfile, Capas.Item(Ind).PosFinArc, RecordNumber:=-1)
         Next
 
-        FilePut(numfile, Grillas.Count, RecordNum:=-1)
-        FilePut(numfile, Capas.Count, RecordNum:=-1)
+        FilePut(numfile, Grillas.Count, RecordNumber:=-1)
+        FilePut(numfile, Capas.Count, RecordNumber:=-1)
 
         GuardaSTR(numfile, "INDEX-SAIG")
 

@@ -422,10 +422,10 @@ Partial Public Class SAIGView
     'Funcion de Sicronizacion de la salida grafica
     Protected Shared Sub CronosActual(Optional ByVal RedAhora As Boolean = False)
         'Actualizar Cronometrador
-        If Timer - ae > 1 Or RedAhora Then
+        If DateAndTime.Timer - ae > 1 Or RedAhora Then
             AreaPlano.Refresh()
             Application.DoEvents()  'Reduce el tiempo requerido para refrescar
-            ae = Timer
+            ae = DateAndTime.Timer
         End If
     End Sub
 

@@ -276,6 +276,13 @@ Partial Public Class SAIGView
 #End Region
 
     Public Sub New()
+        ' Shared state read by the drawing, selection and undo code before anything else sets it.
+        Capas = New ColeccionCapas : Grillas = New ColeccionGrillas
+        attr = New ImageAttributes
+        PenCur = New Pen(Color.Gray) With {.DashStyle = DashStyle.Dash}
+        BrocSelec = New SolidBrush(Color.FromArgb(128, Color.Cyan))
+        LapSelec = New Pen(Color.Cyan, 2)
+        ReDim Undos(-1) : PosUnd = -1 : Esc = 1
         InitializeComponent()
         ' AreaPlano, ControlBase and the other Shared fields set here hold one value for the whole
         ' class, so each new SAIGView replaces what an earlier instance stored. They refer to the

@@ -365,15 +365,15 @@ Public Class clsGRDFile
         th = New System.Threading.Thread(AddressOf Leyendo)
         th.Priority = System.Threading.ThreadPriority.Normal
         th.Start()
-        t1 = Timer
+        t1 = DateAndTime.Timer
         '
         While LecFin = False
-            If Timer - t1 > 0.5 Then
+            If DateAndTime.Timer - t1 > 0.5 Then
                 Progreso += 0.1
                 ' Progress wraps back to 0 after passing 1. It shows activity, not the fraction
                 ' done.
                 If Progreso > 1 Then Progreso = 0
-                t1 = Timer
+                t1 = DateAndTime.Timer
                 RaiseEvent Avance(Progreso)
             End If
         End While

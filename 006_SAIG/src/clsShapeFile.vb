@@ -1,6 +1,6 @@
-Imports SAIGView
+Imports SAIG.SAIGView
 Imports System.IO
-Imports System.Data.OleDb
+Imports OleDb
 Imports System.Threading
 
 
@@ -451,9 +451,9 @@ Public Function OrigenDatos(ByVal BaseDatos As String) As Boolean
     ' three-letter extension such as .dbf.
     BaseDatos = DirNomDBF
     'obtener el directorio y el nombre de la base esquesta
-    DirNomDBF = Mid(BaseDatos, 1, InStrRev(BaseDatos, "\") - 1)
+    DirNomDBF = NombreDIR(BaseDatos)
     'obtener el nombre del archivo
-    NomDBF = Mid(BaseDatos, InStrRev(BaseDatos, "\") + 1)
+    NomDBF = NombreFILE(BaseDatos)
     'obtener el nombre del archivo sin la extensión
     NomDBF = Mid(NomDBF, 1, Len(NomDBF) - 4)
     'conectar con base de datos
@@ -496,8 +496,8 @@ Function UnirTabla(ByVal BaseDatos As String, ByVal Sufijo As String, Optional B
     ' values.
     Dim I As Integer
     Dim II As Integer
-    Dim BaseOtrasCon As System.Data.OleDb.OleDbConnection
-    Dim BaseOtrasAdap As System.Data.OleDb.OleDbDataAdapter
+    Dim BaseOtrasCon As OleDbConnection
+    Dim BaseOtrasAdap As OleDbDataAdapter
     Dim BaseOtrasData As DataSet
     Dim UNICOL As DataColumn
     Dim OtraCOL As DataColumn
