@@ -66,7 +66,7 @@ Partial Public Class frmVenConf
 
         Me.EnEdicion = True
 
-        gbPropCAPAS.Text = My.Resources.ModVentanas.VenConfTxt7 & " [" & modManFiles.NomDirCorto(CapaEdit.Nombre, 25) & "]"
+        gbPropCAPAS.Text = My.Resources.ModVentanas.VenConfTxt7 & " [" & SAIG.modManFiles.NomDirCorto(CapaEdit.Nombre, 25) & "]"
         tbShpNomFil.Text = ""
         tbShpTipo.Text = ""
         tbShpNumEnt.Text = ""
@@ -339,7 +339,7 @@ Partial Public Class frmVenConf
 #Region "PROCEDIMIENTOS GRILLAS"
 
     Private Sub ConfigurarGRILLA()
-        gbPropGrillas.Text = My.Resources.ModVentanas.VenConfTxt10 & " [" & modManFiles.NomDirCorto(GrillaEdit.Nombre, 25) & "]"
+        gbPropGrillas.Text = My.Resources.ModVentanas.VenConfTxt10 & " [" & SAIG.modManFiles.NomDirCorto(GrillaEdit.Nombre, 25) & "]"
         tbAmeNomFil.Text = GrillaEdit.Archivo
         tbAmeTipo.Text = GrillaEdit.TipoAmenaza
         ' Shown one higher than stored, e.g. a NumEsc of 3 shows as 4.

@@ -48,9 +48,9 @@ Module ModPrincipal
   'Punto de entrada de la aplicación
   '-------------------------------------------------------------------
   Public Sub Main()
-    ' The command line is uppercased, so every switch test ignores case. A project path passed
-    ' here also ends up uppercase.
-    Dim Comando As String = UCase(Command())
+    ' Switches are matched without case as whole words (PosSwitch); a project path passed here
+    ' keeps its own case.
+    Dim Comando As String = Command()
     Dim Localidad As System.Globalization.CultureInfo
     Dim Lenguaje As System.Globalization.CultureInfo
     Dim Numero, Idioma As Integer
@@ -67,22 +67,22 @@ Module ModPrincipal
 
     ' /R runs the named .CPR file in frmRunCAPRA and ends the process. Everything after "/R", with
     ' quotes removed, is taken as the path.
-    If InStr(Comando, "/R") > 0 Then
+    If PosSwitch(Comando, "/R") > 0 Then
       'Se debe ejecutar un archivo .CPR
       Dim Arch As String
       Dim Dlg As frmRunCAPRA
 
-      Arch = Mid(Comando, InStr(Comando, "/R") + 2)
+      Arch = Mid(Comando, PosSwitch(Comando, "/R") + 2)
       Dlg = New frmRunCAPRA
       Arch = BuscaReemplaza(Arch, Chr(34), "")
       Arch = Trim(Arch)
       Dlg.FileCpr = Arch
       Dlg.ShowDialog()
       End
-    ElseIf InStr(Comando, "/NOLOGO") > 0 Then
+    ElseIf PosSwitch(Comando, "/NOLOGO") > 0 Then
       ' /NOLOGO is removed so the rest of the line can still be read as a project path. IdLogo =
       ' False skips the splash waits and the fade.
-      Comando = BuscaReemplaza(Comando, "/NOLOGO", "")
+      Comando = Trim(Mid(Comando, 1, PosSwitch(Comando, "/NOLOGO") - 1) & Mid(Comando, PosSwitch(Comando, "/NOLOGO") + 7))
       IdLogo = False
     End If
 
@@ -173,10 +173,10 @@ Module ModPrincipal
 
     ' Timer counts seconds since midnight. Taking Abs means a wait that spans midnight sees a
     ' difference near 86400 and ends instead of waiting longer.
-    TolAnt = Timer
+    TolAnt = DateAndTime.Timer
     ' The splash stays 7 seconds, then another 2.5 with version and origin shown. Both waits are
     ' skipped with /NOLOGO.
-    While Math.Abs(Timer - TolAnt) < 7 And IdLogo = True
+    While Math.Abs(DateAndTime.Timer - TolAnt) < 7 And IdLogo = True
       Try
         FrmIni.Refresh()
         Retardo(0.1, False)
@@ -192,8 +192,8 @@ GC.WaitForPendingFinalizers()
 
     FrmIni.tbVer.Visible = True
     FrmIni.tbOrigen.Visible = True
-    TolAnt = Timer
-    While Math.Abs(Timer - TolAnt) < 2.5 And IdLogo = True
+    TolAnt = DateAndTime.Timer
+    While Math.Abs(DateAndTime.Timer - TolAnt) < 2.5 And IdLogo = True
       Try
         FrmIni.Refresh()
         Retardo(0.1, True)
@@ -326,6 +326,22 @@ GC.WaitForPendingFinalizers()
     EliminaArchivos(My.Computer.FileSystem.SpecialDirectories.Temp & "\CapraTmp", "*.*")
     End
   End Sub
+
+  '-------------------------------------------------------------------
+  'Posición de un modificador (/R, /NOLOGO) en la línea de comando,
+  'sin distinguir mayúsculas, sólo como palabra completa (no dentro
+  'de una ruta). Devuelve 0 si no está
+  '-------------------------------------------------------------------
+  Public Function PosSwitch(ByVal Comando As String, ByVal Modif As String) As Integer
+    Dim Pos As Integer = InStr(1, Comando, Modif, CompareMethod.Text)
+    Dim Sig As String
+    While Pos > 0
+      Sig = Mid(Comando, Pos + Len(Modif), 1)
+      If (Pos = 1 OrElse Mid(Comando, Pos - 1, 1) = " ") And (Sig = "" Or Sig = " " Or Sig = Chr(34)) Then Return Pos
+      Pos = InStr(Pos + 1, Comando, Modif, CompareMethod.Text)
+    End While
+    Return 0
+  End Function
 
   '-------------------------------------------------------------------
   'Control de errores NO CONTROLADOS ocurrido en la aplicación. Todos
@@ -527,6 +543,54 @@ GC.WaitForPendingFinalizers()
     End If
     WinLibre()
     FrmPrin.EstadoMensaje.Text = My.Resources.ModPrin.ModPrinExt5
+  End Sub
+
+  '-------------------------------------------------------------------
+  'Crea los menús de herramientas externas y de HIPERVINCULOS a partir
+  'de las entradas guardadas (CONFIGURACION\TOT_<prefijo> y
+  '<prefijo><n>); cada entrada se atiende con ExecutarExtras
+  '-------------------------------------------------------------------
+  Public Sub CrearConexExes()
+    Dim Prefijos() As String = {"HERR_AMEN", "HERR_CALC", "HYPERLINK"}
+    Dim Menus() As MenuItem = {FrmPrin.miApliAme, FrmPrin.miApliOtros, FrmPrin.miHipLink}
+    Dim G, I, Total As Integer
+    Dim Valor As String
+    Dim Item As MenuItem
+
+    For G = 0 To UBound(Prefijos)
+      'Quita las entradas anteriores; las fijas del menú se conservan
+      For I = Menus(G).MenuItems.Count - 1 To 0 Step -1
+        Item = Menus(G).MenuItems(I)
+        If InStr(Item.Name, Prefijos(G)) = 1 Then
+          If FrmPrin.ilApliExtra.Images.ContainsKey(Item.Name) Then FrmPrin.ilApliExtra.Images.RemoveByKey(Item.Name)
+          Menus(G).MenuItems.RemoveAt(I)
+        End If
+      Next
+      Total = Val(GetSetting("CAPRASIG", "CONFIGURACION", "TOT_" & Prefijos(G), "0"))
+      For I = 1 To Total
+        Valor = GetSetting("CAPRASIG", "CONFIGURACION", Prefijos(G) & I, "")
+        If Valor = "" Then Continue For
+        If Prefijos(G) = "HYPERLINK" Then
+          Item = New MenuItem(Valor)
+        Else
+          Item = New MenuItem(NombreRAIZ(NombreFILE(Valor)))
+          Try
+            FrmPrin.ilApliExtra.Images.Add(Prefijos(G) & I, Icon.ExtractAssociatedIcon(Valor).ToBitmap)
+          Catch ex As Exception
+          End Try
+        End If
+        Item.Name = Prefijos(G) & I
+        Item.Tag = Valor
+        AddHandler Item.Click, AddressOf ExecutarExtras
+        'Con la ventana ya cargada, el dibujo propio se asigna aquí (antes lo hace frmPrincipal_Load)
+        If FrmPrin.IsHandleCreated Then
+          Item.OwnerDraw = True
+          AddHandler Item.DrawItem, AddressOf FrmPrin.Menus_DrawItem
+          AddHandler Item.MeasureItem, AddressOf FrmPrin.Menus_MeasureItem
+        End If
+        Menus(G).MenuItems.Add(Item)
+      Next
+    Next
   End Sub
 
   '-----------------------
@@ -1052,7 +1116,7 @@ SCP:
     cmd.Prepare()
     FrmPrin.pbProgreso.Visible = True
     FrmPrin.pbProgreso.Value = 0
-    TolAnt = Timer
+    TolAnt = DateAndTime.Timer
     'Termina la creación de la tabla
     For I = 0 To NumReg - 1
       J = 0
@@ -1068,10 +1132,10 @@ SCP:
       FrmPrin.pbProgreso.Value = 80 * I / NumReg
       ' DoEvents runs at most once every 3 seconds, so the per-row insert cost stays low while the
       ' window still repaints.
-      If Timer - TolAnt > 3 Then
+      If DateAndTime.Timer - TolAnt > 3 Then
         Application.DoEvents()
         WinOcupada()
-        TolAnt = Timer
+        TolAnt = DateAndTime.Timer
       End If
     Next I
 
@@ -1179,8 +1243,8 @@ SCP:
       Archivo = NomSeguroDBF(Archivo)
       DIRBDF = NombreDIR(Archivo)
       NommDBE = NombreRAIZ(NombreFILE(Archivo))
-      MDE = New System.Data.OleDb.OleDbCommand
-      MDB = New System.Data.OleDb.OleDbConnection
+      MDE = New OleDb.OleDbCommand
+      MDB = New OleDb.OleDbConnection
       HDF = Chr(34) & DIRBDF & Chr(34)
       ' For Jet dBase IV the Data Source is the folder, and each .dbf file in it is a table named
       ' by its base name.
@@ -1252,8 +1316,8 @@ SCP:
       Archivo = NomSeguroDBF(Archivo)
       DIRBDF = NombreDIR(Archivo)
       NommDBE = NombreRAIZ(NombreFILE(Archivo))
-      MDE = New System.Data.OleDb.OleDbCommand
-      MDB = New System.Data.OleDb.OleDbConnection
+      MDE = New OleDb.OleDbCommand
+      MDB = New OleDb.OleDbConnection
       HDF = Chr(34) & DIRBDF & Chr(34)
       HDF = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & HDF & ";Extended Properties=dBASE IV;User ID=Admin;Password= "
       MDB.Close()
@@ -1607,8 +1671,8 @@ SCP:
     Archivo = NomSeguroDBF(Archivo)
     DIRBDF = NombreDIR(Archivo)
     NommDBE = NombreRAIZ(NombreFILE(Archivo))
-    MDE = New System.Data.OleDb.OleDbCommand
-    MDB = New System.Data.OleDb.OleDbConnection
+    MDE = New OleDb.OleDbCommand
+    MDB = New OleDb.OleDbConnection
     HDF = Chr(34) & DIRBDF & Chr(34)
     HDF = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & HDF
     HDF = HDF & ";Extended Properties=dBASE IV;User ID=Admin;Password= "
@@ -1716,8 +1780,8 @@ SININ:
             FileCopy(HDF, DIRBDF & "\" & NommDBE & ".dbf")
             MDBT = True
         End If
-        MDE = New System.Data.OleDb.OleDbCommand
-        MDB = New System.Data.OleDb.OleDbConnection
+        MDE = New OleDb.OleDbCommand
+        MDB = New OleDb.OleDbConnection
         HDF = Chr(34) & DIRBDF & Chr(34)
         HDF = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & HDF
         HDF = HDF & ";Extended Properties=dBASE IV;User ID=Admin;Password= "

@@ -13,9 +13,9 @@ Partial Public Class frmConfCAL
     ''' Indices 0 to 4 give five panels, one per wizard stage.
     ''' </summary>
     Dim Hojas(4) As Panel
-    Dim ContHOJA As Integer = 0
+    Friend ContHOJA As Integer = 0
     Dim SetDATOS As DataSet = New DataSet
-    Dim EjecCapra As Boolean = False
+    Friend EjecCapra As Boolean = False
     Dim FormLoad As Boolean = False
     Dim ArcSal() As String = {}
     Dim ArcPosPro() As String = {}

@@ -10,14 +10,14 @@ Partial Public Class frmConfCAL
         Dim MiProces As New Process
         ' The run log sits next to the project file, with the same root name and a .log extension.
         ' If it is missing, the button does nothing.
-        Dim ArchLOGRES As String = modManFiles.NombreRAIZ(Proyecto.Archivo) & ".log"
+        Dim ArchLOGRES As String = SAIG.modManFiles.NombreRAIZ(Proyecto.Archivo) & ".log"
         If Not My.Computer.FileSystem.FileExists(ArchLOGRES) Then Exit Sub
         WinOcupada()
         Try
             Process.Start(ArchLOGRES)
             lbMensaje.Text = My.Resources.ModVentanas.ConPlayTxt28 '"Archivo abierto satisfactoriamente."
         Catch ex As Exception
-            MsgBox(modManFiles.FormatStr(ex.Message, 50), MsgBoxStyle.Critical)
+            MsgBox(SAIG.modManFiles.FormatStr(ex.Message, 50), MsgBoxStyle.Critical)
             lbMensaje.Text = My.Resources.ModVentanas.ConPlayTxt29 '"Ocurrio un error al tratar de abrir el archivo."
         End Try
         MiProces.Dispose()
@@ -46,7 +46,7 @@ Partial Public Class frmConfCAL
         'Determinar el nombre del archivo a salvar
         isSalvar = FrmPrin.sfdSaveFile.FileName
         'Extraer el tipo de archivo
-        TipArch = Microsoft.VisualBasic.Mid(isSalvar, Microsoft.VisualBasic.Len(modManFiles.NombreRAIZ(isSalvar)) + 2)
+        TipArch = Microsoft.VisualBasic.Mid(isSalvar, Microsoft.VisualBasic.Len(SAIG.modManFiles.NombreRAIZ(isSalvar)) + 2)
 
         If UCase(TipArch) = "JPG" Then
             ' This redraws the chart at double size with a larger font into FrmPrin.TempCopy and
@@ -56,7 +56,7 @@ Partial Public Class frmConfCAL
             Try
                 FrmPrin.TempCopy.Image.Save(isSalvar)
             Catch ex
-                MsgBox(modManFiles.FormatStr(My.Resources.ModVentanas.ConPlayTxt32 & vbCrLf & ex.Message, 50), MsgBoxStyle.Critical) '"No se pudo guardar la Imagen."
+                MsgBox(SAIG.modManFiles.FormatStr(My.Resources.ModVentanas.ConPlayTxt32 & vbCrLf & ex.Message, 50), MsgBoxStyle.Critical) '"No se pudo guardar la Imagen."
                 FileClose(nflag)
                 Exit Sub
             End Try
@@ -68,7 +68,7 @@ Partial Public Class frmConfCAL
             Try
                 My.Computer.FileSystem.WriteAllText(isSalvar, NFile, False)
             Catch ex
-                MsgBox(modManFiles.FormatStr(My.Resources.ModVentanas.ConPlayTxt32 & vbCrLf & ex.Message, 50), MsgBoxStyle.Critical) '"No se pudo guardar el archivo."
+                MsgBox(SAIG.modManFiles.FormatStr(My.Resources.ModVentanas.ConPlayTxt32 & vbCrLf & ex.Message, 50), MsgBoxStyle.Critical) '"No se pudo guardar el archivo."
                 Exit Sub
             End Try
         End If
@@ -82,7 +82,7 @@ Partial Public Class frmConfCAL
         ArchHuma = SalvName & "_Humana.res"
         ' Both the _Total and _Humana result files must exist before the PML graphs can open.
         If Not My.Computer.FileSystem.FileExists(ArchTota) Or Not My.Computer.FileSystem.FileExists(ArchHuma) Then
-            MsgBox(modManFiles.FormatStr(My.Resources.ModVentanas.ConPlayTxt34, 50), MsgBoxStyle.Exclamation) 'Falta algún archivo de resultados, por lo que no es posible grafical para generar las PLM."
+            MsgBox(SAIG.modManFiles.FormatStr(My.Resources.ModVentanas.ConPlayTxt34, 50), MsgBoxStyle.Exclamation) 'Falta algún archivo de resultados, por lo que no es posible grafical para generar las PLM."
             Exit Sub
         End If
 
@@ -125,7 +125,7 @@ Partial Public Class frmConfCAL
         'Asumiremos que el archivo es derivado del mapa base, para relacionar el archivo
         'mapa con el archivo de resultados, relacion 1 a 1.
         BaseResul = ArcSal(cbArcResul.SelectedIndex)
-        BaseORG = modManFiles.NombreRAIZ(modManFiles.NombreFILE(BaseResul))
+        BaseORG = SAIG.modManFiles.NombreRAIZ(SAIG.modManFiles.NombreFILE(BaseResul))
         'Inicializamos esta capa
         CapaBASE = Nothing
         BaseMapa = False
@@ -140,7 +140,7 @@ Partial Public Class frmConfCAL
                     End If
                     'Para que coincida la raiz del nombre debe ser una ocurrencia
                     'y pasar todo a mayusculas cuando verificamos la contencion
-                    BaseShape = modManFiles.NombreRAIZ(modManFiles.NombreFILE(BaseShape))
+                    BaseShape = SAIG.modManFiles.NombreRAIZ(SAIG.modManFiles.NombreFILE(BaseShape))
                     ' The layer is linked when the results file name starts with the layer's file
                     ' name, ignoring case. For a layer "Zona", a table "Zona_riesgo" matches. The
                     ' first matching layer wins.
@@ -173,7 +173,7 @@ Partial Public Class frmConfCAL
             SQLComan = New OleDb.OleDbCommand 'Hacemos una instancia del objeto SQL
             OLECon = New OleDb.OleDbConnection 'Hacemos una instancia de la conexion
             'Si el motor no se uso anteriormente, lo inicializamos
-            BaseShape = """" & modManFiles.NombreDIR(BaseResul) & """"
+            BaseShape = """" & SAIG.modManFiles.NombreDIR(BaseResul) & """"
             BaseShape = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & BaseShape & ";" & "Extended Properties=dBASE IV;" & "User ID=Admin;Password= "
             OLECon.Close() 'En caso de que el _
             'objeto este abierto
@@ -181,7 +181,7 @@ Partial Public Class frmConfCAL
             OLECon.Open()
 
             SQLComan.Connection = OLECon
-            SQLComan.CommandText = "SELECT * FROM [" & modManFiles.NombreRAIZ(modManFiles.NombreFILE(BaseResul)) & "]"
+            SQLComan.CommandText = "SELECT * FROM [" & SAIG.modManFiles.NombreRAIZ(SAIG.modManFiles.NombreFILE(BaseResul)) & "]"
         End If
         'Ahora miramos que campos disponemos para hacer este analisis.
         cbDatAnal.Items.Clear()
@@ -267,7 +267,7 @@ Partial Public Class frmConfCAL
             SQLComan = New OleDb.OleDbCommand 'Hacemos una instancia del objeto SQL
             OLECon = New OleDb.OleDbConnection 'Hacemos una instancia de la conexion
             'Si el motor no se uso anteriormente, lo inicializamos
-            strConexion = """" & modManFiles.NombreDIR(BaseResul) & """"
+            strConexion = """" & SAIG.modManFiles.NombreDIR(BaseResul) & """"
             strConexion = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strConexion & ";" & "Extended Properties=dBASE IV;" & "User ID=Admin;Password= "
             OLECon.Close() 'En caso de que el _
             'objeto este abierto
@@ -281,7 +281,7 @@ Partial Public Class frmConfCAL
                                    "SUM([" & NomCam & "]) AS SUMA, " &
                                    "VAR([" & NomCam & "]) AS VARIANZA, " &
                                    "COUNT([" & NomCam & "]) AS CONTAR " &
-                                   "FROM [" & modManFiles.NombreRAIZ(modManFiles.NombreFILE(BaseResul)) & "]"
+                                   "FROM [" & SAIG.modManFiles.NombreRAIZ(SAIG.modManFiles.NombreFILE(BaseResul)) & "]"
         End If
 
         'Lanzamos el analisis para los datos
@@ -387,7 +387,7 @@ Partial Public Class frmConfCAL
             Else
                 SQLComan = New OleDb.OleDbCommand 'Hacemos una instancia del objeto SQL
                 OLECon = New OleDb.OleDbConnection 'Hacemos una instancia de la conexion
-                isStrConex = """" & modManFiles.NombreDIR(BaseResul) & """"
+                isStrConex = """" & SAIG.modManFiles.NombreDIR(BaseResul) & """"
                 isStrConex = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & isStrConex & ";" & "Extended Properties=dBASE IV;" & "User ID=Admin;Password= "
                 OLECon.Close() 'En caso de que el _
                 'objeto este abierto
@@ -401,9 +401,9 @@ Partial Public Class frmConfCAL
         NamCam = cbDatAnal.Items.Item(cbDatAnal.SelectedIndex)
         For I As Integer = 0 To nudNumClases.Value - 1
             If BaseMapa Then
-                NomTab = modManFiles.NombreRAIZ(modManFiles.NombreFILE(CapaBASE.ShapeAsoc.TablaNom))
+                NomTab = SAIG.modManFiles.NombreRAIZ(SAIG.modManFiles.NombreFILE(CapaBASE.ShapeAsoc.TablaNom))
             Else
-                NomTab = modManFiles.NombreRAIZ(modManFiles.NombreFILE(BaseResul))
+                NomTab = SAIG.modManFiles.NombreRAIZ(SAIG.modManFiles.NombreFILE(BaseResul))
             End If
             SQLComan.CommandText = "SELECT COUNT([" & NamCam & "]) AS CONTAR" &
                                    " FROM [" & NomTab & "]" &

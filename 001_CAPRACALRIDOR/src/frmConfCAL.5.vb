@@ -31,7 +31,7 @@ Partial Public Class frmConfCAL
         End If
 
         If CapDiv IsNot CapaBASE Or ColCal <> cbDatAnal.Text Then
-            Resp = MsgBox(ModManFiles.FormatStr(My.Resources.ModVentanas.ConPlayTxt59, 50), MsgBoxStyle.Question + MsgBoxStyle.YesNo)
+            Resp = MsgBox(SAIG.modManFiles.FormatStr(My.Resources.ModVentanas.ConPlayTxt59, 50), MsgBoxStyle.Question + MsgBoxStyle.YesNo)
             ' 6 is the Yes result of MsgBox; any other answer keeps the current grid.
             If Resp <> 6 Then Exit Sub
             WinOcupada()
@@ -49,14 +49,14 @@ Partial Public Class frmConfCAL
             Else
                 cmd = New OleDb.OleDbCommand
                 cnx = New OleDb.OleDbConnection()
-                CadCon = """" & ModManFiles.NombreDIR(BaseResul) & """"
+                CadCon = """" & SAIG.modManFiles.NombreDIR(BaseResul) & """"
                 CadCon = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CadCon & ";Extended Properties=dBASE IV;User ID=Admin;Password= "
                 cnx.Close()
                 cnx.ConnectionString = CadCon
                 cnx.Open()
                 cmd.Connection = cnx
                 CadCon = cbDatAnal.Items.Item(cbDatAnal.SelectedIndex)
-                cmd.CommandText = "SELECT [" & CadCon & "] FROM [" & ModManFiles.NombreRAIZ(ModManFiles.NombreFILE(BaseResul)) & "]"
+                cmd.CommandText = "SELECT [" & CadCon & "] FROM [" & SAIG.modManFiles.NombreRAIZ(SAIG.modManFiles.NombreFILE(BaseResul)) & "]"
             End If
             Rcan = cmd.ExecuteReader
             ' Rows are paired with shapes by position: row i goes with polyline i, or with circle
@@ -125,7 +125,7 @@ Partial Public Class frmConfCAL
             cnx = Nothing
         End If
 
-        UA = ModManFiles.ValNum(cbValProm.Text)
+        UA = SAIG.modManFiles.ValNum(cbValProm.Text)
         cbValProm.Text = UA
         ' Starts far above any real difference so the first occupied cell always becomes the
         ' initial best.
@@ -184,7 +184,7 @@ Partial Public Class frmConfCAL
                 lbMensaje.Text = My.Resources.ModVentanas.ConPlayTxt68
                 Exit Sub
             End If
-            TN = ModManFiles.NombreRAIZ(TN) & ".dbf"
+            TN = SAIG.modManFiles.NombreRAIZ(TN) & ".dbf"
             Frm.ModAgrupar = True
         End If
         ' Prohibidos collects names a new field may not take: the table's existing fields plus ID.
@@ -234,7 +234,7 @@ Partial Public Class frmConfCAL
         Next
         ' Tablas(0) keeps ID 0 unless a primary file shares its root name.
         For J = 0 To ArcPosPro.Length - 1
-            If UCase(ModManFiles.NombreRAIZ(ArcPosPro(J))) = UCase(ModManFiles.NombreRAIZ(Frm.Tablas(0).Nombre)) Then
+            If UCase(SAIG.modManFiles.NombreRAIZ(ArcPosPro(J))) = UCase(SAIG.modManFiles.NombreRAIZ(Frm.Tablas(0).Nombre)) Then
                 Frm.Tablas(0).ID = J
                 Exit For
             End If
@@ -247,7 +247,7 @@ Partial Public Class frmConfCAL
                 Frm.Prohibidos(Frm.Prohibidos.Length - 1) = Mid(lbComAgrup.Items.Item(J), 1, InStr(lbComAgrup.Items.Item(J), " =") - 1)
             Next
             For J = 0 To ArcPosPro.Length - 1
-                If UCase(ModManFiles.NombreRAIZ(ArcPosPro(J))) <> UCase(ModManFiles.NombreRAIZ(Frm.Tablas(0).Nombre)) Then
+                If UCase(SAIG.modManFiles.NombreRAIZ(ArcPosPro(J))) <> UCase(SAIG.modManFiles.NombreRAIZ(Frm.Tablas(0).Nombre)) Then
                     ReDim Preserve Frm.Tablas(Frm.Tablas.Length)
                     Frm.Tablas(Frm.Tablas.Length - 1).ID = J
                     Frm.Tablas(Frm.Tablas.Length - 1).Nombre = UCase(ArcPosPro(J))
@@ -304,13 +304,13 @@ Partial Public Class frmConfCAL
 
             ' Position links show only the two tables. Field links show table!field on each side.
             If Frm.RelTabla(0) = "0" Then
-                Cad = "POS [" & ModManFiles.NomDirCorto(ModManFiles.NombreRAIZ(ModManFiles.NombreFILE(Frm.RelTabla(1))), 15) & "];[" _
-                    & ModManFiles.NomDirCorto(ModManFiles.NombreRAIZ(ModManFiles.NombreFILE(Frm.RelTabla(3))), 15) & "]" & Space(10)
+                Cad = "POS [" & SAIG.modManFiles.NomDirCorto(SAIG.modManFiles.NombreRAIZ(SAIG.modManFiles.NombreFILE(Frm.RelTabla(1))), 15) & "];[" _
+                    & SAIG.modManFiles.NomDirCorto(SAIG.modManFiles.NombreRAIZ(SAIG.modManFiles.NombreFILE(Frm.RelTabla(3))), 15) & "]" & Space(10)
             Else
-                Cad = "CAM [" & ModManFiles.NomDirCorto(ModManFiles.NombreRAIZ(ModManFiles.NombreFILE(Frm.RelTabla(1))), 15) & "!" _
-                    & ModManFiles.NomDirCorto(ModManFiles.NombreRAIZ(ModManFiles.NombreFILE(Frm.RelTabla(2))), 10) & "];[" _
-                    & ModManFiles.NomDirCorto(ModManFiles.NombreRAIZ(ModManFiles.NombreFILE(Frm.RelTabla(3))), 15) & "!" _
-                    & ModManFiles.NomDirCorto(ModManFiles.NombreRAIZ(ModManFiles.NombreFILE(Frm.RelTabla(4))), 10) & "]" _
+                Cad = "CAM [" & SAIG.modManFiles.NomDirCorto(SAIG.modManFiles.NombreRAIZ(SAIG.modManFiles.NombreFILE(Frm.RelTabla(1))), 15) & "!" _
+                    & SAIG.modManFiles.NomDirCorto(SAIG.modManFiles.NombreRAIZ(SAIG.modManFiles.NombreFILE(Frm.RelTabla(2))), 10) & "];[" _
+                    & SAIG.modManFiles.NomDirCorto(SAIG.modManFiles.NombreRAIZ(SAIG.modManFiles.NombreFILE(Frm.RelTabla(3))), 15) & "!" _
+                    & SAIG.modManFiles.NomDirCorto(SAIG.modManFiles.NombreRAIZ(SAIG.modManFiles.NombreFILE(Frm.RelTabla(4))), 10) & "]" _
                     & Space(10)
             End If
             lbRelTablas.Items.Add(Cad)
@@ -375,18 +375,18 @@ Partial Public Class frmConfCAL
                     ' A chosen file is skipped when its upper-cased root name matches one already
                     ' in ArcPosPro or TabVinAdi; only new files are counted in ADon1.
                     For I = 0 To ArcPosPro.Length - 1
-                        If (ModManFiles.NombreRAIZ(UCase(ArcPosPro(I))) = ModManFiles.NombreRAIZ(UCase(pfdVulner.FileNames(Ados)))) Then Exit For
+                        If (SAIG.modManFiles.NombreRAIZ(UCase(ArcPosPro(I))) = SAIG.modManFiles.NombreRAIZ(UCase(pfdVulner.FileNames(Ados)))) Then Exit For
                     Next
                     If I > ArcPosPro.Length - 1 Then
                         For I = 0 To TabVinAdi.Length - 1
-                            If (ModManFiles.NombreRAIZ(UCase(TabVinAdi(I))) = ModManFiles.NombreRAIZ(UCase(pfdVulner.FileNames(Ados)))) Then Exit For
+                            If (SAIG.modManFiles.NombreRAIZ(UCase(TabVinAdi(I))) = SAIG.modManFiles.NombreRAIZ(UCase(pfdVulner.FileNames(Ados)))) Then Exit For
                         Next
                         If I > TabVinAdi.Length - 1 Then
                             ReDim Preserve TabVinAdi(TabVinAdi.Length)
                             TabVinAdi(TabVinAdi.Length - 1) = pfdVulner.FileNames(Ados)
-                            lbArcAdi.Items.Add(UCase(ModManFiles.NomDirCorto(ModManFiles.NombreFILE(pfdVulner.FileNames(Ados)), 50)))
+                            lbArcAdi.Items.Add(UCase(SAIG.modManFiles.NomDirCorto(SAIG.modManFiles.NombreFILE(pfdVulner.FileNames(Ados)), 50)))
                             ' Added tables also become available as formula destinations.
-                            cbShapeDest.Items.Add(UCase(ModManFiles.NomDirCorto(ModManFiles.NombreFILE(pfdVulner.FileNames(Ados)), 50)))
+                            cbShapeDest.Items.Add(UCase(SAIG.modManFiles.NomDirCorto(SAIG.modManFiles.NombreFILE(pfdVulner.FileNames(Ados)), 50)))
                             ADon1 = ADon1 + 1
                         End If
                     End If
@@ -400,7 +400,7 @@ Partial Public Class frmConfCAL
                 ' The single-select branch only records the grouping file; it is checked for
                 ' existence when used in btCalShape1_Click.
                 NomShaReunion2 = pfdVulner.FileName
-                tbShpAgrup.Text = ModManFiles.NomDirCorto(NomShaReunion2, 25)
+                tbShpAgrup.Text = SAIG.modManFiles.NomDirCorto(NomShaReunion2, 25)
             End If
         End If
 

@@ -1,5 +1,5 @@
 Imports SAIG
-Imports System.Data.OleDb
+Imports OleDb
 
 Partial Public Class frmConfCAL
     Inherits System.Windows.Forms.Form
@@ -502,7 +502,7 @@ Partial Public Class frmConfCAL
         ' Answering No restores the previous selection, and re-selecting the same entry asks
         ' nothing.
         If Not (Me.tbComando.Text = "") And (PosComp <> cbShapeDest.SelectedIndex) Then
-            Resp = MsgBox(modManFiles.FormatStr(My.Resources.ModVentanas.ConPlayTxt88, 50), MsgBoxStyle.Critical Or MsgBoxStyle.YesNo Or MsgBoxStyle.Question, Nothing)
+            Resp = MsgBox(SAIG.modManFiles.FormatStr(My.Resources.ModVentanas.ConPlayTxt88, 50), MsgBoxStyle.Critical Or MsgBoxStyle.YesNo Or MsgBoxStyle.Question, Nothing)
             If Resp = MsgBoxResult.Yes Then
                 Me.tbComando.Text = ""
             Else

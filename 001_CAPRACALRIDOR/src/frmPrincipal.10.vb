@@ -410,7 +410,7 @@ salir:
             btCarProy_Click(Nothing, Nothing)
             ActProyectosArbol = True
         Else
-            EstadoMensaje.Text = My.Resources.ModPrin.ProyPrinTxt19 & modManFiles.NomDirCorto(NomArc, 50)
+            EstadoMensaje.Text = My.Resources.ModPrin.ProyPrinTxt19 & SAIG.modManFiles.NomDirCorto(NomArc, 50)
             ActProyectosArbol = False
         End If
         WinLibre()

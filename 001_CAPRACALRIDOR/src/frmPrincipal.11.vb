@@ -333,7 +333,7 @@ Partial Public Class frmPrincipal
 
         Escen = Grillas(i).Escenario
 
-        tt = Timer
+        tt = DateAndTime.Timer
         ReDim NOMS(Grillas(i).NumEsc)
 
         ' Digits needed for the highest scenario number, used to zero-pad the labels. NumEsc = 149
@@ -350,7 +350,7 @@ Partial Public Class frmPrincipal
         For j = 0 To Grillas(i).NumEsc
             ' Names are only looked up during the first 10 seconds. After that the remaining
             ' entries get a generic label with their number, so large grids do not stall the list.
-            If Timer - tt < 10 Then
+            If DateAndTime.Timer - tt < 10 Then
                 NOMS(j) = Format(j + 1, VT) & " | " & Grillas(i).NomEscenario(j)
                 ee = AnchoTxt(NOMS(j), tscAMEFile.Font)
                 If ee > XX Then

@@ -7,8 +7,8 @@ Imports Microsoft.Win32
 Partial Public Class frmPrincipal
     Inherits System.Windows.Forms.Form
 
-    Private WithEvents ppd As PrintPreviewDialog
-    Private WithEvents pdoc As Printing.PrintDocument
+    Private WithEvents ppd As New PrintPreviewDialog
+    Private WithEvents pdoc As New Printing.PrintDocument
 
     Private Sub frmPrincipal_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
         ' CancelPros is true while a cancellable process runs; Escape asks first, and any answer
@@ -118,6 +118,9 @@ Partial Public Class frmPrincipal
         mnuTutor.Tag = DIR_APP & "\" & mnuTutor.Tag 'Ruta absoluta del tutor
 
         'Define la configuración por defecto del documento de impresión
+        ' Without any printer on the host the page settings throw (InvalidPrinterException); the
+        ' window then loads with the document's own defaults.
+        Try
         With pdoc.DefaultPageSettings
             .Landscape = False
             ' PrintDocument margins are in hundredths of an inch, so 40 means 0.4 inch on each
@@ -127,6 +130,8 @@ Partial Public Class frmPrincipal
             .Margins.Bottom = 40
             .Margins.Right = 40
         End With
+        Catch ex As Printing.InvalidPrinterException
+        End Try
 
         'Ajusta los Menús (Color)
         CrearListaEjemplos()

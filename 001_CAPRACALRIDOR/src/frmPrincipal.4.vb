@@ -332,7 +332,7 @@ Partial Public Class frmPrincipal
 
         ' Antes de registrar preguntar si es que está seguro
         If Environment.OSVersion.Version.Major >= 6 Then
-            If MsgBox(modManFiles.FormatStr("Para poder usar los tutoriales del sistema es necesario registrar los componentes en el sistema." & vbCrLf & "Debe autorizar la ejecución como administrador del componente RegAsm.exe." & vbCrLf & "¿Desea continuar?", 50), MsgBoxStyle.YesNo Or MsgBoxStyle.Information) <> MsgBoxResult.Yes Then
+            If MsgBox(SAIG.modManFiles.FormatStr("Para poder usar los tutoriales del sistema es necesario registrar los componentes en el sistema." & vbCrLf & "Debe autorizar la ejecución como administrador del componente RegAsm.exe." & vbCrLf & "¿Desea continuar?", 50), MsgBoxStyle.YesNo Or MsgBoxStyle.Information) <> MsgBoxResult.Yes Then
                 ' The cursor is restored before returning so a cancel does not leave the wait
                 ' cursor on.
                 EstadoMensaje.Text = "Proceso cancelado.."
@@ -348,7 +348,7 @@ Partial Public Class frmPrincipal
         RegCOM.RegisterEXE_NET(Application.ExecutablePath, "4.", False, False)
 
         ' Registra la dll de COM TutorCLASS
-        FILE_NAME = modManFiles.NombreDIR(Application.ExecutablePath) & "\TutorCLASS.dll"
+        FILE_NAME = SAIG.modManFiles.NombreDIR(Application.ExecutablePath) & "\TutorCLASS.dll"
         RegCOM.RegisterEXE_NET(FILE_NAME, "4.", False, False)
 
         RegCOM.Dispose()
@@ -470,7 +470,7 @@ Partial Public Class frmPrincipal
         My.Application.ChangeCulture(Idioma)
         My.Application.ChangeUICulture(Idioma)
         Application.DoEvents()
-        MsgBox(modManFiles.FormatStr(My.Resources.ModPrin.MsgIdioma, 50), MsgBoxStyle.Exclamation)
+        MsgBox(SAIG.modManFiles.FormatStr(My.Resources.ModPrin.MsgIdioma, 50), MsgBoxStyle.Exclamation)
         Application.DoEvents()
         My.Application.ChangeCulture(Lengj)
         My.Application.ChangeUICulture(Lengj)
@@ -499,9 +499,9 @@ Partial Public Class frmPrincipal
         For i As Integer = 0 To Carpetas.Count - 1
             ' A sample must be at Ejemplos\<folder>\<folder>.cpv; folders without that file are
             ' skipped.
-            menuacargar = Carpetas.Item(i) & "\" & modManFiles.NombreFILE(Carpetas.Item(i)) & ".cpv"
+            menuacargar = Carpetas.Item(i) & "\" & SAIG.modManFiles.NombreFILE(Carpetas.Item(i)) & ".cpv"
             If My.Computer.FileSystem.FileExists(menuacargar) Then
-                Dim Newmenu As MenuItem = mnuProyEjem.MenuItems.Add(modManFiles.NombreFILE(Carpetas.Item(i)))
+                Dim Newmenu As MenuItem = mnuProyEjem.MenuItems.Add(SAIG.modManFiles.NombreFILE(Carpetas.Item(i)))
                 ' The index comes from the folder list, so names can skip numbers when folders are
                 ' skipped.
                 Newmenu.Name = "FILE_EJEMPLO_" & CStr(i)
@@ -541,7 +541,7 @@ Partial Public Class frmPrincipal
 
         ' Any error found above stops here, before the configuration dialog opens.
         If NumErr > 0 Then
-            MsgBox(modManFiles.FormatStr(My.Resources.ModPrin.ProyPrinTxt58 & vbCrLf & MsgErr, 65), MsgBoxStyle.Critical)
+            MsgBox(SAIG.modManFiles.FormatStr(My.Resources.ModPrin.ProyPrinTxt58 & vbCrLf & MsgErr, 65), MsgBoxStyle.Critical)
             Exit Sub
         End If
 
@@ -582,7 +582,7 @@ Partial Public Class frmPrincipal
         Dim Tipo As System.Drawing.Imaging.ImageFormat
         ' The extension is compared in upper case; any other one, such as PNG or JPEG, falls back
         ' to BMP data under the chosen name.
-        ext = UCase(modManFiles.NombreEXT(sfdSaveFile.FileName))
+        ext = UCase(SAIG.modManFiles.NombreEXT(sfdSaveFile.FileName))
         If ext = "GIF" Then
             Tipo = System.Drawing.Imaging.ImageFormat.Gif
         ElseIf ext = "JPG" Then
@@ -615,7 +615,7 @@ Partial Public Class frmPrincipal
         '*****************************************************************************************
         'Determinar si la ruta es la de la aplicación
         'Si es así hay que poner uno que tenga la ruta con la secuencia
-        Dim Carpera As Boolean = UCase(sfdSaveFile.InitialDirectory) = UCase(modManFiles.NombreDIR(Application.ExecutablePath))
+        Dim Carpera As Boolean = UCase(sfdSaveFile.InitialDirectory) = UCase(SAIG.modManFiles.NombreDIR(Application.ExecutablePath))
         Carpera = Carpera Or sfdSaveFile.InitialDirectory = ""
         Dim NumProy As Integer
         If Carpera Then
@@ -646,7 +646,7 @@ Partial Public Class frmPrincipal
         Else
             ' The title comes from Proyecto.Archivo after a successful save, not from the name
             ' typed in the dialog.
-            NombreProy = modManFiles.NombreFILE(Proyecto.Archivo)
+            NombreProy = SAIG.modManFiles.NombreFILE(Proyecto.Archivo)
             Me.Text = "CAPRA-GIS [ " & NombreProy & " ]"
         End If
 

@@ -215,8 +215,8 @@ Module modManFiles
     End Sub
     Sub Retardo(ByRef Tiempo As Single, Optional ByRef Eventos As Boolean = False)
         Dim Inic As Single
-        Inic = Timer
-        Do While Math.Abs(Timer - Inic) < Tiempo
+        Inic = DateAndTime.Timer
+        Do While Math.Abs(DateAndTime.Timer - Inic) < Tiempo
             If Eventos Then Call WinOcupada()
         Loop
     End Sub

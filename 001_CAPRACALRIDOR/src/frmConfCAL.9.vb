@@ -1,0 +1,95 @@
+'*************************************************************************************
+'CARGA DEL ASISTENTE Y CONTROL DE LAS HOJAS (PASOS)
+'*************************************************************************************
+Imports SAIG
+
+Partial Public Class frmConfCAL
+    Inherits System.Windows.Forms.Form
+
+    '-------------------------------------------------------------------
+    'Carga del asistente: las hojas de los pasos y las listas que toman
+    'los datos del proyecto. Se llama también antes de mostrarlo
+    '(frmPrincipal abre el paso 4 así), por eso sólo se hace una vez
+    '-------------------------------------------------------------------
+    Friend Sub ConfCALCAPRA_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        Dim I As Integer
+        If FormLoad Then Exit Sub
+        FormLoad = True
+
+        Hojas(0) = pnPaso1
+        Hojas(1) = pnPaso2
+        Hojas(2) = pnPaso3
+        Hojas(3) = pnPaso4
+        Hojas(4) = pnPaso5
+
+        'Grillas de amenaza disponibles (el índice es el de la grilla)
+        cbAmeDisp.Items.Clear()
+        For I = 0 To SAIGView.Grillas.Count
+            cbAmeDisp.Items.Add(SAIGView.Grillas(I).Nombre)
+        Next
+
+        'Archivos de resultados del cálculo
+        ArcSal = Proyecto.ArchivoSalida(Nothing)
+        cbArcResul.Items.Clear()
+        For I = 0 To ArcSal.Length - 1
+            cbArcResul.Items.Add(NomDirCorto(NombreFILE(ArcSal(I)), 50))
+        Next
+
+        'Tablas de las capas de exposición (destino de la calculadora)
+        ReDim ArcPosPro(-1)
+        cbShapeDest.Items.Clear()
+        For I = 0 To SAIGView.Capas.Count
+            If IsNothing(SAIGView.Capas(I).ShapeAsoc) Then Continue For
+            If SAIGView.Capas(I).Infraestructura And SAIGView.Capas(I).SelRiesgo Then
+                ReDim Preserve ArcPosPro(ArcPosPro.Length)
+                ArcPosPro(ArcPosPro.Length - 1) = NombreRAIZ(SAIGView.Capas(I).ShapeAsoc.Archivo) & ".dbf"
+                cbShapeDest.Items.Add(UCase(NomDirCorto(NombreFILE(ArcPosPro(ArcPosPro.Length - 1)), 50)))
+            End If
+        Next
+
+        Actualizar_Hoja()
+    End Sub
+
+    '-------------------------------------------------------------------
+    'Presenta la hoja ContHOJA, marca su nodo y habilita la navegación
+    '-------------------------------------------------------------------
+    Private Sub Actualizar_Hoja()
+        Dim I As Integer
+        If ContHOJA < 0 Then ContHOJA = 0
+        If ContHOJA > MaxHojas Then ContHOJA = MaxHojas
+        For I = 0 To MaxHojas
+            If IsNothing(Hojas(I)) Then Continue For
+            Hojas(I).Visible = (I = ContHOJA)
+            tvETAPA.Nodes(I).ForeColor = If(I = ContHOJA, Color.Blue, Color.RoyalBlue)
+            tvETAPA.Nodes(I).NodeFont = New Font(tvETAPA.Font, If(I = ContHOJA, FontStyle.Bold, FontStyle.Regular))
+        Next
+        If Not IsNothing(Hojas(ContHOJA)) Then Hojas(ContHOJA).BringToFront()
+        btAnterior.Enabled = ContHOJA > 0
+        btSiguiente.Enabled = ContHOJA < MaxHojas
+    End Sub
+
+    '-------------------------------------------------------------------
+    'Pasa la matriz de pasos (columnas T##) a Proyecto.EvenMulti. Cada
+    'fila es una grilla de amenaza, en el orden de FormMultiTEMP, y se
+    'guarda con el índice de su grilla
+    '-------------------------------------------------------------------
+    Private Sub GuardarMatriz()
+        Dim I, J, Fila As Integer
+        If SetDATOS.Tables.Count = 0 Then Exit Sub
+        Fila = -1
+        For I = 0 To SAIGView.Grillas.Count
+            If SAIGView.Grillas.Item(I).TipoObj <> "AME" Then Continue For
+            Fila += 1
+            If Fila > SetDATOS.Tables(0).Rows.Count - 1 Then Exit For
+            For J = 0 To Proyecto.NumEven
+                If Not SetDATOS.Tables(0).Columns.Contains("T" & Format(J + 1, "00")) Then Continue For
+                If CBool(IIf(IsDBNull(SetDATOS.Tables(0).Rows(Fila)("T" & Format(J + 1, "00"))), False, SetDATOS.Tables(0).Rows(Fila)("T" & Format(J + 1, "00")))) Then
+                    Proyecto.EvenMulti(I, J) = 1
+                Else
+                    Proyecto.EvenMulti(I, J) = 0
+                End If
+            Next
+        Next
+    End Sub
+
+End Class
