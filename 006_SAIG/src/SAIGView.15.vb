@@ -553,10 +553,10 @@ Partial Public Class SAIGView
                 Graficos.DrawString(St, Cap.Fuente, Cap.TextoBrocha, PuI)
             End Sub
             Public Sub Dispose()
-                ' Lap and Broc may be the layer's own pen and brush, which this then disposes as
-                ' well.
-                If Not IsNothing(Lap) Then Lap.Dispose()
-                If Not IsNothing(Broc) Then Broc.Dispose()
+                ' Lap and Broc may be the layer's own pen and brush, still in use by the other
+                ' objects, so they are only let go.
+                Lap = Nothing
+                Broc = Nothing
             End Sub
 
             Public ReadOnly Property Visible() As Boolean

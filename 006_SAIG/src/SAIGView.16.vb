@@ -385,11 +385,12 @@ Partial Public Class SAIGView
 			End Sub
 
 			''' <summary>
-			''' Releases the pen and brush; Redibujar cannot be used afterwards.
+			''' Lets go of the pen and brush, which are the layer's (or the shared selection ones) and
+			''' stay in use by the other objects; Redibujar cannot be used afterwards.
 			''' </summary>
 			Public Sub Dispose()
-				If Not IsNothing(Lap) Then Lap.Dispose()
-				If Not IsNothing(Broc) Then Broc.Dispose()
+				Lap = Nothing
+				Broc = Nothing
 			End Sub
 
 

@@ -423,12 +423,12 @@ Partial Public Class SAIGView
         End If
 
 
-        If MousePosition.X < Me.Left Or MousePosition.X > Me.Width + Me.Left Then
+        If PointToClient(MousePosition).X < 0 Or PointToClient(MousePosition).X > Me.Width Then
             ApagarMensaje()
             Exit Sub
         End If
 
-        If MousePosition.Y < Me.Top Or MousePosition.Y > Me.Height + Me.Top Then
+        If PointToClient(MousePosition).Y < 0 Or PointToClient(MousePosition).Y > Me.Height Then
             ApagarMensaje()
             Exit Sub
         End If

@@ -77,6 +77,28 @@ Module ArchivosPrueba
         W.Close()
     End Sub
 
+    ''' <summary>
+    ''' Tortuga hazard set (.AME) of 2 scenarios, 2 intensities and 2 moments over 0..2 x 0..2: the
+    ''' mean (moment 1) is x + y + 10 * scenario + 100 * (intensity - 1), the deviation (moment 2) is 1.
+    ''' </summary>
+    Function EscribirAME(ByVal Dir As String) As String
+        Dim Esc As New StringBuilder
+        For e = 1 To 2
+            Esc.AppendFormat("<ESCENARIO id=""{0}""><Name>E{0}</Name><Frequency>0.01</Frequency>", e)
+            For k = 1 To 2 : For m = 1 To 2
+                    Dim Nom As String = "e" & e & "i" & k & "m" & m & ".grd", Base As Integer = 10 * e + 100 * (k - 1), Mo As Integer = m
+                    Esc.AppendFormat("<Malla IDIntensidad=""{0}"" IDMomento=""{1}"">{2}</Malla>", k, m, Nom)
+                    EscribirGRD(Path.Combine(Dir, Nom), 3, 3, 0, 2, 0, 2, Function(i, j) If(Mo = 1, CSng(i + j + Base), 1.0!))
+            Next : Next
+            Esc.Append("</ESCENARIO>")
+        Next
+        Dim Arc As String = Path.Combine(Dir, "set.AME")
+        File.WriteAllText(Arc, "<?xml version=""1.0""?><AMETortugaRW><HazardType>2</HazardType><NumIntensities>2</NumIntensities>" &
+                          "<NumMoments>2</NumMoments><NumScenarios>2</NumScenarios><RandomType>1</RandomType>" &
+                          "<METADATOS><Autor>prueba</Autor></METADATOS><ESCENARIOS>" & Esc.ToString & "</ESCENARIOS></AMETortugaRW>")
+        Return Arc
+    End Function
+
     Private Function Grande(ByVal V As Integer) As Integer
         Dim B As Byte() = BitConverter.GetBytes(V) : Array.Reverse(B)
         Return BitConverter.ToInt32(B, 0)

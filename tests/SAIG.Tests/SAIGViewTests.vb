@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Reflection
 Imports SAIG
 Imports Xunit
 
@@ -44,6 +45,222 @@ Public Class SAIGViewTests
     Private Function Ancho() As Double
         Return SAIGView.Dib2GeoX(100) - SAIGView.Dib2GeoX(0)
     End Function
+
+    ''' <summary>Raises a mouse event on the control's drawing area, as the user's mouse does.</summary>
+    Private Sub Raton(ByVal Evento As String, ByVal Boton As MouseButtons, ByVal X As Double, ByVal Y As Double)
+        Dim Pb As Control = Vista.Controls("pbAreaGraf")
+        GetType(Control).GetMethod("OnMouse" & Evento, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Pb, {New MouseEventArgs(Boton, 1, CInt(X), CInt(Y), 0)})
+    End Sub
+
+    Private Sub Esperar(ByVal Listo As Func(Of Boolean))
+        Dim T As Date = Now.AddSeconds(5)
+        While Not Listo() And Now < T
+            Application.DoEvents() : Threading.Thread.Sleep(20)
+        End While
+    End Sub
+
+    <Fact>
+    Public Sub ClicEnSeleccionDaElObjetoYSuMensaje()
+        Dim Cap As SAIGView.Capa = CapaCuadros()
+        Cap.FondoAsoc = "VAL"
+        SAIGView.Redibujar()
+        Vista.Herramienta = SAIGView.Comandos.Seleccion
+        Dim Total As Integer = -2, Obj As Object = Nothing
+        Dim Mane As SAIGView.SelObjEventHandler = Sub(T As Integer, X As Single, Y As Single, ByRef Ids() As Object)
+                                                       Total = T : Obj = Ids(0)
+                                                   End Sub
+        AddHandler SAIGView.SelObj, Mane
+        Try
+            Raton("Down", MouseButtons.Left, SAIGView.Geo2DibX(2.5), SAIGView.Geo2DibY(0.5))
+            Raton("Up", MouseButtons.Left, SAIGView.Geo2DibX(2.5), SAIGView.Geo2DibY(0.5))
+        Finally
+            RemoveHandler SAIGView.SelObj, Mane
+        End Try
+        Assert.Equal(0, Total)
+        Assert.Same(Cap, Obj.CapaPadre)
+        Assert.Equal("B", Trim(Obj.Datos("NOM")))
+        ' Held still over the square, the pointer gets a tooltip with the layer and the field shown (the
+        ' control checks the pointer's screen position against its own bounds, so the form sits at 0, 0)
+        Forma.Location = Point.Empty : Application.DoEvents()
+        Dim P As New Point(CInt(SAIGView.Geo2DibX(2.5)), CInt(SAIGView.Geo2DibY(0.5)))
+        Cursor.Position = Vista.Controls("pbAreaGraf").PointToScreen(P)
+        Raton("Move", MouseButtons.None, P.X, P.Y)
+        Dim Tt As ToolTip = GetType(SAIGView).GetField("_ttMensaje", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Vista)
+        Esperar(Function() Tt.ToolTipTitle.StartsWith(Global.SAIG.My.Resources.ContRes.ContSAIGTxt4))
+        Assert.Equal(Mid(Global.SAIG.My.Resources.ContRes.ContSAIGTxt4 & "1" & Space(50), 1, 30), Tt.ToolTipTitle)
+        ' The text lists the layer, the object's Id and the filled field with its value (read from Mono's tooltip window)
+        Dim Texto As String = CType(GetType(ToolTip).GetField("tooltip_window", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Tt), Control).Text
+        Assert.Contains("cuadros" & vbCrLf & vbTab & "Id: 1" & vbCrLf & vbTab & "VAL: 3", Texto)
+    End Sub
+
+    <Fact>
+    Public Sub UnirOtraTablaYFiltrarSusFilas()
+        Dim Cap As SAIGView.Capa = CapaCuadros()
+        Dim Otra As String = Path.Combine(Dir, "cuadros_Escenario 1.dbf")
+        ArchivosPrueba.EscribirDBF(Otra, {"ID", "DANO"}, {"N"c, "N"c}, {4, 8}, {0, 2}, New List(Of String()) From {New String() {"1", "0.25"}, New String() {"2", "0.75"}})
+        ' As the main window joins a scenario's results: every column after the first, with a suffix, row by row
+        Assert.True(Cap.ShapeAsoc.UnirTabla(Otra, "(ESC 1)", 1))
+        Cap.ActualizarCampos()
+        Assert.False(Cap.TablaObjetos.Columns.Contains("ID(ESC 1)"))
+        Assert.Equal(0.75, CDbl(Cap.TablaObjetos.Rows(1)("DANO(ESC 1)")), 3)
+        Cap.ShapeAsoc.Filtro = "[DANO(ESC 1)] > 0.5"
+        Assert.Equal(1, Cap.ShapeAsoc.DBFTabla.DefaultView.Count)
+        Assert.Equal("B", Trim(Cap.ShapeAsoc.DBFTabla.DefaultView(0)("NOM")))
+        Cap.ShapeAsoc.Filtro = "[" & Cap.FieldNamVIS & "] = 1"
+        Assert.Equal(2, Cap.ShapeAsoc.DBFTabla.DefaultView.Count)
+    End Sub
+
+    <Fact>
+    Public Sub CapaSinDBFNoTieneTablaYNoCae()
+        ArchivosPrueba.EscribirPoligonos(Path.Combine(Dir, "sola"), New Double(,) {{0, 0, 1}}, {"A"}, {1})
+        File.Delete(Path.Combine(Dir, "sola.dbf"))
+        ' A missing .dbf: the layer loads and draws with no table (the main window checks TablaAsociada for Nothing)
+        Dim Sola As New SAIGView.Capa(Path.Combine(Dir, "sola.shp"))
+        SAIGView.Capas.Add(Sola)
+        Assert.Equal(SAIGView.SiNO.Si, Sola.Cargado)
+        Assert.Equal(SAIGView.SiNO.No, Sola.DatosAsociados)
+        Assert.Null(Sola.TablaAsociada)
+        ' Bad column names: the fill stays unset, the filter throws for the caller's Catch and keeps
+        ' the one it had, and a join with a missing table answers False
+        Dim Cap As SAIGView.Capa = CapaCuadros()
+        Cap.FondoAsoc = "NADA"
+        Assert.Equal("", Cap.FondoAsoc)
+        Cap.ShapeAsoc.Filtro = "[VAL] > 2"
+        Assert.ThrowsAny(Of DataException)(Sub() Cap.ShapeAsoc.Filtro = "[NADA] = 1")
+        Assert.Equal("[VAL] > 2", Cap.ShapeAsoc.Filtro)
+        Assert.False(Cap.ShapeAsoc.UnirTabla(Path.Combine(Dir, "no.dbf"), "(X)", 1))
+        SAIGView.Redibujar()
+        ' No half-made connection is left for the finalizer
+        GC.Collect() : GC.WaitForPendingFinalizers() : GC.Collect()
+    End Sub
+
+    ''' <summary>Runs Accion on the window of type T once it shows (for modal windows opened by the code under test).</summary>
+    Private Shared Sub AlAbrir(Of T As Form)(ByVal Accion As Action(Of T))
+        Dim Reloj As New Timer With {.Interval = 50}
+        AddHandler Reloj.Tick, Sub()
+                                   Dim F As T = Application.OpenForms.OfType(Of T).FirstOrDefault
+                                   If F Is Nothing OrElse Not F.Visible Then Return
+                                   Reloj.Dispose()
+                                   Accion(F)
+                               End Sub
+        Reloj.Start()
+    End Sub
+
+    <Fact>
+    Public Sub MedirDistanciaYMoverLaVista()
+        CapaCuadros()
+        SAIGView.Redibujar()
+        Dim Pb As PictureBox = Vista.Controls("pbAreaGraf")
+        ' Measuring draws the line while the button is held: the gap between the squares gets marked
+        Dim X0 As Double = SAIGView.Geo2DibX(0.5), X1 As Double = SAIGView.Geo2DibX(2.5), Y0 As Double = SAIGView.Geo2DibY(0.5)
+        Dim Hueco As New Point(CInt(SAIGView.Geo2DibX(1.25)), CInt(Y0))
+        Assert.Equal(Color.White.ToArgb, CType(Pb.Image, Bitmap).GetPixel(Hueco.X, Hueco.Y).ToArgb)
+        Vista.Herramienta = SAIGView.Comandos.Medir
+        Raton("Down", MouseButtons.Left, X0, Y0)
+        Raton("Move", MouseButtons.Left, X1, Y0 + 1)
+        Raton("Up", MouseButtons.Left, X1, Y0 + 1)
+        Assert.NotEqual(Color.White.ToArgb, CType(Pb.Image, Bitmap).GetPixel(Hueco.X, Hueco.Y).ToArgb)
+        ' Dragging the map 40 pixels left moves the view 40 pixels' worth east
+        Vista.Herramienta = SAIGView.Comandos.PAN
+        Dim G0 As Double = SAIGView.Dib2GeoX(0), Paso As Double = 40 * Ancho() / 100
+        Raton("Down", MouseButtons.Left, 100, 100)
+        Raton("Move", MouseButtons.Left, 60, 100)
+        Raton("Up", MouseButtons.Left, 60, 100)
+        Assert.Equal(G0 + Paso, SAIGView.Dib2GeoX(0), 3)
+    End Sub
+
+    <Fact>
+    Public Sub VentanasDeLaPaletaAbrenYAplican()
+        Dim Cap As SAIGView.Capa = CapaCuadros()
+        Cap.FondoAsoc = "VAL" : Cap.VerPaleta = SAIGView.SiNO.Si
+        SAIGView.Redibujar()
+        Dim Pal As SAIGView.Paleta = Cap.PalCOLOR, U As Integer = Pal.TotalRangos - 1
+        ' Manual palette: the first range's value and the last range's colour are written by hand
+        AlAbrir(Of frmConfPAL)(Sub(F)
+                                   F.dgRangos.Rows(0).Cells(1).Value = "1.25"
+                                   F.dgRangos.Rows(U).Cells(2).Style.BackColor = Color.Lime
+                                   F.btAceptar.PerformClick()
+                               End Sub)
+        Pal.Expandir_Rango = SAIGView.TipoPaleta.Manual
+        Assert.Equal(1.25, Pal.Rangos(0), 3)
+        Assert.Equal(Color.Lime.ToArgb, Pal.Brocha(U).Color.ToArgb)
+        ' A double click on the legend opens the property window on the palette, and its rows edit it
+        Dim Visto As Object = Nothing
+        AlAbrir(Of frmCONFOBJ)(Sub(F)
+                                   Visto = F.PropVisual.SelectedObject
+                                   Dim G As GridItem = F.PropVisual.SelectedGridItem
+                                   While G.Parent IsNot Nothing : G = G.Parent : End While
+                                   Dim Fila As GridItem = G.GridItems.Cast(Of GridItem).SelectMany(Function(C) C.GridItems.Cast(Of GridItem)).First(Function(I) I.PropertyDescriptor.Name = "Descripcion")
+                                   Fila.PropertyDescriptor.SetValue(Visto, "Leyenda")
+                                   F.Close()
+                               End Sub)
+        Dim Leyenda As Control = Vista.Controls("pbAreaGraf").Controls.OfType(Of PictureBox).First(Function(C) C.Visible)
+        GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Leyenda, {EventArgs.Empty})
+        Assert.Same(Pal, Visto)
+        Assert.Equal("Leyenda", Pal.Descripcion)
+    End Sub
+
+    <Fact>
+    Public Sub VistaAereaSigueYMueveLaVista()
+        Using Aerea As New Form
+            ' A 130 x 60 overview of the 3 x 1 extent: 130 / 3 pixels a unit, x = 0 at the left edge
+            Dim Pb As New PictureBox With {.Bounds = New Rectangle(0, 0, 130, 70), .BackColor = Color.White}
+            Aerea.Controls.Add(Pb) : Aerea.Show()
+            CapaCuadros()
+            SAIGView.Redibujar()
+            SAIGView.VistaAerea = New SAIGView.VisAer(Pb)
+            Try
+                Dim EscA As Double = 130 / 3
+                Vista.Herramienta = SAIGView.Comandos.ZoomMas
+                SAIGView.Redibujar()
+                ' The view's rectangle is shaded blue in the overview, where the view now is and not at x = 0.2
+                Dim Cx As Double = SAIGView.Dib2GeoX(0) + Ancho() * SAIGView.AnchoGraf / 200
+                Dim Img As Bitmap = Pb.Image
+                Assert.True(Img.GetPixel(CInt(Cx * EscA), 30).B - Img.GetPixel(CInt(Cx * EscA), 30).R > 40)
+                Assert.False(Img.GetPixel(CInt(0.2 * EscA), 30).B - Img.GetPixel(CInt(0.2 * EscA), 30).R > 40)
+                ' Dragging that rectangle 20 pixels right moves the view 20 / (130 / 3) units east
+                SAIGView.VistaAerea.Herramienta = SAIGView.VisAer.ComandosAerea.MoverVenta
+                Dim G0 As Double = SAIGView.Dib2GeoX(0)
+                For Each E In {"Down", "Up"}
+                    GetType(Control).GetMethod("OnMouse" & E, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Pb, {New MouseEventArgs(MouseButtons.Left, 1, CInt(Cx * EscA) + If(E = "Up", 20, 0), 30, 0)})
+                Next
+                Assert.Equal(G0 + 20 / EscA, SAIGView.Dib2GeoX(0), 2)
+            Finally
+                SAIGView.VistaAerea = Nothing
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub GrillaAMECambiaEscenarioIsolineasYExporta()
+        ' As the main window loads a hazard set: add, recalculate, then pick scenario, intensity and moment
+        Dim Gri As New SAIGView.Grilla(ArchivosPrueba.EscribirAME(Dir))
+        SAIGView.Grillas.Add(Gri)
+        Gri.Recalcular()
+        Assert.Equal(12.0, Gri.Valor(1, 1), 3)
+        Assert.Equal("E2", Gri.NomEscenario(1))
+        Gri.Escenario = 1 : Gri.Intensidad = 1 : Gri.Momento = 1
+        Assert.Equal(1.0, Gri.Valor(1, 1), 3)
+        Gri.Momento = 0
+        Gri.AplicarCambios()
+        Assert.Equal(122.0, Gri.Valor(1, 1), 3)
+        ' Isolines every 0.5 over 120..124 cross the cells at the four half levels
+        Gri.Paso = 0.5
+        Dim Iso As SAIGView.Capa = GetType(SAIGView.Grilla).GetField("CapIso", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Gri)
+        Dim Niveles As New List(Of String)
+        For i = 0 To Iso.CapPoliLineas.Count : Niveles.Add(Iso.CapPoliLineas(i).Tag) : Next
+        Assert.Equal({"120.50", "121.50", "122.50", "123.50"}, Niveles.Distinct)
+        ' The grid exported at 0.5 spacing opens again as a grid with the same values
+        Dim Sal As String = Path.Combine(Dir, "exportada.grd")
+        Assert.True(Gri.ExportGRD(Sal, 1, 1, 0, 0.5, 0.5))
+        Dim Otra As New SAIGView.Grilla(Sal)
+        Assert.Equal(122.0, Otra.Valor(1, 1), 3) : Assert.Equal(121.0, Otra.Valor(0.5, 0.5), 3)
+        ' A layer's field rasterised: each cell takes the value of the square it falls in, 0 outside
+        Dim Cap As SAIGView.Capa = CapaCuadros()
+        Assert.True(Cap.ExportGRD(Path.Combine(Dir, "ras"), {"VAL"}, 0.25, 0.25))
+        Dim Ras As New SAIGView.Grilla(Path.Combine(Dir, "ras[VAL].grd"))
+        Assert.Equal(1.5, Ras.Valor(0.5, 0.5), 3) : Assert.Equal(3.0, Ras.Valor(2.5, 0.5), 3) : Assert.Equal(0.0, Ras.Valor(1.5, 0.5), 3)
+    End Sub
 
     <Fact>
     Public Sub CapaDeShapeSeDibujaYSeAcerca()
