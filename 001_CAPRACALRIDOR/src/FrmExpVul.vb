@@ -117,10 +117,10 @@ Public Class frmExpVul
         MsgError = ""
         
         If Ext = "DAT" Then
-            CurVulITEM.Lee(Archivo)
 
 
             Try
+                CurVulITEM.Lee(Archivo)
                 ' Se estima la cantidad de funciones a visualizar
                 LibFunVul.Tipo = CurVulITEM.HazardType.ToString()
                 LibFunVul.TotFun = CurVulITEM.NumTipos
@@ -223,7 +223,11 @@ Public Class frmExpVul
         Dim SDxdn() As Single
         Dim SDxdnx() As Single
 
-        CurFVU = VulnerabilityItem.LeeFVU(Archivo)
+        Try
+            CurFVU = VulnerabilityItem.LeeFVU(Archivo)
+        Catch ex As Exception
+            MsgError += vbCrLf & ID & " " & Archivo
+        End Try
 
         CurFun.Archivo = Archivo
         CurFun.ID = ID

@@ -485,13 +485,13 @@ Partial Public Class frmVenConf
         ' Limits are compared only between boxes that are enabled. Each must be strictly greater
         ' than the one below it.
         If tbShpMaxRanPal.Enabled And tbShpMedRanPal.Enabled Then
-            If ValNum(tbShpMaxRanPal.Text) <= ValNum(tbShpMedRanPal.Text) Then
+            If ValNum(tbShpMaxRanPal.Text) < ValNum(tbShpMedRanPal.Text) Then
                 Me.lbMensaje.Text = My.Resources.ModVentanas.VenConfTxt13
 
                 Return False
             End If
 
-            If ValNum(tbShpMaxRanPal.Text) <= ValNum(tbShpMedRanPal.Text) Then
+            If ValNum(tbShpMaxRanPal.Text) = ValNum(tbShpMedRanPal.Text) Then
                 Me.lbMensaje.Text = My.Resources.ModVentanas.VenConfTxt14
 
                 Return False

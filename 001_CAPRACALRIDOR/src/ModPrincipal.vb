@@ -494,10 +494,10 @@ GC.WaitForPendingFinalizers()
 
         'Funcionará como un botón de HIPERVINCULO
         DirAct = CurDir()
-        CurDir(NombreDIR(Param))
+        If My.Computer.FileSystem.DirectoryExists(NombreDIR(Param)) Then ChDir(NombreDIR(Param))
         Process.Start(Param)
         ProUtil.Refresh()
-        CurDir(DirAct)
+        ChDir(DirAct)
       Catch Ex As Exception
         ' Each error path restores the cursor before leaving, because the normal exit below is
         ' skipped.
@@ -553,23 +553,33 @@ GC.WaitForPendingFinalizers()
   Public Sub CrearConexExes()
     Dim Prefijos() As String = {"HERR_AMEN", "HERR_CALC", "HYPERLINK"}
     Dim Menus() As MenuItem = {FrmPrin.miApliAme, FrmPrin.miApliOtros, FrmPrin.miHipLink}
-    Dim G, I, Total As Integer
+    'Las herramientas de vulnerabilidad y de riesgo son de cálculo, guardadas con su grupo delante
+    Dim Grupos() As String = {"VUL|", "RIE|"}
+    Dim MenusGrupo() As MenuItem = {FrmPrin.miApliVul, FrmPrin.miApliRie}
+    Dim G, I, J, Total As Integer
     Dim Valor As String
     Dim Item As MenuItem
+    Dim Menu As MenuItem
 
-    For G = 0 To UBound(Prefijos)
-      'Quita las entradas anteriores; las fijas del menú se conservan
-      For I = Menus(G).MenuItems.Count - 1 To 0 Step -1
-        Item = Menus(G).MenuItems(I)
-        If InStr(Item.Name, Prefijos(G)) = 1 Then
+    'Quita las entradas anteriores; las fijas del menú se conservan
+    For Each Menu In Menus.Concat(MenusGrupo)
+      For I = Menu.MenuItems.Count - 1 To 0 Step -1
+        Item = Menu.MenuItems(I)
+        If InStr(Item.Name, "HERR_") = 1 Or InStr(Item.Name, "HYPERLINK") = 1 Then
           If FrmPrin.ilApliExtra.Images.ContainsKey(Item.Name) Then FrmPrin.ilApliExtra.Images.RemoveByKey(Item.Name)
-          Menus(G).MenuItems.RemoveAt(I)
+          Menu.MenuItems.RemoveAt(I)
         End If
       Next
+    Next
+    For G = 0 To UBound(Prefijos)
       Total = Val(GetSetting("CAPRASIG", "CONFIGURACION", "TOT_" & Prefijos(G), "0"))
       For I = 1 To Total
         Valor = GetSetting("CAPRASIG", "CONFIGURACION", Prefijos(G) & I, "")
         If Valor = "" Then Continue For
+        Menu = Menus(G)
+        For J = 0 To UBound(Grupos)
+          If Prefijos(G) = "HERR_CALC" And InStr(Valor, Grupos(J)) = 1 Then Menu = MenusGrupo(J) : Valor = Mid(Valor, Len(Grupos(J)) + 1)
+        Next
         If Prefijos(G) = "HYPERLINK" Then
           Item = New MenuItem(Valor)
         Else
@@ -588,7 +598,7 @@ GC.WaitForPendingFinalizers()
           AddHandler Item.DrawItem, AddressOf FrmPrin.Menus_DrawItem
           AddHandler Item.MeasureItem, AddressOf FrmPrin.Menus_MeasureItem
         End If
-        Menus(G).MenuItems.Add(Item)
+        Menu.MenuItems.Add(Item)
       Next
     Next
   End Sub
@@ -873,6 +883,11 @@ GC.WaitForPendingFinalizers()
       HDF = My.Computer.FileSystem.GetTempFileName
       If MDB2DBF(TEMf, NOM, HDF) Then
         NOM = NombreRAIZ(Archivo) & ".DBF"
+        ' Where file names keep their case, the table already there under another case is the
+        ' one replaced (a layer's .dbf), not a second file beside it.
+        For Each F As String In IO.Directory.GetFiles(NombreDIR(NOM))
+          If UCase(F) = UCase(NOM) Then NOM = F
+        Next
         ' CopyFile without overwrite throws when the target exists, so the old file is deleted
         ' first.
         If My.Computer.FileSystem.FileExists(NOM) Then My.Computer.FileSystem.DeleteFile(NOM)
@@ -1174,6 +1189,8 @@ SCP:
         ' Probes row indexes in column 0 until one throws. For example, 5 rows give 5. A grid
         ' where row 0 fails gives −1.
         Dato = Data.Item(NumCar, 0)
+        'Mono no falla al leer después de la última fila
+        If NumCar >= Data.BindingContext(Data.DataSource, Data.DataMember).Count Then Throw New IndexOutOfRangeException
       Catch Ex As Exception
         If NumCar = 0 Then NumCar = -1
         I = NumCar
@@ -1902,16 +1919,16 @@ End Sub
     Dim NARCH As String
     Dim I As Integer
 
-    ' The project path is stored uppercased in the first empty PROYn slot. A path already in the
+    ' The project path is stored in the first empty PROYn slot. A path already in the
     ' list exits before the trees are rebuilt.
     I = 1
     Do
       NARCH = GetSetting("CAPRASIG", "PROYECTOS", "PROY" & I, "")
       If NARCH = "" Then
-        SaveSetting("CAPRASIG", "PROYECTOS", "PROY" & I, UCase(Proyecto.Archivo))
+        SaveSetting("CAPRASIG", "PROYECTOS", "PROY" & I, Proyecto.Archivo)
         Exit Do
       End If
-      If NARCH = UCase(Proyecto.Archivo) Then
+      If UCase(NARCH) = UCase(Proyecto.Archivo) Then
         Exit Sub
       End If
       I = I + 1

@@ -78,7 +78,7 @@ Public Class Tutoring
         If FrmPrin.InvokeRequired Then
             Dim MtOBJ As New TmpOpenFile(AddressOf FrmPrin.AbrirPROYECTO)
             FrmPrin.Invoke(MtOBJ, New Object() {FileName})
-            Exit Function
+            Return True
         End If
 
         FrmPrin.AbrirPROYECTO(FileName)
@@ -126,7 +126,7 @@ Public Class Tutoring
 
         If FrmPrin.InvokeRequired Then
             Dim MtOBJ As New TmpTmpCloseWIN(AddressOf TmpCloseWIN)
-            FrmPrin.Invoke(MtOBJ, New Object() {Nombre})
+            Return FrmPrin.Invoke(MtOBJ, New Object() {Nombre})
         Else
             Return TmpCloseWIN(Nombre)
         End If
@@ -148,7 +148,7 @@ Public Class Tutoring
     Private Function TmpZoomOBJ(ByVal NameObj As String) As Boolean
         ' Layers are looked up before grids, so a layer shadows a grid that has the same name.
         Dim Obj1 As Object = Capas(NameObj)
-        If IsNothing(Obj1) Then Obj1 = Grillas(NameObj)
+        If IsNothing(Obj1) Then Obj1 = Enumerable.Range(0, Grillas.Count + 1).Select(Function(G) Grillas(G)).FirstOrDefault(Function(G) LCase(G.Nombre) = LCase(NameObj))
         If IsNothing(Obj1) Then Return False
         ' The extent goes in as origin plus size, e.g. LMinX=100, LMaxX=250 gives a width of 150.
         CentrarVentana(Obj1.LMinX, Obj1.LMinY, Obj1.LMaxX - Obj1.LMinX, Obj1.LMaxY - Obj1.LMinY)
@@ -160,7 +160,7 @@ Public Class Tutoring
         System.Windows.Forms.Application.DoEvents()
         If FrmPrin.InvokeRequired Then
             Dim MtOBJ As New TmpTmpZoomOBJ(AddressOf TmpZoomOBJ)
-            FrmPrin.Invoke(MtOBJ, New Object() {NameObj})
+            Return FrmPrin.Invoke(MtOBJ, New Object() {NameObj})
         Else
             Return TmpZoomOBJ(NameObj)
         End If
@@ -197,7 +197,7 @@ Public Class Tutoring
         System.Windows.Forms.Application.DoEvents()
         If FrmPrin.InvokeRequired Then
             Dim MtOBJ As New TmpTmpZoomWin(AddressOf TmpZoomWin)
-            FrmPrin.Invoke(MtOBJ, New Object() {P1X, P1Y, P2X, P2Y})
+            Return FrmPrin.Invoke(MtOBJ, New Object() {P1X, P1Y, P2X, P2Y})
         Else
             Return TmpZoomWin(P1X, P1Y, P2X, P2Y)
         End If
@@ -205,7 +205,7 @@ Public Class Tutoring
 
     Private Function TmpEditOBJ(ByVal NameObj As String) As Boolean
         Dim Obj1 As Object = Capas(NameObj)
-        If IsNothing(Obj1) Then Obj1 = Grillas(NameObj)
+        If IsNothing(Obj1) Then Obj1 = Enumerable.Range(0, Grillas.Count + 1).Select(Function(G) Grillas(G)).FirstOrDefault(Function(G) LCase(G.Nombre) = LCase(NameObj))
         If IsNothing(Obj1) Then Return False
         ' Selecting the object also enables btConProp.
         FrmPrin.ObjEdit = Obj1
@@ -217,7 +217,7 @@ Public Class Tutoring
         System.Windows.Forms.Application.DoEvents()
         If FrmPrin.InvokeRequired Then
             Dim MtOBJ As New TmpTmpEditOBJ(AddressOf TmpEditOBJ)
-            FrmPrin.Invoke(MtOBJ, New Object() {NameObj})
+            Return FrmPrin.Invoke(MtOBJ, New Object() {NameObj})
         Else
             Return TmpEditOBJ(NameObj)
         End If

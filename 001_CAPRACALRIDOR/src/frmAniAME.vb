@@ -87,7 +87,7 @@ Public Class frmAniAME
                 If Gr.Visible = SAIG.SAIGView.SiNO.No Then Gr.Visible = SAIG.SAIGView.SiNO.Si
                 SAIG.SAIGView.Redibujar(True, False, False)
                 'Se almacena en Disco Cada Grafica
-                FrmPrin.saigConPLANO.Picture(True).Save(DIR_APP & "\SalGraf" & A & ".tmp")
+                FrmPrin.saigConPLANO.Picture(True).Save(IO.Path.Combine(DIR_APP, "SalGraf" & A & ".tmp"))
                 ' Share of frames done before this one: with 10 combinations, A = 4 shows "5
                 ' (40.00 %)".
                 lbMensaje.Text = My.Resources.ModVentanas.AniTxt1 & " " & A + 1 & " (" & Format((A / (UBound(CombGraf, 2) + 1)), "0.00 % )")
@@ -131,7 +131,7 @@ Public Class frmAniAME
         End If
         ' If the image is missing, the previous picture stays while the label still changes.
         If My.Computer.FileSystem.FileExists(DIR_APP & "\SalGraf" & ConAct & ".tmp") Then
-            FrmPrin.saigConPLANO.Picture(False) = Image.FromFile(DIR_APP & "\SalGraf" & ConAct & ".tmp")
+            FrmPrin.saigConPLANO.Picture(False) = Image.FromFile(IO.Path.Combine(DIR_APP, "SalGraf" & ConAct & ".tmp"))
             FrmPrin.saigConPLANO.Refresh()
         End If ' Exist File            
         lbMensaje.Text = My.Resources.ModVentanas.AniTxt2 & CombGraf(0, ConAct) + 1 & " Int: " & CombGraf(1, ConAct) + 1 & " Mom: " & CombGraf(2, ConAct) + 1

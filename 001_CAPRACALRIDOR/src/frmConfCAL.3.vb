@@ -109,8 +109,8 @@ Partial Public Class frmConfCAL
 
         'Certificar que todas las Amenazas Estén aquí
         For I = 0 To SAIGView.Grillas.Count
-            ' Only hazard grids become rows, but EvenMulti is read by the grid's position in
-            ' Grillas.
+            ' Only hazard grids become rows; EvenMulti is read by the grid's position in Grillas,
+            ' as GuardarMatriz, btTemp and GenerarCprFile use it.
             If SAIGView.Grillas.Item(I).TipoObj = "AME" Then
                 NewRow = SetDATOS.Tables(0).NewRow
                 NewRow(My.Resources.ModVentanas.ConfTabTemp2) = SAIGView.Grillas.Item(I).Nombre
@@ -130,7 +130,7 @@ Partial Public Class frmConfCAL
 
         'LLenar el GRID
         dgTempor.TableStyles.Clear()
-        dgTempor.TableStyles.Add(New DataGridTableStyle)
+        dgTempor.TableStyles.Add(New DataGridTableStyle With {.MappingName = My.Resources.ModVentanas.ConfTabTemp1})
 
         dgTempor.AllowDrop = False
         ' The style applies only when MappingName equals the table name; the column-style lookups
@@ -467,7 +467,8 @@ Partial Public Class frmConfCAL
         'Tipo de Multiriesgo
         If Proyecto.MultiRiesgo = ClsProyCAPRA.TipoRiesgo.Multiriesgo Then
             'La información de la Curva de Reparto
-            For NumAme = 0 To NumVul - 1
+            For NumAme = 0 To SAIGView.Grillas.Count
+                If Not CBool(SAIGView.Grillas(NumAme).SelRiesgo) Then Continue For
                 For na = 0 To Proyecto.NumEven
                     Print(MiCPR, Proyecto.EvenMulti(NumAme, na) & " ")
                 Next
@@ -596,7 +597,7 @@ Partial Public Class frmConfCAL
                 SetDATOS.Tables(0).Rows(j).Item(NewCol) = False
                 ' New step starts inactive for every row; the matrix is saved and the grid rebuilt
                 ' only after NumEven is advanced.
-                Proyecto.EvenMulti(j, i) = 0
+                Proyecto.EvenMulti(IndiceAME(j), i) = 0
             Next j
         Next i
         Proyecto.NumEven += 1

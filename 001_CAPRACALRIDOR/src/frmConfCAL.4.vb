@@ -447,7 +447,7 @@ Partial Public Class frmConfCAL
         NomData += vbCrLf & My.Resources.ModVentanas.ConPlayTxt42 & vbTab & BaseORG
         NomData += vbCrLf & My.Resources.ModVentanas.ConPlayTxt43 & vbTab & cbDatAnal.Items.Item(cbDatAnal.SelectedIndex)
         NomData += vbCrLf & My.Resources.ModVentanas.ConPlayTxt44
-        NomData += vbCrLf & My.Resources.ModVentanas.ConPlayTxt45 & vbTab & CStr(NumDat + 1)
+        NomData += vbCrLf & My.Resources.ModVentanas.ConPlayTxt45 & vbTab & CStr(NumDat)
         NomData += vbCrLf & My.Resources.ModVentanas.ConPlayTxt46 & vbTab & CStr(MaxDat)
         NomData += vbCrLf & My.Resources.ModVentanas.ConPlayTxt47 & vbTab & CStr(MinDat)
         NomData += vbCrLf & My.Resources.ModVentanas.ConPlayTxt48 & vbTab & tbProm.Text

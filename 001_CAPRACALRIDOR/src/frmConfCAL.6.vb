@@ -45,7 +45,7 @@ Partial Public Class frmConfCAL
         I = 1
         IPos = InStr(I, tbComando.Text, "[", 0)
         ' Index 0 is always the layer's own table, the one that receives the new column.
-        NomCampos(0) = UCase(NomShaReunion)
+        NomCampos(0) = NomShaReunion
 
         While IPos > 0
             ReDim Preserve CamposAgr(5, UBound(CamposAgr, 2) + 1)
@@ -276,11 +276,11 @@ Partial Public Class frmConfCAL
                                         End If
                                     Next
                                     ' For example, values 2, 4, 6 give mean 4 and squared
-                                    ' deviations summing to 8, so the result is 8 / 2 = 4. With a
+                                    ' deviations summing to 8, so the result is Sqrt(8 / 2) = 2. With a
                                     ' single value, Numreg is reset to 0 and the token is not
                                     ' folded.
                                     If Numreg > 1 Then
-                                        ValorF = SumaCuadrados / (Numreg - 1)
+                                        ValorF = Math.Sqrt(SumaCuadrados / (Numreg - 1))
                                     Else
                                         Numreg = 0
                                     End If
@@ -419,7 +419,7 @@ Partial Public Class frmConfCAL
             Me.Refresh()
 
             For IPos = 0 To SAIGView.Capas.Count
-                If UCase(NomShaReunion) = UCase(SAIGView.Capas.Item(IPos).ShapeAsoc.Archivo) Then
+                If UCase(NombreRAIZ(NomShaReunion)) = UCase(NombreRAIZ(SAIGView.Capas.Item(IPos).ShapeAsoc.Archivo)) Then
                     ' Flags the layer so its attribute file is known to have changed.
                     SAIGView.Capas.Item(IPos).ShapeAsoc.CambiosDBF = True
                 End If

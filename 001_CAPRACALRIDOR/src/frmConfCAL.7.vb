@@ -63,7 +63,7 @@ Partial Public Class frmConfCAL
 
         ' Slot 0 always holds the target layer, so TDV(0), shp(0) and Inic(0) refer to it, and
         ' linked layers start at 1.
-        Archivos(0) = UCase(NomShaReunion2)
+        Archivos(0) = NomShaReunion2
 
         ReDim ListaEstad(Me.lbComAgrup.Items.Count - 1)
 
@@ -104,10 +104,10 @@ Partial Public Class frmConfCAL
                 ' with 4 ArcPosPro entries, index 5 is TabVinAdi(1).
                 NumFun = Val(NomCmp)
                 If NumFun <= UBound(ArcPosPro) Then
-                    NomCmp = UCase(ArcPosPro(NumFun))
+                    NomCmp = ArcPosPro(NumFun)
 
                     For i = 0 To UBound(Archivos)
-                        If UCase(Archivos(i)) = NomCmp Then
+                        If UCase(Archivos(i)) = UCase(NomCmp) Then
                             ListaEstad(iapp).Campos(ListaEstad(iapp).Campos.Length - 1).IDTabla = i
                             Exit For
                         End If
@@ -115,10 +115,10 @@ Partial Public Class frmConfCAL
 
                 Else
                     NumFun = NumFun - ArcPosPro.Length
-                    NomCmp = UCase(TabVinAdi(NumFun))
+                    NomCmp = TabVinAdi(NumFun)
 
                     For i = 0 To UBound(Archivos)
-                        If UCase(Archivos(i)) = NomCmp Then
+                        If UCase(Archivos(i)) = UCase(NomCmp) Then
                             ListaEstad(iapp).Campos(ListaEstad(iapp).Campos.Length - 1).IDTabla = i
                             Exit For
                         End If
@@ -318,7 +318,7 @@ Partial Public Class frmConfCAL
                                                     End If
                                                 Next
                                                 If cont > 1 Then
-                                                    VCampo = AuxAcum / (cont - 1)
+                                                    VCampo = Math.Sqrt(AuxAcum / (cont - 1))
                                                 Else : cont = 0
                                                 End If
                                             End If

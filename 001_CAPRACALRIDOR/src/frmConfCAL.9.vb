@@ -34,6 +34,7 @@ Partial Public Class frmConfCAL
         For I = 0 To ArcSal.Length - 1
             cbArcResul.Items.Add(NomDirCorto(NombreFILE(ArcSal(I)), 50))
         Next
+        cbArcResul.Enabled = cbArcResul.Items.Count > 0
 
         'Tablas de las capas de exposición (destino de la calculadora)
         ReDim ArcPosPro(-1)
@@ -47,6 +48,53 @@ Partial Public Class frmConfCAL
             End If
         Next
 
+        'Capas de exposición (marcadas las que entran al cálculo) y capas
+        'que se pueden pasar a grillas
+        clbInfraestructura.Items.Clear()
+        cbSHP2GRD.Items.Clear()
+        For I = 0 To SAIGView.Capas.Count
+            If IsNothing(SAIGView.Capas(I).ShapeAsoc) Then Continue For
+            cbSHP2GRD.Items.Add(NomDirCorto(NombreFILE(SAIGView.Capas(I).ShapeAsoc.Archivo), 50))
+            If SAIGView.Capas(I).Infraestructura Then
+                clbInfraestructura.Items.Add(NomDirCorto(NombreFILE(SAIGView.Capas(I).ShapeAsoc.Archivo), 50), CBool(SAIGView.Capas(I).SelRiesgo))
+            End If
+        Next
+
+        'Tipo de análisis: probabilístico (matriz de pasos) o un escenario
+        Dim Tipo As Integer = Proyecto.MultiRiesgo
+        rbTipoAnal2.Checked = True
+        If Tipo <> ClsProyCAPRA.TipoRiesgo.Multiriesgo Then
+            rbTipoAnal1.Checked = True
+            Proyecto.MultiRiesgo = Tipo
+            For I = 0 To cbAmeDeter.Items.Count - 1
+                If CBool(SAIGView.Grillas(IndiceAME(I)).SelRiesgo) Then cbAmeDeter.SelectedIndex = I : Exit For
+            Next
+            If Tipo >= 0 And Tipo < lbEscenario.Items.Count Then lbEscenario.SelectedIndex = Tipo
+        End If
+
+        'Efectos de sitio y máscara de recorte
+        LlenarEfectos()
+        tbSHPRecor.Text = NomDirCorto(Proyecto.MascaraCAL, 50)
+
+        'Formatos de grilla que escribe el programa
+        ReDim ExtForSal(1, 1)
+        ExtForSal(0, 0) = "GRD (Surfer binario DSBB)" : ExtForSal(1, 0) = "grd"
+        ExtForSal(0, 1) = "GRN (mallas de amenaza)" : ExtForSal(1, 1) = "grn"
+        cbForExpor.Items.Clear()
+        cbForExpor.Items.Add(ExtForSal(0, 0))
+        cbForExpor.Items.Add(ExtForSal(0, 1))
+        cbForExpor.SelectedIndex = 0
+        DirSalida = NombreDIR(Proyecto.Archivo)
+
+        'Periodos de retorno de la lista
+        ReDim PerRET(clbPer.Items.Count - 1)
+        For I = 0 To clbPer.Items.Count - 1
+            PerRET(I) = ValNum(clbPer.Items(I))
+        Next
+        rbPanCon1.Checked = True
+        rbPanCon1_CheckedChanged(rbPanCon1, e)
+
+        FormMultiTEMP()
         Actualizar_Hoja()
     End Sub
 

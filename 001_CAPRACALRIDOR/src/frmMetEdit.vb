@@ -85,7 +85,7 @@ Public Class frmMetEdit
 
         Xml = Nothing
         GC.Collect()
-        GC.WaitForFullGCComplete()
+        GC.WaitForPendingFinalizers()
     End Sub
 
     Private Sub LeerPropiedades()

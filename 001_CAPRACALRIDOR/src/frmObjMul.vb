@@ -72,9 +72,8 @@ Public Class frmObjMul
         Msg.Text = My.Resources.ModVentanas.ObjMulTxt2 & ObjAct + 1 & My.Resources.ModVentanas.ObjMulTxt3 & IntObj + 1
     End Sub
     Private Sub Aceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Aceptar.Click
-        ' The caller recovers the chosen index by subtracting 3, so the first object (ObjAct 0)
-        ' returns 3.
-        Me.DialogResult = ObjAct + 3
+        ' The caller reads the chosen index from ObjAct.
+        Me.DialogResult = DialogResult.OK
     End Sub
     Private Sub Ubicar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Ubicar.Click
         ' Centra la ventana en el objeto seleccionado en la lista

@@ -128,7 +128,7 @@ Partial Public Class frmPrincipal
                 SAIG.SAIGView.Grillas(indGri).Vulnerabilidad = ofdOpenFile.FileName
                 ' The node shows only the part after the last backslash, so "C:\V\casas.vul" shows
                 ' as "Vul: casas.vul".
-                e.Node.Text = "Vul: " & Mid(ofdOpenFile.FileName, InStrRev(ofdOpenFile.FileName, "\") + 1)
+                e.Node.Text = "Vul: " & NombreFILE(ofdOpenFile.FileName)
             End If
         ElseIf e.Node.Name = "FILE_RESULTADOS" Then
             EstadoMensaje.Text = My.Resources.ModPrin.PrinExpCAL4
@@ -169,8 +169,8 @@ salir:
 #End Region
 
     ''' <summary>
-    ''' Adds shape layers (SHP) and hazard grids (AME, GRD), skipping any file already loaded. Paths
-    ''' are uppercased, so duplicate checks ignore case.
+    ''' Adds shape layers (SHP) and hazard grids (AME, GRD), skipping any file already loaded.
+    ''' Duplicate checks ignore case.
     ''' </summary>
     Protected Friend Sub LoadFiles(ByVal Archivos() As String)
         Dim Cap As SAIG.SAIGView.Capa
@@ -183,7 +183,7 @@ salir:
 
         For j = 0 To Archivos.Length - 1
             WinOcupada()
-            NombreA = UCase(Archivos(j))
+            NombreA = Archivos(j)
             ' Extencion briefly holds the file name for the status text and is then reused for the
             ' extension.
             Extencion = Mid(NombreA, InStrRev(NombreA, "\") + 1)
@@ -268,7 +268,7 @@ salir:
         saigConPLANO.HabilitarRedibujado = True
         Me.Activate()
         ' The query panels are enabled once anything is loaded.
-        If (SAIG.SAIGView.Capas.Count > 0 Or SAIG.SAIGView.Grillas.Count > 0) Then
+        If (SAIG.SAIGView.Capas.Count >= 0 Or SAIG.SAIGView.Grillas.Count >= 0) Then
             For i = 0 To UBound(PansCons)
                 PansCons(i).Enabled = True
             Next
@@ -329,9 +329,6 @@ salir:
             NomP = folderOpenDialog.OpenDialog.FileName
             folderOpenDialog.Dispose()
             folderOpenDialog = Nothing
-            ' Uppercasing matches the uppercased registry entries that ActProyectosArbol compares
-            ' against.
-            NomP = UCase(NomP)
             If NomP = "" Then GoTo salir
             If ActProyectosArbol(NomP) Then saigConPLANO.HabilitarRedibujado = True
             ' Opening a project skips the file loading below.
@@ -353,7 +350,7 @@ salir:
         saigConPLANO.HabilitarRedibujado = True
 
         Me.Activate()
-        If (SAIG.SAIGView.Capas.Count > 0 Or SAIG.SAIGView.Grillas.Count > 0) Then
+        If (SAIG.SAIGView.Capas.Count >= 0 Or SAIG.SAIGView.Grillas.Count >= 0) Then
             For i = 0 To UBound(PansCons)
                 PansCons(i).Enabled = True
             Next
@@ -388,7 +385,7 @@ salir:
         i = 1
         While True
             NomP = UCase(GetSetting("CAPRASIG", "PROYECTOS", "PROY" & i, ""))
-            If NomP = NomArc Then Exit While
+            If NomP = UCase(NomArc) Then Exit While
             If NomP = "" Then Exit While
             i = i + 1
         End While

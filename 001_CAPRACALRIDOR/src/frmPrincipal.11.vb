@@ -43,7 +43,7 @@ Partial Public Class frmPrincipal
 
         ' Reopening the file that is already loaded asks for confirmation first; declining keeps
         ' the current project.
-        If UCase(Proyecto.Archivo) = NomFile And VerCambios Then
+        If UCase(Proyecto.Archivo) = UCase(NomFile) And VerCambios Then
             Resp = MsgBox(FormatStr(My.Resources.ModPrin.ProyPrinTxt20, 50), MsgBoxStyle.YesNo + MsgBoxStyle.Question)
             If Resp <> MsgBoxResult.Yes Then
                 EstadoMensaje.Text = My.Resources.ModPrin.ProyPrinTxt21
@@ -258,7 +258,7 @@ Partial Public Class frmPrincipal
         ElseIf sender Is lbOpeFIL Then
             Combo = cbOpeFIL
         ElseIf sender Is lbTabAna Then
-            Combo = lbTabAna
+            Combo = cbTablasDisp2
         ElseIf sender Is lbVarAna Then
             Combo = cbVarAna
         End If
@@ -328,6 +328,7 @@ Partial Public Class frmPrincipal
         Next
 
         If i > Grillas.Count Then
+            AnulActGrilla = AnulAGril
             Exit Sub
         End If
 
@@ -536,9 +537,9 @@ Partial Public Class frmPrincipal
             ' The working directory is switched to the application folder for the launch and then
             ' restored. Shell does not wait for the program to exit.
             MyCurDir = CurDir()
-            CurDir(DIR_APP)
+            ChDir(DIR_APP)
             Shell(Dir, AppWinStyle.NormalFocus)
-            CurDir(MyCurDir)
+            ChDir(MyCurDir)
         Catch ex As Exception
             MsgBox(FormatStr(ex.Message, 50), MsgBoxStyle.Critical)
         End Try
@@ -624,7 +625,7 @@ Partial Public Class frmPrincipal
 
         Rango = saigConPLANO.GrillaActiva.Paleta.Rangos
         BOOL = saigConPLANO.GrillaActiva.LMaxZ = Rango(UBound(Rango))
-        BOOL = BOOL And Grillas(ind).LMinZ = Rango(0)
+        BOOL = BOOL And saigConPLANO.GrillaActiva.LMinZ = Rango(0)
         If BOOL And tscAMEPal.SelectedIndex = 1 Then Exit Sub
 
         BOOL = saigConPLANO.GrillaActiva.MaxDatos = Rango(UBound(Rango))

@@ -77,10 +77,8 @@ Partial Public Class frmPrincipal
                 frm.Top = PosMouse.Y
                 frm.Left = PosMouse.X
 
-                ' ShowDialog returns a DialogResult, and its integer value minus 3 is taken as the
-                ' chosen object index. For example, a result of 5 selects IdObj(2). None, OK and
-                ' Cancel (0 to 2) give a negative index and abandon the search.
-                LI = frm.ShowDialog(FrmPrin) - 3
+                ' OK gives the chosen object index (ObjAct); any other result abandons the search.
+                LI = If(frm.ShowDialog(FrmPrin) = DialogResult.OK, frm.ObjAct, -1)
                 frm.Close()
                 frm.Dispose()
                 ' Exit Try jumps past the catch to the common ending, which redraws, shows the
@@ -439,7 +437,7 @@ CalculosTablaGrid:
 
             For j = 0 To saigView.Capas.Count
                 If saigView.Capas(j).ID = I Then
-                    CapInd = saigView.Capas(I)
+                    CapInd = saigView.Capas(j)
 
                     If T = 2 Then
                         'Se trata del archvio de Resultados
@@ -480,7 +478,7 @@ CalculosTablaGrid:
             I = Mid(ndSel.Tag, 8)
             For j = 0 To saigView.Grillas.Count
                 If saigView.Grillas(j).ID = I Then
-                    GriInd = saigView.Grillas(I)
+                    GriInd = saigView.Grillas(j)
                     ' Xor True flips the visibility.
                     GriInd.Visible = GriInd.Visible Xor True
                     RedibujarArbol()
@@ -495,7 +493,7 @@ CalculosTablaGrid:
             I = Mid(ndSel.Tag, 6)
             For j = 0 To saigView.Capas.Count
                 If saigView.Capas(j).ID = I Then
-                    CapInd = saigView.Capas(I)
+                    CapInd = saigView.Capas(j)
                     CapInd.Visible = CapInd.Visible Xor True
                     RedibujarArbol()
                     Exit For

@@ -508,7 +508,7 @@ Partial Public Class frmPrincipal
         Call CrearArbolCapas()
 
         ' Tool panels are enabled once any layer or grid exists.
-        If Capas.Count > 0 Or Grillas.Count > 0 Then
+        If Capas.Count >= 0 Or Grillas.Count >= 0 Then
             For lng = 0 To UBound(PansCons)
                 PansCons(lng).Enabled = True
             Next lng
@@ -600,7 +600,11 @@ Partial Public Class frmPrincipal
 
         dir = Environment.GetEnvironmentVariable("windir", EnvironmentVariableTarget.Machine)
         ' The path is quoted so folders with spaces open correctly.
-        Shell(dir & "\explorer.exe """ & dirruta & """", vbNormalFocus)
+        Try
+            Shell(dir & "\explorer.exe """ & dirruta & """", vbNormalFocus)
+        Catch ex As Exception
+            EstadoMensaje.Text = ex.Message
+        End Try
     End Sub
 
 End Class

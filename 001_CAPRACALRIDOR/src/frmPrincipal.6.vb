@@ -190,7 +190,7 @@ Partial Public Class frmPrincipal
                     prytmp(1, k) = cnproy.Pais
                 End If
 
-                atxt = Mid(cnproy.Archivo, InStrRev(cnproy.Archivo, "\") + 1)
+                atxt = NombreFILE(cnproy.Archivo)
                 prytmp(2, k) = atxt
                 prytmp(3, k) = cnproy.Descrip
                 prytmp(4, k) = cnproy.Archivo
@@ -375,7 +375,7 @@ Partial Public Class frmPrincipal
         Loop Until TN Is Nothing
         '-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=
         'Si el proyecto que esta cargado es el que selecciono...
-        If UCase(Proyectos(PROY_SEL - 1)) = UCase(Proyecto.Archivo) Then
+        If PROY_SEL > 0 AndAlso UCase(Proyectos(PROY_SEL - 1)) = UCase(Proyecto.Archivo) Then
             btEliProy.Enabled = False
             btConfProy.Enabled = True
         Else
@@ -485,7 +485,7 @@ Partial Public Class frmPrincipal
             fecha.CancelButton = fecha.btCerrar
 
             Dim tfech As Date
-            tfech = e.Node.Tag
+            tfech = Date.ParseExact(e.Node.Tag, "dd/MM/yy", Nothing)
             fecha.mcCalendario.SetDate(tfech)
 
             fecha.ShowDialog(Me)

@@ -133,9 +133,8 @@ Partial Public Class frmPrincipal
                 n1.SelectedImageIndex = 47
             End If
 
-            ' With no backslash, InStrRev returns 0 and the whole string is kept. For example,
-            ' "C:\d\v.fvu" gives "v.fvu".
-            n1 = n1.Nodes.Add(My.Resources.ModPrin.PrinCreaProyAct6 & Mid(ArrEST(4, i), InStrRev(ArrEST(4, i), "\") + 1))
+            ' Only the file name is shown: "C:\d\v.fvu" gives "v.fvu".
+            n1 = n1.Nodes.Add(My.Resources.ModPrin.PrinCreaProyAct6 & NombreFILE(ArrEST(4, i)))
             ' The hover preview reads the grid index from the parent hazard node's Tag, not from
             ' this node.
             n1.Name = "VULNERABILIDAD_" & ArrEST(0, i)

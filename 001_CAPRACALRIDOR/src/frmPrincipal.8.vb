@@ -43,7 +43,7 @@ Partial Public Class frmPrincipal
                 If j > Proyecto.EfecSitio.Length - 1 Then
                     ' Grows the array by one slot, so an empty array becomes a one-element array.
                     ReDim Preserve Proyecto.EfecSitio(Proyecto.EfecSitio.Length)
-                    Proyecto.EfecSitio(Proyecto.EfecSitio.Length - 1) = UCase(ofdOpenFile.FileNames(i))
+                    Proyecto.EfecSitio(Proyecto.EfecSitio.Length - 1) = ofdOpenFile.FileNames(i)
 
                     ' The value 2 is Cancel; it skips the grid question for this file.
                     If ResMGrilla <> 2 Then

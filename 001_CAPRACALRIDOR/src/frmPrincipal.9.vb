@@ -65,7 +65,7 @@ Partial Public Class frmPrincipal
         ' Those files are deleted further down while still in view.
         For i = 0 To archCALC.Length - 1
             For j = 0 To SAIGView.Capas.Count
-                If UCase(NombreRAIZ(SAIGView.Capas(j).ShapeAsoc.Archivo)) = UCase(NombreRAIZ(archCALC(i))) Then
+                If SAIGView.Capas(j).ShapeAsoc IsNot Nothing AndAlso UCase(NombreRAIZ(SAIGView.Capas(j).ShapeAsoc.Archivo)) = UCase(NombreRAIZ(archCALC(i))) Then
                     SinResultados = SinResultados & "* " & NomDirCorto(archCALC(i), 50) & vbNewLine
                     Exit For
                 End If

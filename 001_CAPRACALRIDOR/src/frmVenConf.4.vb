@@ -138,12 +138,12 @@ Partial Public Class frmVenConf
             PalEdit.Brocha(PalEdit.TotalRangos - 1).Color = cbShpConRan1.BackColor
             PalEdit.Brocha((PalEdit.TotalRangos - 1) / 2).Color = cbShpConRan2.BackColor
             PalEdit.Brocha(0).Color = cbShpConRan3.BackColor
-            ' A negative AutoColor marks hand-picked colours, apart from the combo-based values of
-            ' SelectedIndex + 1.
+            ' Hand-picked colours are spread between the end colours (and the middle one when the
+            ' three limits are in use); the palette then reads as Libre, the combo's first entry.
             If tbShpMaxRanPal.Enabled = True And tbShpMinRanPal.Enabled = True And tbShpMedRanPal.Enabled = True Then
-                PalEdit.AutoColor = -2
+                PalEdit.AutoColor = SAIGView.ColDist.Inter_2C_M
             Else
-                PalEdit.AutoColor = -1
+                PalEdit.AutoColor = SAIGView.ColDist.Inter_2C
             End If
         ElseIf PalEdit.AutoColor <> cbShpAutoColPal.SelectedIndex + 1 Then
             PalEdit.AutoColor = cbShpAutoColPal.SelectedIndex + 1 : hecho = True

@@ -4,6 +4,7 @@ Imports Xunit
 
 'Tablas dBase de ModPrincipal a través del reemplazo de OleDb
 Public Class TablasTests
+    Implements IClassFixture(Of CierreVentana)
 
     Private Shared Function DirPrueba() As String
         Dim Dir As String = Path.Combine(Path.GetTempPath(), "capra-tablas-" & Guid.NewGuid.ToString("N"))

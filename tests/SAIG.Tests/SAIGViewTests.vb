@@ -249,7 +249,7 @@ Public Class SAIGViewTests
         Dim Iso As SAIGView.Capa = GetType(SAIGView.Grilla).GetField("CapIso", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Gri)
         Dim Niveles As New List(Of String)
         For i = 0 To Iso.CapPoliLineas.Count : Niveles.Add(Iso.CapPoliLineas(i).Tag) : Next
-        Assert.Equal({"120.50", "121.50", "122.50", "123.50"}, Niveles.Distinct)
+        Assert.Equal({120.5, 121.5, 122.5, 123.5}.Select(Function(V) Format(V, "0.00")), Niveles.Distinct)
         ' The grid exported at 0.5 spacing opens again as a grid with the same values
         Dim Sal As String = Path.Combine(Dir, "exportada.grd")
         Assert.True(Gri.ExportGRD(Sal, 1, 1, 0, 0.5, 0.5))

@@ -1,0 +1,316 @@
+Imports System.IO
+Imports System.Reflection
+Imports CAPRACALRIDOR
+Imports Crisis.Geometry
+Imports SAIG
+Imports Xunit
+
+'El asistente de cálculo frmConfCAL, manejado por sus eventos sobre un proyecto pequeño:
+'dos amenazas sísmicas (dos escenarios en [0, 10]²), una función de vulnerabilidad y una
+'capa de exposición de puntos
+Public Class AsistenteCalculoTests
+    Implements IDisposable
+
+    Private Dir As String
+    Private Wiz As frmConfCAL
+
+    Private CarpAnt As Integer = ArchivosDePrueba.Carpetas.Count
+
+    'Una ventana principal propia, GrfTmp y Proyecto como los deja Main
+    Private Function Preparar(ByVal NumAme As Integer, Optional ByVal NumPuntos As Integer = 3) As frmConfCAL
+        DIR_APP = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c)
+        GrfTmp = Graphics.FromImage(New Bitmap(120, 120))
+        PansCons = Nothing
+        FrmPrin = New frmPrincipal
+        FrmPrin.Show()
+        SAIGView.VistaAerea = New SAIGView.VisAer(FrmPrin.pbVisAerea)
+        Proyecto = New ClsProyCAPRA(FrmPrin.saigConPLANO)
+        Dir = ArchivosDePrueba.Carpeta()
+        Dim Fvu As String = Path.Combine(Dir, "f.fvu")
+        ArchivosDePrueba.EscribeFvu(Fvu, "f", New Double(,) {{0, 0, 0}, {100, 1, 0}}, New Double(,) {{0, 0, 0}, {100, 0.1, 0}})
+        For K As Integer = 1 To NumAme
+            Dim Sub1 As String = Path.Combine(Dir, "A" & K)
+            Directory.CreateDirectory(Sub1)
+            Dim G As New SAIGView.Grilla(ArchivosDePrueba.EscribeTortuga(Sub1, {0.01, 0.02}, {K, 2 * K}, 0))
+            SAIGView.Grillas.Add(G)
+            G.Vulnerabilidad = Fvu
+            G.SelRiesgo = SAIGView.SiNO.Si
+        Next
+        Dim Pts(NumPuntos - 1) As PointType, Vals(NumPuntos - 1)() As Object
+        For I As Integer = 0 To NumPuntos - 1
+            Pts(I) = New PointType(1 + (I Mod 9), 1 + ((I \ 9) Mod 9), 0)
+            Vals(I) = New Object() {2.0 * (I + 1), 1.0, "A"}
+        Next
+        ArchivosDePrueba.EscribeExposicion(Path.Combine(Dir, "edif"), Pts, {"VALFIS", "VALHUM", "FUNVUL"}, Vals)
+        Dim C As New SAIGView.Capa(Path.Combine(Dir, "edif.shp"))
+        SAIGView.Capas.Add(C)
+        C.SelRiesgo = SAIGView.SiNO.Si
+        Proyecto.Descrip = "prueba"
+        Assert.True(Proyecto.Save(Path.Combine(Dir, "p.cpv")))
+        Wiz = New frmConfCAL
+        Wiz.Show()
+        Application.DoEvents()
+        Return Wiz
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Not IsNothing(Wiz) Then Wiz.Close() : Wiz.Dispose()
+        Proyecto.Cambios = False : Proyecto.Close()
+        'Suelta los eventos compartidos del mapa, que si no seguirían llegando a esta ventana
+        FrmPrin.saigConPLANO = Nothing
+        FrmPrin.Dispose()
+        FrmPrin = Nothing
+        PansCons = Nothing
+        For I As Integer = ArchivosDePrueba.Carpetas.Count - 1 To CarpAnt Step -1
+            Directory.Delete(ArchivosDePrueba.Carpetas(I), True) : ArchivosDePrueba.Carpetas.RemoveAt(I)
+        Next
+    End Sub
+
+    Private Shared Sub Llama(ByVal F As Object, ByVal Nombre As String, Optional ByVal Ctl As Object = Nothing, Optional ByVal E As EventArgs = Nothing)
+        F.GetType.GetMethod(Nombre, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, New Object() {Ctl, If(E, EventArgs.Empty)})
+    End Sub
+
+    Private Shared Function Campo(ByVal F As Object, ByVal Nombre As String) As Object
+        Return F.GetType.GetField(Nombre, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(F)
+    End Function
+
+    Private Shared Sub Esperar(ByVal Hasta As Func(Of Boolean), Optional ByVal Seg As Integer = 60)
+        Dim T0 As Date = Now
+        Do While Not Hasta() And (Now - T0).TotalSeconds < Seg
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
+    'Acepta el diálogo de carpeta de salida (ya apunta a DirSalida) desde un temporizador
+    Private Shared Function AceptarCarpeta() As Timer
+        Dim T As New Timer With {.Interval = 300}
+        AddHandler T.Tick, Sub()
+                               For Each F As Form In Application.OpenForms
+                                   If Not TypeOf F Is frmConfCAL AndAlso Not TypeOf F Is frmPrincipal AndAlso F.Visible AndAlso Not IsNothing(F.AcceptButton) Then
+                                       F.AcceptButton.PerformClick()
+                                       Exit For
+                                   End If
+                               Next
+                           End Sub
+        T.Start()
+        Return T
+    End Function
+
+    Private Function FinDelCalculo() As Boolean
+        Return Not Wiz.tmFinCal.Enabled
+    End Function
+
+    'Trabajo 1: multirriesgo de dos pasos; el .CPR lleva la matriz puesta en la tabla
+    <Fact>
+    Public Sub CalculoMultirriesgoHastaElFinConPausa()
+        Preparar(2, 2000)
+        Assert.Equal(1, Wiz.clbInfraestructura.Items.Count)
+        Assert.True(Wiz.clbInfraestructura.GetItemChecked(0))
+        Llama(Wiz, "btTemp_Click")
+        Dim Tabla As DataTable = CType(Campo(Wiz, "SetDATOS"), DataSet).Tables(0)
+        'La primera amenaza queda fuera del cálculo: el .CPR lleva sólo la fila de la segunda
+        SAIGView.Grillas(0).SelRiesgo = SAIGView.SiNO.No
+        Tabla.Rows(0)("T01") = True : Tabla.Rows(0)("T02") = True
+        Tabla.Rows(1)("T01") = False : Tabla.Rows(1)("T02") = True
+        Llama(Wiz, "btSiguiente_Click")
+        Assert.Equal(1, Wiz.ContHOJA)
+        Assert.True(Wiz.pnPaso2.Visible)
+
+        Llama(Wiz, "btCAPPLAY_Click")
+        Llama(Wiz, "btCAPPAUSE_Click")
+        Dim Hilo As Threading.Thread = Campo(Wiz, "PROSCalc")
+        Assert.Equal(Threading.ThreadState.Suspended, Hilo.ThreadState)
+        Assert.Equal(CAPRACALRIDOR.My.Resources.ModVentanas.ConPlayTxt3, Wiz.lbMensaje.Text)
+        Llama(Wiz, "btCAPPAUSE_Click")
+        Assert.Equal(CAPRACALRIDOR.My.Resources.ModVentanas.ConPlayTxt2, Wiz.lbMensaje.Text)
+        Esperar(AddressOf FinDelCalculo)
+
+        Dim Cpr() As String = File.ReadAllLines(Path.Combine(Dir, "p.cpr"))
+        Assert.Equal("AMENAZAS" & Space(16) & "1", Cpr(0))
+        Assert.Equal("0 1 ", Cpr(3))
+        Assert.True(File.Exists(Path.Combine(Dir, "p.log")))
+        Assert.True(File.Exists(Path.Combine(Dir, "p_Total.res")))
+        Assert.True(File.Exists(Path.Combine(Dir, "edif_Riesgo.dbf")))
+        Assert.True(Proyecto.Totalcálculo > 0)
+        Assert.Equal(100, Wiz.pbProgreso1.Value)
+        Assert.Equal(CAPRACALRIDOR.My.Resources.ModVentanas.ConPlayTxt5, Wiz.lbMensaje.Text)
+        Assert.Equal(1, Wiz.cbArcResul.Items.Count)
+        'Con resultados no se vuelve a calcular
+        Llama(Wiz, "btCAPPLAY_Click")
+        Assert.Equal(CAPRACALRIDOR.My.Resources.ModVentanas.ConPlayTxt14, Wiz.lbMensaje.Text)
+    End Sub
+
+    'Trabajo 1: detener el cálculo no deja resultados
+    <Fact>
+    Public Sub CalculoDetenidoNoDejaResultados()
+        Preparar(1, 2000)
+        Llama(Wiz, "btCAPPLAY_Click")
+        Llama(Wiz, "btCAPPAUSE_Click")
+        Dim Hilo As Threading.Thread = Campo(Wiz, "PROSCalc")
+        Assert.True(Hilo.IsAlive)
+        Llama(Wiz, "btCAPSTOP_Click")
+        Esperar(AddressOf FinDelCalculo)
+        Assert.Equal(CAPRACALRIDOR.My.Resources.ModVentanas.ConPlayTxt4, Wiz.lbMensaje.Text)
+        Assert.Equal(0.0, Proyecto.Totalcálculo)
+        Assert.False(File.Exists(Path.Combine(Dir, "p_Total.res")))
+    End Sub
+
+    'Trabajo 2: un escenario de una amenaza
+    <Fact>
+    Public Sub CalculoDeUnEscenario()
+        Preparar(2)
+        Wiz.rbTipoAnal1.Checked = True
+        Assert.Equal(2, Wiz.cbAmeDeter.Items.Count)
+        Wiz.cbAmeDeter.SelectedIndex = 1
+        Assert.Equal(SAIGView.SiNO.No, SAIGView.Grillas(0).SelRiesgo)
+        Assert.Equal(2, Wiz.lbEscenario.Items.Count)
+        Wiz.lbEscenario.SelectedIndex = 1
+        Assert.Equal(1, Proyecto.MultiRiesgo)
+        Llama(Wiz, "btSiguiente_Click")
+        Llama(Wiz, "btCAPPLAY_Click")
+        Esperar(AddressOf FinDelCalculo)
+        Dim Cpr() As String = File.ReadAllLines(Path.Combine(Dir, "p.cpr"))
+        Assert.Equal("AMENAZAS" & Space(16) & "1", Cpr(0))
+        Assert.Equal("2", Cpr(3))
+        Assert.True(Proyecto.Totalcálculo > 0)
+        Assert.True(File.Exists(Path.Combine(Dir, "edif_Escenario 2.dbf")))
+    End Sub
+
+    'Trabajo 3: estadísticas de un campo de resultados (desviación estándar de la muestra)
+    <Fact>
+    Public Sub EstadisticasDeUnCampoDeResultados()
+        Preparar(1)
+        Wiz.Close()
+        ArchivosDePrueba.EscribeExposicion(Path.Combine(Dir, "edif_Riesgo"), {New PointType(1, 1, 0), New PointType(2, 2, 0), New PointType(3, 3, 0), New PointType(4, 4, 0)},
+                                           {"PAEFIS"}, {New Object() {2.0}, New Object() {4.0}, New Object() {6.0}, New Object() {8.0}})
+        Wiz = New frmConfCAL With {.ContHOJA = 2}
+        Wiz.Show()
+        Assert.Equal(1, Wiz.cbArcResul.Items.Count)
+        Wiz.cbArcResul.SelectedIndex = 0
+        Assert.Contains("PAEFIS", Wiz.cbDatAnal.Items.Cast(Of String))
+        Wiz.cbDatAnal.SelectedItem = "PAEFIS"
+        Assert.Equal(8.0, CDbl(Wiz.tbMax.Text))
+        Assert.Equal(2.0, CDbl(Wiz.tbMin.Text))
+        Assert.Equal(5.0, CDbl(Wiz.tbProm.Text))
+        Assert.Equal(Math.Round(Math.Sqrt(20 / 3), 2), CDbl(Wiz.tbDesSt.Text))
+        Dim Frecs(,) As Single = Campo(Wiz, "Frecs")
+        Dim Suma As Double = 0
+        For I As Integer = 0 To Frecs.GetUpperBound(1)
+            Suma += Frecs(2, I)
+        Next
+        Assert.Equal(CInt(Wiz.nudNumClases.Value), Frecs.GetUpperBound(1) + 1)
+        Assert.Equal(1.0, Suma, 4)
+    End Sub
+
+    'Trabajo 4: calculadora de campos (SDev es la desviación, no la varianza) y agrupación
+    'espacial en una capa de polígonos
+    <Fact>
+    Public Sub CalculadoraDeCamposYAgrupacion()
+        Preparar(1)
+        Wiz.cbShapeDest.SelectedIndex = 0
+        Wiz.tbComando.Text = "DOBLE = [0|EDIF.DBF!VALFIS] * 2 + SDev([0|EDIF.DBF!VALFIS])"
+        Llama(Wiz, "btAplicarFun1_Click")
+        'La capa está abierta: la columna nueva queda en su tabla (se escribe al guardar la capa)
+        Dim T As DataTable = SAIGView.Capas(0).TablaObjetos
+        Assert.True(SAIGView.Capas(0).ShapeAsoc.CambiosDBF)
+        Assert.Equal({6.0, 10.0, 14.0}, T.Rows.Cast(Of DataRow).Select(Function(R) CDbl(R("DOBLE"))).ToArray)
+
+        Dim Pol As String = Path.Combine(Dir, "zonas")
+        EscribePoligonos(Pol, {New RectangleF(0, 0, 2.5, 10), New RectangleF(2.5, 0, 7.5, 10)})
+        Wiz.GetType.GetField("NomShaReunion2", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Wiz, Pol & ".shp")
+        Wiz.lbComAgrup.Items.Add("TOT = Suma([0|EDIF.DBF!VALFIS])")
+        Llama(Wiz, "btAplicarFun2_Click")
+        T = ArchivosDePrueba.LeeTabla(Pol & ".dbf")
+        Assert.Equal({6.0, 6.0}, T.Rows.Cast(Of DataRow).Select(Function(R) CDbl(R("TOT"))).ToArray)
+    End Sub
+
+    'Trabajo 5: mapas de amenaza de dos periodos, un escenario y un campo de una capa a grillas;
+    'cada archivo se abre como grilla del mapa
+    <Fact>
+    Public Sub ExportacionesSeAbrenComoGrillas()
+        Preparar(1)
+        Wiz.ContHOJA = 4
+        Llama(Wiz, "btSiguiente_Click")
+        Wiz.cbAmeDisp.SelectedIndex = 0
+        For I As Integer = 0 To Wiz.clbPer.Items.Count - 1
+            Wiz.clbPer.SetItemChecked(I, I < 2)
+        Next
+        Wiz.cbUseGra2.Checked = True
+        Assert.Equal("Grilla X(°):", Wiz.lbGrillaX2.Text)
+        Wiz.tbDelX2.Text = "1" : Wiz.tbDelY2.Text = "1"
+        Dim T As Timer = AceptarCarpeta()
+        Llama(Wiz, "btIniExpor_Click")
+        Assert.Equal(CAPRACALRIDOR.My.Resources.ModVentanas.ConPlayTxt96, Wiz.lbMensaje.Text)
+        Wiz.cbUseGra3.Checked = True
+        Wiz.tbDelX3.Text = "1" : Wiz.tbDelY3.Text = "1"
+        Wiz.lbEscAMEs.SelectedIndex = 1
+        Llama(Wiz, "btIniExpESC_Click")
+        Wiz.rbPanCon2.Checked = True
+        Assert.True(Wiz.pnExpShape.Visible)
+        Wiz.cbSHP2GRD.SelectedIndex = 0
+        Wiz.clbCamposGRD.SetItemChecked(Wiz.clbCamposGRD.Items.IndexOf("VALFIS"), True)
+        Wiz.cbUseGra1.Checked = True
+        Wiz.tbDelX1.Text = "1" : Wiz.tbDelY1.Text = "1"
+        Llama(Wiz, "btIniSHP2GRD_Click")
+        T.Stop()
+        For Each Arch As String In {"sismo_T50_I1.grd", "sismo_T100_I1.grd", "sismo_E2_I1_M1.grd", "edif[VALFIS].grd"}
+            Assert.True(File.Exists(Path.Combine(Dir, Arch)), Arch)
+            Assert.NotEqual("", New SAIGView.Grilla(Path.Combine(Dir, Arch)).Archivo)
+        Next
+    End Sub
+
+    'Trabajo 6: lo que el asistente revisa antes de calcular y al agregar un periodo de retorno
+    <Fact>
+    Public Sub ErroresQueRevisaElAsistente()
+        Preparar(1)
+        Wiz.clbInfraestructura.SelectedIndex = 0
+        Llama(Wiz, "clbInfraestructura_Click")
+        Assert.Equal(SAIGView.SiNO.No, SAIGView.Capas(0).SelRiesgo)
+        Llama(Wiz, "btCAPPLAY_Click")
+        Assert.Equal(CAPRACALRIDOR.My.Resources.ModVentanas.ConPlayTxt11, Wiz.lbMensaje.Text)
+        Llama(Wiz, "clbInfraestructura_Click")
+        SAIGView.Grillas(0).Vulnerabilidad = ""
+        Llama(Wiz, "btCAPPLAY_Click")
+        Assert.StartsWith(CAPRACALRIDOR.My.Resources.ModVentanas.ConPlayTxt12, Wiz.lbMensaje.Text)
+        Assert.False(File.Exists(Path.Combine(Dir, "p.cpr")))
+
+        Dim N As Integer = Wiz.clbPer.Items.Count
+        Wiz.tbNewRet.Text = ""
+        Llama(Wiz, "tbNewRet_KeyUp", Nothing, New KeyEventArgs(Keys.Enter))
+        Assert.Equal(CAPRACALRIDOR.My.Resources.ModVentanas.ConPlayTxt13, Wiz.lbMensaje.Text)
+        Wiz.tbNewRet.Text = "250"
+        Llama(Wiz, "tbNewRet_KeyUp", Nothing, New KeyEventArgs(Keys.Enter))
+        Assert.Equal(N + 1, Wiz.clbPer.Items.Count)
+    End Sub
+
+
+    'Capa de polígonos rectangulares (.shp y .dbf con un campo ID)
+    Private Shared Sub EscribePoligonos(ByVal Raiz As String, ByVal Rects() As RectangleF)
+        Dim Largo As Integer = 50 + Rects.Length * (4 + 64)
+        Using BW As New BinaryWriter(File.Create(Raiz & ".shp"))
+            Grande(BW, 9994)
+            For I As Integer = 1 To 5 : Grande(BW, 0) : Next
+            Grande(BW, Largo)
+            BW.Write(1000) : BW.Write(5)
+            For Each V As Double In {0, 0, 10, 10, 0, 0, 0, 0} : BW.Write(V) : Next
+            For I As Integer = 0 To Rects.Length - 1
+                Dim R As RectangleF = Rects(I)
+                Grande(BW, I + 1) : Grande(BW, 64)
+                BW.Write(5)
+                For Each V As Double In {R.Left, R.Top, R.Right, R.Bottom} : BW.Write(V) : Next
+                BW.Write(1) : BW.Write(5) : BW.Write(0)
+                For Each P As PointF In {New PointF(R.Left, R.Top), New PointF(R.Left, R.Bottom), New PointF(R.Right, R.Bottom), New PointF(R.Right, R.Top), New PointF(R.Left, R.Top)}
+                    BW.Write(CDbl(P.X)) : BW.Write(CDbl(P.Y))
+                Next
+            Next
+        End Using
+        ArchivosDePrueba.EscribeExposicion(Raiz & "_t", {New PointType}, {"ID"}, Rects.Select(Function(R, I) New Object() {CDbl(I)}).ToArray)
+        File.Move(Raiz & "_t.dbf", Raiz & ".dbf")
+    End Sub
+
+    Private Shared Sub Grande(ByVal BW As BinaryWriter, ByVal V As Integer)
+        BW.Write(New Byte() {CByte((V >> 24) And 255), CByte((V >> 16) And 255), CByte((V >> 8) And 255), CByte(V And 255)})
+    End Sub
+
+End Class
