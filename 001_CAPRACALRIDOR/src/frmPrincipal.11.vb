@@ -301,7 +301,7 @@ Partial Public Class frmPrincipal
         End If
     End Sub
 
-    Private Sub tscAMEFile_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tscAMEFile.TextChanged
+    Private Sub tscAMEFile_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tscAMEFile.TextChanged, tscAMEFile.SelectedIndexChanged
         Dim i As Integer
         Dim Escen As Integer
         Dim j As Integer

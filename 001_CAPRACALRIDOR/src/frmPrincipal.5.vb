@@ -149,7 +149,7 @@ Partial Public Class frmPrincipal
         ' A bitmap cannot be created with a zero width or height.
         If pcFondHerr.Width = 0 Then Exit Sub
         If pcFondHerr.Height = 0 Then Exit Sub
-        pcFondHerr.Image = New Bitmap(pcFondHerr.Width, pcFondHerr.Height, Drawing.Imaging.PixelFormat.Format24bppRgb)
+        pcFondHerr.Image = New Bitmap(pcFondHerr.Width, pcFondHerr.Height)
         GrafTABS = Graphics.FromImage(pcFondHerr.Image)
         Call RedibTABS(ConAct, True)
     End Sub

@@ -319,6 +319,8 @@ Public Class VentanaPrincipalTests
         F.tscAMEFile.SelectedIndex = 0
         F.tscAMEFile.SelectedIndex = 1
         Assert.Equal(2, F.tscAMEEsc.Items.Count)
+        Assert.NotEqual(0, F.tscAMEInt.Items.Count)
+        Assert.NotEqual(0, F.tscAMEMom.Items.Count)
         F.tscAMEEsc.SelectedIndex = 1
         F.tsbAMEAct.PerformClick()
         Assert.Equal(1, G.Escenario)
@@ -373,6 +375,16 @@ Public Class VentanaPrincipalTests
             If Antes = "" Then DeleteSetting("CAPRASIG", "CONFIGURACION", "LENGUAJE") Else SaveSetting("CAPRASIG", "CONFIGURACION", "LENGUAJE", Antes)
         End Try
         Assert.Single(Textos)
+    End Sub
+
+    '7. Amenaza: al cargar un archivo de amenaza su lista de escenarios se llena sin elegirlo en la barra
+    <Fact>
+    Public Sub CargarAmenazaLlenaLosEscenarios()
+        Dim F As frmPrincipal = Ventana()
+        F.LoadFiles({EscribeTortuga(Carpeta(), {0.1, 0.01}, {0.1, 0.05}, 0.02)})
+        Assert.Equal(2, F.tscAMEEsc.Items.Count)
+        Assert.NotEqual(0, F.tscAMEInt.Items.Count)
+        Assert.NotEqual(0, F.tscAMEMom.Items.Count)
     End Sub
 
     '9. Tutor: sus llamadas públicas trabajan sobre la ventana, también desde otro hilo
