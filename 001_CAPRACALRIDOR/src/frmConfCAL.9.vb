@@ -29,12 +29,7 @@ Partial Public Class frmConfCAL
         Next
 
         'Archivos de resultados del cálculo
-        ArcSal = Proyecto.ArchivoSalida(Nothing)
-        cbArcResul.Items.Clear()
-        For I = 0 To ArcSal.Length - 1
-            cbArcResul.Items.Add(NomDirCorto(NombreFILE(ArcSal(I)), 50))
-        Next
-        cbArcResul.Enabled = cbArcResul.Items.Count > 0
+        LlenarResultados()
 
         'Tablas de las capas de exposición (destino de la calculadora)
         ReDim ArcPosPro(-1)

@@ -540,7 +540,7 @@ Partial Public Class frmPrincipal
     Private Sub btUbiReg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btUbiReg.Click
         Dim xhg As Integer, y As Integer, cap As Integer
         Dim v As SAIG.SAIGView.Capa, tabb As Data.DataTable
-        Dim fila As Integer, x1 As Single, y1 As Single, x2 As Single, y2 As Single
+        Dim fila As Integer
 
 
         If tabDatos.Visible = False Then Exit Sub
@@ -566,36 +566,8 @@ Partial Public Class frmPrincipal
             EstadoMensaje.Text = My.Resources.ModPrin.ProyPrinTxt37
             Exit Sub
         End Try
-        Capas(y).AnularSelección()
-
-
-        ' Polylines are tried before circles. An object number larger than both counts leaves the
-        ' view unchanged after the selection has been cleared.
-        If v.CapPoliLineas.Count >= cap Then
-            v.CapPoliLineas(CLng(cap)).Seleccionada = SAIG.SAIGView.TipoSelección.SeleccionadaTotal
-            x1 = v.CapPoliLineas(CLng(cap)).MinX
-            x2 = v.CapPoliLineas(CLng(cap)).MaxX
-
-            y1 = v.CapPoliLineas(CLng(cap)).MinY
-            y2 = v.CapPoliLineas(CLng(cap)).MaxY
-        ElseIf v.CapCirculos.Count >= cap Then
-            v.CapCirculos(CLng(cap)).Seleccionada = SAIG.SAIGView.TipoSelección.SeleccionadaTotal
-            x1 = v.CapCirculos(CLng(cap)).MinX
-            x2 = v.CapCirculos(CLng(cap)).MaxX
-
-            y1 = v.CapCirculos(CLng(cap)).MinY
-            y2 = v.CapCirculos(CLng(cap)).MaxY
-        Else
-            tabb = Nothing
-            Exit Sub
-        End If
-        tabb = Nothing
-
-        ' The view is centred on the object's bounding box, with width and height taken from its
-        ' max minus min.
-        CentrarVentana(x1, y1, x2 - x1, y2 - y1)
-
-        Redibujar(True, True, True)
+        ' Selects the object and centres the view on it (polylines before circles).
+        UbicarRegistro(v, cap)
 
 
     End Sub

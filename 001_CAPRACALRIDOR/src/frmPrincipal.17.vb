@@ -98,8 +98,8 @@ Partial Public Class frmPrincipal
     End Sub
 
     '-------------------------------------------------------------------
-    'Selecciona el objeto de la fila y centra la vista en él (como
-    'btUbiReg_Click); el Id de la fila es su posición en la tabla
+    'Selecciona el objeto de la fila y centra la vista en él (también
+    'para btUbiReg_Click); el Id de la fila es su posición en la tabla
     '-------------------------------------------------------------------
     Private Sub UbicarRegistro(ByVal v As Capa, ByVal cap As Integer)
         Dim x1 As Single, y1 As Single, x2 As Single, y2 As Single
