@@ -155,7 +155,7 @@ Public Class EditorTests
     <Fact>
     Public Sub ExportaLaCurvaActualComoXmlYComoTexto()
         Dim Dir As String = DirPrueba()
-        Dim Xml As String = Path.Combine(Dir, "X.fvu"), Txt As String = Path.Combine(Dir, "T.fvu")
+        Dim Xml As String = Path.Combine(Dir, "X.fvu"), Txt As String = Path.Combine(Dir, "T.txt")
         Dim Menu As frmGuardar = MenuGuardar(Curva("exportada", Path.Combine(Dir, "C.fvu")))
         Contestar(Nombrar(Xml, 1))
         Evento(Menu.lbFunDisco, "OnClick", EventArgs.Empty)
