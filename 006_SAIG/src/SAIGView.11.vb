@@ -398,7 +398,7 @@ Partial Public Class SAIGView
             End Get
         End Property
 
-        <SRDescriptionAttribute(""), Browsable(True), SRCategoryAttribute("Datasoc"), SRDisplayName("ProGriTxt77")> _
+        <SRDescriptionAttribute("ProGriTxt761"), Browsable(True), SRCategoryAttribute("Datasoc"), SRDisplayName("ProGriTxt77")> _
         Public ReadOnly Property DatosAsociados() As SiNO
             Get
                 If IsNothing(Shape) Then

@@ -456,7 +456,7 @@ Partial Public Class SAIGView
         ''' <summary>
         ''' Contiene el color de relleno de los poligonos asociados a la capa
         ''' </summary>
-        <SAIGView.SRCategory("Visualizacion"), System.ComponentModel.Browsable(True), SAIGView.SRDisplayName("ProGriTxt265"), SAIGView.SRDescription("ProGriTxt265")> _
+        <SAIGView.SRCategory("Visualizacion"), System.ComponentModel.Browsable(True), SAIGView.SRDisplayName("ProGriTxt265"), SAIGView.SRDescription("ProGriTxt711")> _
         Public Property Relleno() As Color
             Get
                 ' Only a SolidBrush has a single colour to report; for any other brush type the

@@ -439,7 +439,7 @@ Partial Public Class SAIGView
             End Get
         End Property
         <SRDisplayName("ProGriTxt241")> _
-        <SRDescription("")> _
+        <SRDescription("ProGriTxt232")> _
         <SRCategory("Limites")> _
         <Browsable(True)> _
         Public ReadOnly Property LMaxY() As Single
