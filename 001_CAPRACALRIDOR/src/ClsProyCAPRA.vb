@@ -229,12 +229,12 @@ Public Class ClsProyCAPRA
   End Function
 
   '-------------------------------------------------------------------
-  'Cierra el proyecto: quita capas y grillas del mapa y limpia los datos
+  'Cierra el proyecto: descarga capas y grillas del mapa (cerrando sus
+  'archivos) y limpia los datos
   '-------------------------------------------------------------------
   Public Sub Close()
     If Not IsNothing(SAIG_ASOC) Then
-      SAIGView.Capas.Clear()
-      SAIGView.Grillas.Clear()
+      SAIG_ASOC.Close()
       SAIG_ASOC.Cambios = False
     End If
     Archivo = ""

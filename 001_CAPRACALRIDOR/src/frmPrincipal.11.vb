@@ -41,9 +41,9 @@ Partial Public Class frmPrincipal
         Dim Ok As Boolean
         Dim Resp As Integer
 
-        ' Reopening the file that is already loaded asks for confirmation first; declining keeps
-        ' the current project.
-        If UCase(Proyecto.Archivo) = UCase(NomFile) And VerCambios Then
+        ' Reopening the file that is already loaded with unsaved changes asks first whether to
+        ' discard them; declining keeps the current project.
+        If UCase(Proyecto.Archivo) = UCase(NomFile) And VerCambios And Proyecto.Cambios Then
             Resp = MsgBox(FormatStr(My.Resources.ModPrin.ProyPrinTxt20, 50), MsgBoxStyle.YesNo + MsgBoxStyle.Question)
             If Resp <> MsgBoxResult.Yes Then
                 EstadoMensaje.Text = My.Resources.ModPrin.ProyPrinTxt21

@@ -12,7 +12,7 @@ Public Class VentanaPrincipalTests
     Private Shared MiProyecto As ClsProyCAPRA
 
     ''' <summary> La ventana principal como la deja Main antes de mostrarla, sin proyecto ni capas </summary>
-    Private Shared Function Ventana() As frmPrincipal
+    Friend Shared Function Ventana() As frmPrincipal
         If Mia Is Nothing OrElse Mia.IsDisposed OrElse FrmPrin IsNot Mia Then
             'como Main, un error que escapa de un evento no cierra las ventanas
             If Mia Is Nothing Then AddHandler Application.ThreadException, Sub(o, e) Console.WriteLine(e.Exception)
@@ -44,7 +44,7 @@ Public Class VentanaPrincipalTests
     End Sub
 
     ''' <summary> Responde los mensajes y diálogos que se abran (pulsa el botón Texto o el primero) y guarda lo que decían </summary>
-    Private Shared Function Responder(ByVal Textos As List(Of String), Optional ByVal Boton As String = "") As Timer
+    Friend Shared Function Responder(ByVal Textos As List(Of String), Optional ByVal Boton As String = "") As Timer
         Dim T As New Timer With {.Interval = 150}
         AddHandler T.Tick, Sub()
                                For Each F As Form In Application.OpenForms
@@ -79,7 +79,7 @@ Public Class VentanaPrincipalTests
     End Function
 
     ''' <summary> Una capa de exposición de dos puntos </summary>
-    Private Shared Function Capa(ByVal Dir As String, Optional ByVal Nombre As String = "expo") As String
+    Friend Shared Function Capa(ByVal Dir As String, Optional ByVal Nombre As String = "expo") As String
         EscribeExposicion(Path.Combine(Dir, Nombre), {New PointType(2, 5, 0), New PointType(6, 5, 0)},
                           {"VALFIS", "VALHUM", "FUNVUL"}, {New Object() {1000.0, 10.0, "A"}, New Object() {2000.0, 20.0, "A"}})
         Return Path.Combine(Dir, Nombre & ".shp")

@@ -1,0 +1,60 @@
+Imports System.IO
+Imports CAPRACALRIDOR
+Imports CAPRACALRIDOR.ModPrincipal
+Imports Xunit
+
+''' <summary> Proyectos e impresión: abrir un proyecto tras otro, configurar la página </summary>
+Public Class ProyectosTests
+    Implements IDisposable, IClassFixture(Of CierreVentana)
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Proyecto IsNot Nothing AndAlso FrmPrin IsNot Nothing Then Proyecto.Cambios = False : Proyecto.Close()
+    End Sub
+
+    '1. Abrir un proyecto, luego otro y otra vez el mismo en la misma sesión: cada capa tiene sus objetos (antes los archivos de las capas cerradas seguían abiertos)
+    <Fact>
+    Public Sub ProyectoTrasOtroCargaTodasSusCapas()
+        Dim F As frmPrincipal = VentanaPrincipalTests.Ventana()
+        Dim Dir As String = Carpeta()
+        F.LoadFiles({VentanaPrincipalTests.Capa(Dir, "expo")})
+        Dim P1 As String = Path.Combine(Dir, "p1.cpv"), P1b As String = Path.Combine(Dir, "p1b.cpv")
+        Assert.True(Proyecto.Save(P1))
+        EscribePoligonos(Path.Combine(Dir, "muni"))
+        F.LoadFiles({Path.Combine(Dir, "muni.shp")})
+        Assert.True(Proyecto.Save(P1b))
+        Dim Textos As New List(Of String)
+        Dim T As Timer = VentanaPrincipalTests.Responder(Textos)
+        Try
+            F.AbrirPROYECTO(P1)
+            Assert.Equal(1, SAIG.SAIGView.Capas(0).CapCirculos.Count)
+            F.AbrirPROYECTO(P1b)
+            F.AbrirPROYECTO(P1b) 'el mismo, sin cambios: no pregunta
+        Finally
+            T.Stop()
+        End Try
+        Assert.Empty(Textos)
+        Assert.Equal(1, SAIG.SAIGView.Capas.Count)
+        Assert.Equal(1, SAIG.SAIGView.Capas(0).CapCirculos.Count)
+        Assert.Equal(0, SAIG.SAIGView.Capas(1).CapPoliLineas.Count)
+        Assert.NotNull(SAIG.SAIGView.Capas(1).ShapeAsoc)
+    End Sub
+
+    'Un polígono cuadrado (.shp y .dbf con un campo ID)
+    Private Shared Sub EscribePoligonos(ByVal Raiz As String)
+        Using BW As New BinaryWriter(File.Create(Raiz & ".shp"))
+            For Each V As Integer In {9994, 0, 0, 0, 0, 0, 50 + 4 + 64}
+                BW.Write(BitConverter.GetBytes(V).Reverse.ToArray)
+            Next
+            BW.Write(1000) : BW.Write(5)
+            For Each V As Double In {0, 0, 10, 10, 0, 0, 0, 0} : BW.Write(V) : Next
+            BW.Write(BitConverter.GetBytes(1).Reverse.ToArray) : BW.Write(BitConverter.GetBytes(64).Reverse.ToArray)
+            BW.Write(5)
+            For Each V As Double In {1, 1, 4, 4} : BW.Write(V) : Next
+            BW.Write(1) : BW.Write(5) : BW.Write(0)
+            For Each V As Double In {1, 1, 1, 4, 4, 4, 4, 1, 1, 1} : BW.Write(V) : Next
+        End Using
+        EscribeExposicion(Raiz & "_t", {New Crisis.Geometry.PointType}, {"ID"}, {New Object() {1.0}})
+        File.Move(Raiz & "_t.dbf", Raiz & ".dbf")
+    End Sub
+
+End Class
