@@ -629,6 +629,14 @@ Partial Public Class frmPrincipal
         e.HasMorePages = False
     End Sub
 
+    'La página sale con la orientación elegida: en horizontal se imprime sobre el papel girado, porque
+    'la vista previa de Mono arma la hoja con el papel sin mirar la orientación
+    Private Sub pdoc_QueryPageSettings(ByVal sender As Object, ByVal e As System.Drawing.Printing.QueryPageSettingsEventArgs) Handles pdoc.QueryPageSettings
+        If Not e.PageSettings.Landscape Then Exit Sub
+        e.PageSettings.PaperSize = New Printing.PaperSize(e.PageSettings.PaperSize.PaperName, e.PageSettings.PaperSize.Height, e.PageSettings.PaperSize.Width)
+        e.PageSettings.Landscape = False
+    End Sub
+
 #End Region
 
 #Region "Acerca de"

@@ -39,6 +39,50 @@ Public Class ProyectosTests
         Assert.NotNull(SAIG.SAIGView.Capas(1).ShapeAsoc)
     End Sub
 
+    '2. Configurar página en horizontal: el documento de la vista previa imprime una hoja horizontal y el mapa cabe en sus márgenes
+    <Fact>
+    Public Sub PaginaHorizontalLlegaALaVistaPrevia()
+        If Not New Printing.PrinterSettings().IsValid Then Return 'sin impresora no hay página (VistaPreviaDibujaElMapaEnLaPagina)
+        Dim F As frmPrincipal = VentanaPrincipalTests.Ventana()
+        Dim Doc As Printing.PrintDocument = Nothing
+        Dim Hoja As Size, Pagina, Margen As Rectangle
+        Dim T As New Timer With {.Interval = 200}
+        AddHandler T.Tick, Sub()
+                               For Each V As Form In Application.OpenForms
+                                   If Not V.Modal Then Continue For
+                                   If TypeOf V Is PrintPreviewDialog Then
+                                       Doc = CType(V, PrintPreviewDialog).Document
+                                       AddHandler Doc.PrintPage, Sub(o, e)
+                                                                     Pagina = e.PageBounds : Margen = e.MarginBounds
+                                                                 End Sub
+                                       Dim Previa As New Printing.PreviewPrintController
+                                       Doc.PrintController = Previa
+                                       Doc.Print()
+                                       Hoja = Previa.GetPreviewPageInfo()(0).Image.Size
+                                       V.Close()
+                                   Else
+                                       Todos(V).OfType(Of RadioButton).First(Function(R) R.Text.Replace("&", "") = "Landscape").Checked = True
+                                       Todos(V).OfType(Of Button).First(Function(B) B.Text = "OK").PerformClick()
+                                   End If
+                                   Exit For
+                               Next
+                           End Sub
+        T.Start()
+        Try
+            F.mnuConfImp.PerformClick()
+            F.mnuImpVis.PerformClick()
+        Finally
+            T.Stop()
+        End Try
+        Assert.True(Doc.DefaultPageSettings.Landscape)
+        Assert.True(Hoja.Width > Hoja.Height, Hoja.ToString)
+        Assert.True(Pagina.Contains(Margen), Pagina.ToString & " " & Margen.ToString)
+    End Sub
+
+    Private Shared Function Todos(ByVal C As Control) As IEnumerable(Of Control)
+        Return C.Controls.Cast(Of Control).SelectMany(Function(H) {H}.Concat(Todos(H)))
+    End Function
+
     'Un polígono cuadrado (.shp y .dbf con un campo ID)
     Private Shared Sub EscribePoligonos(ByVal Raiz As String)
         Using BW As New BinaryWriter(File.Create(Raiz & ".shp"))
