@@ -14,10 +14,13 @@ Public Class frmFecha
     Me.SuspendLayout()
     Me.mcCalendario.Location = New Point(0, 0)
     Me.mcCalendario.MaxSelectionCount = 1
+    'En 8 puntos los números de los días caben en sus celdas (en 8,25 Mono no los dibuja)
+    Me.mcCalendario.Font = New Font(Me.mcCalendario.Font.FontFamily, 8)
     Me.btCerrar.Text = "X"
     Me.btCerrar.DialogResult = DialogResult.Cancel
     Me.btCerrar.Size = New Size(24, 22)
-    Me.FormBorderStyle = FormBorderStyle.FixedToolWindow
+    'Sin título: el tamaño de la ventana se calcula sin barra de título, y así el botón queda dentro
+    Me.FormBorderStyle = FormBorderStyle.FixedSingle
     Me.StartPosition = FormStartPosition.Manual
     Me.ShowInTaskbar = False
     Me.ControlBox = False
