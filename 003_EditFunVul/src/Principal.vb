@@ -29,6 +29,13 @@ Public Class Principal
         lbCurvas.SelectedIndex = lbCurvas.Items.Count - 1
     End Sub
 
+    ' Cada curva de la lista con el nombre de su archivo actual (tras exportarla o guardarla con otro nombre)
+    Friend Sub ActualizarNombres()
+        For i As Integer = 0 To lbCurvas.Items.Count - 1
+            lbCurvas.Items(i) = NombreRAIZ(NombreFILE(FunVuls(i).Funcion.FileName))
+        Next
+    End Sub
+
     Private Sub lbCurvas_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lbCurvas.SelectedIndexChanged
         CurvaEdit = lbCurvas.SelectedIndex
         If CurvaEdit < 0 Then

@@ -4,6 +4,7 @@ Public Class frmGuardar
 
 #Region "<Procedimientos Auxiliares>"
     Private Sub CerrarVentana()
+        Principal.ActualizarNombres()
         Principal.Activate()
         ' Tag True marks the menu as dismissed; the form is only hidden, so the same instance is
         ' reused.

@@ -177,6 +177,19 @@ Public Class EditorTests
         Assert.Equal(Global.EditFunVul.My.Resources.MultIdioma.String134, Formas.Principal.tsslMensaje.Text)
     End Sub
 
+    ' La curva abierta y exportada se lista con el nombre del archivo exportado
+    <Fact>
+    Public Sub LaCurvaExportadaSeListaConSuNombreNuevo()
+        Dim Dir As String = DirPrueba()
+        Curva("abierta", Path.Combine(Dir, "Abierta.fvu"))
+        FunVuls = {}
+        Formas.Principal.AbrirCurvas({Path.Combine(Dir, "Abierta.fvu")})
+        Dim Menu As frmGuardar = MenuGuardar(FunVuls)
+        Contestar(Nombrar(Path.Combine(Dir, "Nueva.fvu")))
+        Evento(Menu.lbFunDisco, "OnClick", EventArgs.Empty)
+        Assert.Equal({"Nueva"}, Formas.Principal.lbCurvas.Items.Cast(Of String).ToArray)
+    End Sub
+
     '4. La vista de metadatos de la curva abierta, con sus títulos
     <Fact>
     Public Sub MetadatosDeLaCurvaAbiertaConSusTitulos()
