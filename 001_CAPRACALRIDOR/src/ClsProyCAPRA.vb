@@ -193,9 +193,10 @@ Public Class ClsProyCAPRA
   End Function
 
   '-------------------------------------------------------------------
-  'Guarda el proyecto: encabezado y luego el mapa a continuación
+  'Guarda el proyecto: encabezado y luego el mapa a continuación. Una
+  'copia (Copia = True, al exportar) no avisa Guardado
   '-------------------------------------------------------------------
-  Public Function Save(ByVal NomFile As String) As Boolean
+  Public Function Save(ByVal NomFile As String, Optional ByVal Copia As Boolean = False) As Boolean
     Dim Datos() As Byte
     RaiseEvent Mensaje(My.Resources.ModPrin.ProySav)
     RaiseEvent Avance(0)
@@ -220,7 +221,7 @@ Public Class ClsProyCAPRA
       If Not IsNothing(SAIG_ASOC) Then SAIG_ASOC.Cambios = False
       RaiseEvent Avance(1)
       RaiseEvent Mensaje(My.Resources.ModPrin.ProySavOK)
-      RaiseEvent Guardado()
+      If Not Copia Then RaiseEvent Guardado()
       Return True
     Catch ex As Exception
       RaiseEvent Mensaje(My.Resources.ModPrin.ProyCapError1 & " " & ex.Message)

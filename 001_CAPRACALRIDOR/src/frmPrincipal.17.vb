@@ -486,7 +486,7 @@ Partial Public Class frmPrincipal
             Proyecto.EfecSitio = EfecOrg.Select(Function(A) Nuevos(A)).ToArray
             If MascOrg <> "" Then Proyecto.MascaraCAL = Nuevos(MascOrg)
             Try
-                If Not Proyecto.Save(Copia) Then Return Nothing
+                If Not Proyecto.Save(Copia, True) Then Return Nothing
             Finally
                 Proyecto.Archivo = Arc
                 Proyecto.EfecSitio = EfecOrg

@@ -79,6 +79,33 @@ Public Class ProyectosTests
         Assert.True(Pagina.Contains(Margen), Pagina.ToString & " " & Margen.ToString)
     End Sub
 
+    '5. Exportar el proyecto a una carpeta no agrega la copia a la lista de proyectos recientes
+    <Fact>
+    Public Sub ExportarDejaLaListaDeRecientesComoEstaba()
+        Dim F As frmPrincipal = VentanaPrincipalTests.Ventana()
+        Dim Dir As String = Carpeta(), Destino As String = Path.Combine(Carpeta(), "copia")
+        F.LoadFiles({VentanaPrincipalTests.Capa(Dir, "expo")})
+        Assert.True(Proyecto.Save(Path.Combine(Dir, "p1.cpv")))
+        Dim Recientes As Func(Of String()) = Function() Enumerable.Range(1, 5).Select(Function(I) GetSetting("CAPRASIG", "PROYECTOS", "PROY" & I, "")).ToArray
+        Dim Antes() As String = Recientes()
+        Directory.CreateDirectory(Destino)
+        F.fbdBuscaDirs.SelectedPath = Destino
+        Dim T As New Timer With {.Interval = 200}
+        AddHandler T.Tick, Sub()
+                               For Each V As Form In Application.OpenForms
+                                   If V.Modal Then V.AcceptButton.PerformClick() : Exit For
+                               Next
+                           End Sub
+        T.Start()
+        Try
+            F.mnuEXPPro2Dir.PerformClick()
+        Finally
+            T.Stop()
+        End Try
+        Assert.True(File.Exists(Path.Combine(Destino, "p1.cpv")))
+        Assert.Equal(Antes, Recientes())
+    End Sub
+
     Private Shared Function Todos(ByVal C As Control) As IEnumerable(Of Control)
         Return C.Controls.Cast(Of Control).SelectMany(Function(H) {H}.Concat(Todos(H)))
     End Function
