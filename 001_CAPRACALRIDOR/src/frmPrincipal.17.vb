@@ -486,7 +486,7 @@ Partial Public Class frmPrincipal
             Proyecto.EfecSitio = EfecOrg.Select(Function(A) Nuevos(A)).ToArray
             If MascOrg <> "" Then Proyecto.MascaraCAL = Nuevos(MascOrg)
             Try
-                If Not Proyecto.Save(Copia) Then Return Nothing
+                If Not Proyecto.Save(Copia, True) Then Return Nothing
             Finally
                 Proyecto.Archivo = Arc
                 Proyecto.EfecSitio = EfecOrg
@@ -627,6 +627,14 @@ Partial Public Class frmPrincipal
         Esc = Math.Min(Rec.Width / Ima.Width, Rec.Height / Ima.Height)
         e.Graphics.DrawImage(Ima, Rec.Left, Rec.Top, Ima.Width * Esc, Ima.Height * Esc)
         e.HasMorePages = False
+    End Sub
+
+    'La página sale con la orientación elegida: en horizontal se imprime sobre el papel girado, porque
+    'la vista previa de Mono arma la hoja con el papel sin mirar la orientación
+    Private Sub pdoc_QueryPageSettings(ByVal sender As Object, ByVal e As System.Drawing.Printing.QueryPageSettingsEventArgs) Handles pdoc.QueryPageSettings
+        If Not e.PageSettings.Landscape Then Exit Sub
+        e.PageSettings.PaperSize = New Printing.PaperSize(e.PageSettings.PaperSize.PaperName, e.PageSettings.PaperSize.Height, e.PageSettings.PaperSize.Width)
+        e.PageSettings.Landscape = False
     End Sub
 
 #End Region

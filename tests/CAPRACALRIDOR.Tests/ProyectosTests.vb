@@ -1,0 +1,131 @@
+Imports System.IO
+Imports CAPRACALRIDOR
+Imports CAPRACALRIDOR.ModPrincipal
+Imports Xunit
+
+''' <summary> Proyectos e impresión: abrir un proyecto tras otro, configurar la página </summary>
+Public Class ProyectosTests
+    Implements IDisposable, IClassFixture(Of CierreVentana)
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Proyecto IsNot Nothing AndAlso FrmPrin IsNot Nothing Then Proyecto.Cambios = False : Proyecto.Close()
+    End Sub
+
+    '1. Abrir un proyecto, luego otro y otra vez el mismo en la misma sesión: cada capa tiene sus objetos (antes los archivos de las capas cerradas seguían abiertos)
+    <Fact>
+    Public Sub ProyectoTrasOtroCargaTodasSusCapas()
+        Dim F As frmPrincipal = VentanaPrincipalTests.Ventana()
+        Dim Dir As String = Carpeta()
+        F.LoadFiles({VentanaPrincipalTests.Capa(Dir, "expo")})
+        Dim P1 As String = Path.Combine(Dir, "p1.cpv"), P1b As String = Path.Combine(Dir, "p1b.cpv")
+        Assert.True(Proyecto.Save(P1))
+        EscribePoligonos(Path.Combine(Dir, "muni"))
+        F.LoadFiles({Path.Combine(Dir, "muni.shp")})
+        Assert.True(Proyecto.Save(P1b))
+        Dim Textos As New List(Of String)
+        Dim T As Timer = VentanaPrincipalTests.Responder(Textos)
+        Try
+            F.AbrirPROYECTO(P1)
+            Assert.Equal(1, SAIG.SAIGView.Capas(0).CapCirculos.Count)
+            F.AbrirPROYECTO(P1b)
+            F.AbrirPROYECTO(P1b) 'el mismo, sin cambios: no pregunta
+        Finally
+            T.Stop()
+        End Try
+        Assert.Empty(Textos)
+        Assert.Equal(1, SAIG.SAIGView.Capas.Count)
+        Assert.Equal(1, SAIG.SAIGView.Capas(0).CapCirculos.Count)
+        Assert.Equal(0, SAIG.SAIGView.Capas(1).CapPoliLineas.Count)
+        Assert.NotNull(SAIG.SAIGView.Capas(1).ShapeAsoc)
+    End Sub
+
+    '2. Configurar página en horizontal: el documento de la vista previa imprime una hoja horizontal y el mapa cabe en sus márgenes
+    <Fact>
+    Public Sub PaginaHorizontalLlegaALaVistaPrevia()
+        If Not New Printing.PrinterSettings().IsValid Then Return 'sin impresora no hay página (VistaPreviaDibujaElMapaEnLaPagina)
+        Dim F As frmPrincipal = VentanaPrincipalTests.Ventana()
+        Dim Doc As Printing.PrintDocument = Nothing
+        Dim Hoja As Size, Pagina, Margen As Rectangle
+        Dim T As New Timer With {.Interval = 200}
+        AddHandler T.Tick, Sub()
+                               For Each V As Form In Application.OpenForms
+                                   If Not V.Modal Then Continue For
+                                   If TypeOf V Is PrintPreviewDialog Then
+                                       Doc = CType(V, PrintPreviewDialog).Document
+                                       AddHandler Doc.PrintPage, Sub(o, e)
+                                                                     Pagina = e.PageBounds : Margen = e.MarginBounds
+                                                                 End Sub
+                                       Dim Previa As New Printing.PreviewPrintController
+                                       Doc.PrintController = Previa
+                                       Doc.Print()
+                                       Hoja = Previa.GetPreviewPageInfo()(0).Image.Size
+                                       V.Close()
+                                   Else
+                                       Todos(V).OfType(Of RadioButton).First(Function(R) R.Text.Replace("&", "") = "Landscape").Checked = True
+                                       Todos(V).OfType(Of Button).First(Function(B) B.Text = "OK").PerformClick()
+                                   End If
+                                   Exit For
+                               Next
+                           End Sub
+        T.Start()
+        Try
+            F.mnuConfImp.PerformClick()
+            F.mnuImpVis.PerformClick()
+        Finally
+            T.Stop()
+        End Try
+        Assert.True(Doc.DefaultPageSettings.Landscape)
+        Assert.True(Hoja.Width > Hoja.Height, Hoja.ToString)
+        Assert.True(Pagina.Contains(Margen), Pagina.ToString & " " & Margen.ToString)
+    End Sub
+
+    '5. Exportar el proyecto a una carpeta no agrega la copia a la lista de proyectos recientes
+    <Fact>
+    Public Sub ExportarDejaLaListaDeRecientesComoEstaba()
+        Dim F As frmPrincipal = VentanaPrincipalTests.Ventana()
+        Dim Dir As String = Carpeta(), Destino As String = Path.Combine(Carpeta(), "copia")
+        F.LoadFiles({VentanaPrincipalTests.Capa(Dir, "expo")})
+        Assert.True(Proyecto.Save(Path.Combine(Dir, "p1.cpv")))
+        Dim Recientes As Func(Of String()) = Function() Enumerable.Range(1, 5).Select(Function(I) GetSetting("CAPRASIG", "PROYECTOS", "PROY" & I, "")).ToArray
+        Dim Antes() As String = Recientes()
+        Directory.CreateDirectory(Destino)
+        F.fbdBuscaDirs.SelectedPath = Destino
+        Dim T As New Timer With {.Interval = 200}
+        AddHandler T.Tick, Sub()
+                               For Each V As Form In Application.OpenForms
+                                   If V.Modal Then V.AcceptButton.PerformClick() : Exit For
+                               Next
+                           End Sub
+        T.Start()
+        Try
+            F.mnuEXPPro2Dir.PerformClick()
+        Finally
+            T.Stop()
+        End Try
+        Assert.True(File.Exists(Path.Combine(Destino, "p1.cpv")))
+        Assert.Equal(Antes, Recientes())
+    End Sub
+
+    Private Shared Function Todos(ByVal C As Control) As IEnumerable(Of Control)
+        Return C.Controls.Cast(Of Control).SelectMany(Function(H) {H}.Concat(Todos(H)))
+    End Function
+
+    'Un polígono cuadrado (.shp y .dbf con un campo ID)
+    Private Shared Sub EscribePoligonos(ByVal Raiz As String)
+        Using BW As New BinaryWriter(File.Create(Raiz & ".shp"))
+            For Each V As Integer In {9994, 0, 0, 0, 0, 0, 50 + 4 + 64}
+                BW.Write(BitConverter.GetBytes(V).Reverse.ToArray)
+            Next
+            BW.Write(1000) : BW.Write(5)
+            For Each V As Double In {0, 0, 10, 10, 0, 0, 0, 0} : BW.Write(V) : Next
+            BW.Write(BitConverter.GetBytes(1).Reverse.ToArray) : BW.Write(BitConverter.GetBytes(64).Reverse.ToArray)
+            BW.Write(5)
+            For Each V As Double In {1, 1, 4, 4} : BW.Write(V) : Next
+            BW.Write(1) : BW.Write(5) : BW.Write(0)
+            For Each V As Double In {1, 1, 1, 4, 4, 4, 4, 1, 1, 1} : BW.Write(V) : Next
+        End Using
+        EscribeExposicion(Raiz & "_t", {New Crisis.Geometry.PointType}, {"ID"}, {New Object() {1.0}})
+        File.Move(Raiz & "_t.dbf", Raiz & ".dbf")
+    End Sub
+
+End Class
