@@ -303,7 +303,7 @@ Partial Public Class frmPrincipal
         End Try
         CapActual.ShapeAsoc.CambiosDBF = True
         EstadoMensaje.Text = My.Resources.ModPrin.ProyPrinTxt48
-        ' This trims the grid's column styles to the new column count.
+        ' This removes the grid's column style of the removed column.
         ActDatGrid()
 
         WinLibre()
@@ -428,10 +428,12 @@ ErrTratFiel:
         WinOcupada()
 
         TablaAsociada = CapActual.TablaAsociada
-        ' Styles are removed from the end until their count equals the dataset's column count.
-        Do While TablaAsociada.TableStyles(0).GridColumnStyles.Count > CapActual.ShapeAsoc.DBFDataSET.Tables(0).Columns.Count
-            TablaAsociada.TableStyles(0).GridColumnStyles.Remove(TablaAsociada.TableStyles(0).GridColumnStyles(TablaAsociada.TableStyles(0).GridColumnStyles.Count - 1))
-        Loop
+        ' The styles whose column is no longer in the dataset are removed.
+        For Each Estilo As DataGridColumnStyle In TablaAsociada.TableStyles(0).GridColumnStyles.Cast(Of DataGridColumnStyle).ToArray
+            If Not CapActual.ShapeAsoc.DBFDataSET.Tables(0).Columns.Contains(Estilo.MappingName) Then TablaAsociada.TableStyles(0).GridColumnStyles.Remove(Estilo)
+        Next
+        ' The grid lays out its columns again, or it paints the old column count.
+        TablaAsociada.PerformLayout()
 
     End Sub
 

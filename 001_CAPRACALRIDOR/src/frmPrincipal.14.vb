@@ -68,7 +68,7 @@ Partial Public Class frmPrincipal
 			' "Scenario n" label is used instead.
 			If (Microsoft.VisualBasic.Timer() - Texto2) < 10 Then
 				
-				Texto = Format((Esc + 1), Texto) & " | " & SAIGView.Grillas.Item(Posic).Item_NomEscenario(Esc)
+				Texto = Format((Esc + 1), New String("0", AnchoElm)) & " | " & SAIGView.Grillas.Item(Posic).Item_NomEscenario(Esc)
 				
 				Cont = AnchoTxt(Texto, tscAMEFile.Font)
 				If Cont > Indx Then Indx = Cont

@@ -38,6 +38,8 @@ Partial Public Class frmPrincipal
         DirBAS(2) = My.Resources.ModPrin.PrinDirArb2
 
         twExpDatos.Nodes.Clear()        'Vacie los nodos
+        ' The selection is dropped with the nodes, so no removed folder stays selected.
+        twExpDatos.SelectedNode = Nothing
 
         ' Folders are stored as UBI1 to UBI<TOTAL>, 1-based, with TOTAL as the count.
         Dim totdir As Integer = GetSetting("CAPRASIG", "DIR_LOC", "TOTAL", "0")
@@ -63,7 +65,8 @@ Partial Public Class frmPrincipal
                 For j = 0 To 2
 
                     k = 0
-                    For Each nser In My.Computer.FileSystem.GetFiles(tempt, FileIO.SearchOption.SearchTopLevelOnly, "*." & FilPattern(j))
+                    ' Extensions are compared in lower case, since the search pattern matches case here.
+                    For Each nser In My.Computer.FileSystem.GetFiles(tempt, FileIO.SearchOption.SearchTopLevelOnly).Where(Function(F) LCase(F).EndsWith("." & FilPattern(j)))
 
                         ' A type subfolder is created only when at least one file of that type
                         ' exists. Each later file of the type is added under that node.

@@ -258,7 +258,8 @@ Partial Public Class frmPrincipal
                     DataGrids = Nothing
                 End If
                 ReDim Preserve DataGrids(ConDatGrid)
-                buf = New DataGrid
+                ' A new grid starts hidden, so its window is not made before its tab has one.
+                buf = New DataGrid With {.Visible = False}
                 DataGrids(ConDatGrid) = buf
             End If
 
@@ -322,12 +323,13 @@ Partial Public Class frmPrincipal
             For Each TP In tabDatos.TabPages
                 If ValNum(DataGrids(i).Tag) = ValNum(TP.Tag) Then
                     ' Anchoring is turned off while the grid is placed and sized, then set to all
-                    ' four sides so the grid follows the tab's size.
+                    ' four sides so the grid follows the tab's size. The size is taken from the
+                    ' tabs' page area, since a tab added in this call has no size yet.
                     DataGrids(i).Anchor = AnchorStyles.None
                     DataGrids(i).Top = 5
                     DataGrids(i).Left = 5
-                    DataGrids(i).Width = TP.Width - 10
-                    DataGrids(i).Height = TP.Height - 10
+                    DataGrids(i).Width = tabDatos.DisplayRectangle.Width - 10
+                    DataGrids(i).Height = tabDatos.DisplayRectangle.Height - 10
                     DataGrids(i).Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Bottom Or AnchorStyles.Right
                     DataGrids(i).ReadOnly = True
                     DataGrids(i).Parent = TP

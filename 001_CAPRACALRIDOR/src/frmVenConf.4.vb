@@ -70,11 +70,11 @@ Partial Public Class frmVenConf
                 tDes = PalEdit.TotalRangos - 1
                 Select Case Dentro
                     Case 0
-                        ' 0.5 * tDes is stored back into an Integer and rounds half to even, so 9
-                        ' gives 4.
-                        tOri = ValNum(tbShpMaxRanPal.Text) : temp = ValNum(tbShpMedRanPal.Text) : tDes = 0.5 * tDes
+                        ' The steps are split as the ranges are below, at Fix(tDes / 2): 9 steps
+                        ' give 5 above the medium and 4 below it.
+                        tOri = ValNum(tbShpMaxRanPal.Text) : temp = ValNum(tbShpMedRanPal.Text) : tDes = tDes - Fix(tDes / 2)
                     Case 1
-                        tOri = ValNum(tbShpMedRanPal.Text) : temp = ValNum(tbShpMinRanPal.Text) : tDes = 0.5 * tDes
+                        tOri = ValNum(tbShpMedRanPal.Text) : temp = ValNum(tbShpMinRanPal.Text) : tDes = Fix(tDes / 2)
                     Case 2
                         tOri = ValNum(tbShpMaxRanPal.Text) : temp = ValNum(tbShpMinRanPal.Text)
                 End Select

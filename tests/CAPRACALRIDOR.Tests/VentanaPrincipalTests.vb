@@ -416,4 +416,67 @@ Public Class VentanaPrincipalTests
         Assert.Equal(Arch, Proyecto.Archivo)
     End Sub
 
+    '15.2 Quitar columna con la tabla a la vista: sale su estilo, quedan los demás y la tabla se guarda entera
+    <Fact>
+    Public Sub QuitarColumnaQuitaSuEstiloDeLaGrilla()
+        Dim F As frmPrincipal = Ventana()
+        Dim Dir As String = Carpeta()
+        F.LoadFiles({Capa(Dir)})
+        SAIG.SAIGView.Capas(0).VerTabla = SAIG.SAIGView.SiNO.Sí
+        F.Actual_PLANO()
+        F.tabDatos.SelectedIndex = 0
+        F.btActDat_Click(F.btActDat, EventArgs.Empty)
+        Dim Textos As New List(Of String)
+        Dim T As Timer = Responder(Textos, "Yes")
+        F.btElimCol.PerformClick()
+        F.cmsMenuCols.Items.Cast(Of ToolStripItem).First(Function(I) I.Text = "VALHUM").PerformClick()
+        T.Stop()
+        Dim Estilos = SAIG.SAIGView.Capas(0).TablaAsociada.TableStyles(0).GridColumnStyles.Cast(Of DataGridColumnStyle).Select(Function(S) S.MappingName).ToList
+        Assert.DoesNotContain("VALHUM", Estilos)
+        Assert.Contains("FUNVUL", Estilos)
+        Dim G As DataGrid = SAIG.SAIGView.Capas(0).TablaAsociada
+        G.DrawToBitmap(New Bitmap(G.Width, G.Height), New Rectangle(0, 0, G.Width, G.Height)) 'pinta sus encabezados sin error
+        Dim Csv As String = Path.Combine(Dir, "tabla.csv")
+        T = ResponderArchivo(Csv)
+        F.tsmSoloTabla.PerformClick()
+        T.Stop()
+        Assert.Equal(3, File.ReadAllLines(Csv).Length)
+    End Sub
+
+    '15.6 Escenarios del archivo de amenaza: número con ceros, " | " y su nombre
+    <Fact>
+    Public Sub EscenariosDelArchivoDeAmenazaConSuNumero()
+        Dim F As frmPrincipal = Ventana()
+        F.LoadFiles({EscribeTortuga(Carpeta(), {0.1, 0.01}, {0.1, 0.05}, 0.02)})
+        F.cbArcAME.SelectedIndex = 0
+        Assert.Equal({"1 | E1", "2 | E2"}, F.cbEscAME.Items.Cast(Of Object).Select(Function(X) CStr(X)))
+    End Sub
+
+    '15.7 y 15.8 Explorador de datos: lista el .AME en mayúsculas; quitar la única carpeta deja la lista vacía y la siguiente se ve
+    <Fact>
+    Public Sub ExploradorListaAmeYQuitaLaUltimaCarpeta()
+        Dim F As frmPrincipal = Ventana()
+        Dim Dir As String = Carpeta()
+        EscribeTortuga(Dir, {0.1}, {0.1}, 0.02)
+        Dim Total As String = GetSetting("CAPRASIG", "DIR_LOC", "TOTAL", "0")
+        SaveSetting("CAPRASIG", "DIR_LOC", "UBI1", Dir)
+        SaveSetting("CAPRASIG", "DIR_LOC", "TOTAL", "1")
+        Dim Textos As New List(Of String)
+        Dim T As Timer = Responder(Textos, "Yes")
+        Try
+            F.CrearArbolDatos()
+            Assert.NotNull(BuscaNodoTag(F.twExpDatos.Nodes, Path.Combine(Dir, "sismo.AME")))
+            F.twExpDatos.SelectedNode = F.twExpDatos.Nodes(0)
+            InvocaPrivado(F, "btElimCarp_Click", F.btElimCarp, EventArgs.Empty)
+            Assert.Equal(0, F.twExpDatos.Nodes.Count)
+            InvocaPrivado(F, "btElimCarp_Click", F.btElimCarp, EventArgs.Empty)
+            Assert.Single(Textos)
+            Assert.Equal(CAPRACALRIDOR.My.Resources.ModPrin.PrinEliDirErr, F.EstadoMensaje.Text)
+            Assert.Equal("0", GetSetting("CAPRASIG", "DIR_LOC", "TOTAL", ""))
+        Finally
+            T.Stop()
+            SaveSetting("CAPRASIG", "DIR_LOC", "TOTAL", Total)
+        End Try
+    End Sub
+
 End Class
