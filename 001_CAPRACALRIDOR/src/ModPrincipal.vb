@@ -556,6 +556,10 @@ GC.WaitForPendingFinalizers()
     'Las herramientas de vulnerabilidad y de riesgo son de cálculo, guardadas con su grupo delante
     Dim Grupos() As String = {"VUL|", "RIE|"}
     Dim MenusGrupo() As MenuItem = {FrmPrin.miApliVul, FrmPrin.miApliRie}
+    'La lista "Aplicaciones" de la barra lleva las mismas entradas, en el mismo orden de menús
+    Dim Tiras() As ToolStripMenuItem = {FrmPrin.tsmiAme, FrmPrin.tsmiApli, FrmPrin.tsmiHyp}
+    Dim TirasGrupo() As ToolStripMenuItem = {FrmPrin.tsmiVul, FrmPrin.tsmiRie}
+    Dim Tira As ToolStripMenuItem
     Dim G, I, J, Total As Integer
     Dim Valor As String
     Dim Item As MenuItem
@@ -571,14 +575,17 @@ GC.WaitForPendingFinalizers()
         End If
       Next
     Next
+    For Each Tira In Tiras.Concat(TirasGrupo)
+      Tira.DropDownItems.Clear()
+    Next
     For G = 0 To UBound(Prefijos)
       Total = Val(GetSetting("CAPRASIG", "CONFIGURACION", "TOT_" & Prefijos(G), "0"))
       For I = 1 To Total
         Valor = GetSetting("CAPRASIG", "CONFIGURACION", Prefijos(G) & I, "")
         If Valor = "" Then Continue For
-        Menu = Menus(G)
+        Menu = Menus(G) : Tira = Tiras(G)
         For J = 0 To UBound(Grupos)
-          If Prefijos(G) = "HERR_CALC" And InStr(Valor, Grupos(J)) = 1 Then Menu = MenusGrupo(J) : Valor = Mid(Valor, Len(Grupos(J)) + 1)
+          If Prefijos(G) = "HERR_CALC" And InStr(Valor, Grupos(J)) = 1 Then Menu = MenusGrupo(J) : Tira = TirasGrupo(J) : Valor = Mid(Valor, Len(Grupos(J)) + 1)
         Next
         If Prefijos(G) = "HYPERLINK" Then
           Item = New MenuItem(Valor)
@@ -599,6 +606,10 @@ GC.WaitForPendingFinalizers()
           AddHandler Item.MeasureItem, AddressOf FrmPrin.Menus_MeasureItem
         End If
         Menu.MenuItems.Add(Item)
+        With Tira.DropDownItems.Add(Item.Text, If(FrmPrin.ilApliExtra.Images.ContainsKey(Item.Name), FrmPrin.ilApliExtra.Images(Item.Name), Nothing), AddressOf ExecutarExtras)
+          .Name = Item.Name
+          .Tag = Valor
+        End With
       Next
     Next
   End Sub

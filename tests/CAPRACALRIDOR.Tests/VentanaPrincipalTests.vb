@@ -479,4 +479,29 @@ Public Class VentanaPrincipalTests
         End Try
     End Sub
 
+    '15.12 Barra "Aplicaciones": las herramientas guardadas aparecen en sus listas y se atienden como las del menú
+    <Fact>
+    Public Sub BarraDeAplicacionesTieneLasHerramientas()
+        Dim F As frmPrincipal = Ventana()
+        Dim Falta As String = Path.Combine(Carpeta(), "amenex.exe")
+        SaveSetting("CAPRASIG", "CONFIGURACION", "TOT_HERR_AMEN", "1")
+        SaveSetting("CAPRASIG", "CONFIGURACION", "HERR_AMEN1", Falta)
+        SaveSetting("CAPRASIG", "CONFIGURACION", "TOT_HERR_CALC", "1")
+        SaveSetting("CAPRASIG", "CONFIGURACION", "HERR_CALC1", "VUL|" & Falta)
+        Dim Textos As New List(Of String)
+        Dim T As Timer = Responder(Textos, "No")
+        Try
+            CrearConexExes()
+            Assert.Equal({"amenex"}, F.tsmiAme.DropDownItems.Cast(Of ToolStripItem).Select(Function(I) I.Text))
+            Assert.Equal({"amenex"}, F.tsmiVul.DropDownItems.Cast(Of ToolStripItem).Select(Function(I) I.Text))
+            F.tsmiAme.DropDownItems(0).PerformClick() 'el archivo no está: pregunta si se quita la entrada
+            Assert.Single(Textos)
+        Finally
+            T.Stop()
+            DeleteSetting("CAPRASIG", "CONFIGURACION", "TOT_HERR_AMEN")
+            DeleteSetting("CAPRASIG", "CONFIGURACION", "TOT_HERR_CALC")
+            CrearConexExes()
+        End Try
+    End Sub
+
 End Class
