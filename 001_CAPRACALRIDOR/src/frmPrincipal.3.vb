@@ -292,7 +292,9 @@ CalculosTablaGrid:
                 End If
                 A.ToolTipText = saigView.Capas(j).Descripcion
 
-                ' Look for existing metadata children so redraws do not add duplicates.
+                ' Look for existing metadata children so redraws do not add duplicates; each layer
+                ' starts with none found, so no index is kept from the previous layer.
+                IND1 = -1 : IND2 = -1
                 For T = 0 To A.Nodes.Count - 1
                     If A.Nodes(T).Tag = "META1" & A.Tag Then
                         IND1 = T

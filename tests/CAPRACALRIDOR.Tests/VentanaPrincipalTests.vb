@@ -504,4 +504,20 @@ Public Class VentanaPrincipalTests
         End Try
     End Sub
 
+    '15.14 Árbol de capas: con resultados de una capa y luego descartados se redibuja sin error
+    <Fact>
+    Public Sub ArbolDeCapasSeRedibujaTrasDescartarResultados()
+        Dim F As frmPrincipal = Ventana()
+        Dim Dir As String = Carpeta()
+        File.WriteAllText(Path.Combine(Dir, "a_Riesgo.xml"), "<RESULTADOS/>")
+        Proyecto.MultiRiesgo = ClsProyCAPRA.TipoRiesgo.Multiriesgo
+        Proyecto.Totalcálculo = 1
+        F.LoadFiles({Capa(Dir, "a"), Capa(Dir, "b")})
+        F.RedibujarArbol()
+        Assert.NotNull(BuscaNodoTag(F.ArbolCapas.Nodes, "META2CAPA_" & SAIG.SAIGView.Capas(0).ID))
+        Proyecto.Totalcálculo = 0
+        F.RedibujarArbol()
+        Assert.Null(BuscaNodoTag(F.ArbolCapas.Nodes, "META2CAPA_" & SAIG.SAIGView.Capas(0).ID))
+    End Sub
+
 End Class
