@@ -269,4 +269,53 @@ Public Class VentanasHerramientasTests
         End Using
     End Sub
 
+    '15.9 Propiedades de la capa: el fondo por un campo con un esquema de colores pinta cada objeto con el color de su valor
+    <Fact>
+    Public Sub CapaColoreadaPorUnCampoConEsquema()
+        Dim Dir As String = Carpeta()
+        EscribeExposicion(Path.Combine(Dir, "expo"), {New PointType(2, 5, 0), New PointType(6, 5, 0)},
+                          {"VALFIS", "VALHUM", "FUNVUL"}, {New Object() {1000.0, 10.0, "A"}, New Object() {2000.0, 20.0, "A"}})
+        FrmPrin.LoadFiles({Path.Combine(Dir, "expo.shp")})
+        Dim Cap As SAIG.SAIGView.Capa = SAIG.SAIGView.Capas(SAIG.SAIGView.Capas.Count)
+        FrmPrin.ObjEdit = Cap
+        FrmPrin.btConProp_Click(FrmPrin.btConProp, EventArgs.Empty)
+        Using C As frmVenConf = Application.OpenForms.OfType(Of frmVenConf).First
+            C.btShpActCam.PerformClick()
+            C.cbShpFondo.SelectedIndex = C.cbShpFondo.Items.IndexOf("VALFIS")
+            C.cbShpAutoColPal.SelectedIndex = SAIG.SAIGView.ColDist.Rojo_Azul - 1
+            C.btRedib.PerformClick()
+            Assert.Equal(SAIG.SAIGView.ColDist.Rojo_Azul, Cap.PalCOLOR.AutoColor)
+            'el menor valor toma el azul del esquema, el mayor un rojo
+            Assert.Equal(Color.FromArgb(0, 0, 255).ToArgb, CType(Cap.CapCirculos(0).Brocha, SolidBrush).Color.ToArgb)
+            Assert.True(CType(Cap.CapCirculos(1).Brocha, SolidBrush).Color.R > 200)
+        End Using
+    End Sub
+
+    '15.10 Propiedades de la grilla: seis rangos entre 0, 150 y 300 terminan en el máximo escrito
+    <Fact>
+    Public Sub GrillaConRangosParesTerminaEnElMaximo()
+        Dim Arch As String = Path.Combine(Carpeta(), "malla.grd")
+        Using Esc As New BinaryWriter(File.Create(Arch))
+            Esc.Write("DSBB".ToCharArray) : Esc.Write(CShort(2)) : Esc.Write(CShort(2))
+            For Each V As Double In New Double() {0, 10, 0, 10, 0, 300}
+                Esc.Write(V)
+            Next
+            For Each V As Single In New Single() {0, 100, 200, 300}
+                Esc.Write(V)
+            Next
+        End Using
+        FrmPrin.LoadFiles({Arch})
+        Dim Gri As SAIG.SAIGView.Grilla = SAIG.SAIGView.Grillas(SAIG.SAIGView.Grillas.Count)
+        FrmPrin.ObjEdit = Gri
+        FrmPrin.btConProp_Click(FrmPrin.btConProp, EventArgs.Empty)
+        Using C As frmVenConf = Application.OpenForms.OfType(Of frmVenConf).First
+            C.cbShpAutoRanPal.SelectedIndex = 0
+            C.tbShpRanPal.Text = "6"
+            C.cbShpConRan1.Checked = True : C.cbShpConRan2.Checked = True : C.cbShpConRan3.Checked = True
+            C.tbShpMaxRanPal.Text = "300" : C.tbShpMedRanPal.Text = "150" : C.tbShpMinRanPal.Text = "0"
+            C.btRedib.PerformClick()
+            Assert.Equal({0.0F, 75.0F, 150.0F, 200.0F, 250.0F, 300.0F}, Enumerable.Range(0, 6).Select(Function(i) Gri.Paleta.Rangos(i)))
+        End Using
+    End Sub
+
 End Class
