@@ -263,6 +263,7 @@ Partial Public Class frmPrincipal
             Dim elform As frmVenHerr = elpanel.Parent
             elform.Close()
         End If
+        ActBotonesHerra()
     End Sub
     Private Sub DibujarControlVertical(ByVal Control As PictureBox)
         Dim fondtap As New SolidBrush(Color.White)
@@ -368,15 +369,17 @@ Partial Public Class frmPrincipal
             Quepanel.Parent = tscContFONDO.ContentPanel
             Quepanel.Dock = PanelDock
             Quepanel.BorderStyle = BorderStyle.Fixed3D
+            ' Hidden and shown again, the panel moved out of the hidden form draws its controls.
+            If Quepanel.Visible Then Quepanel.Hide() : Quepanel.Show()
             elform.OmitirCLOSE = True
             elform.Close()
             Me.Activate()
 
         End If
 
-        ' A control at the back of the z-order docks first, so this keeps pnGruHer at the outer
-        ' edge.
-        pnGruHer.SendToBack()
+        ' A control at the back of the z-order docks first, so the panels are put back in their
+        ' first order: pnGruHer at the outer edge, then the grid, the explorer and the wizard.
+        pnAsisCALC.SendToBack() : pnExpDat.SendToBack() : pnGridDat.SendToBack() : pnGruHer.SendToBack()
 
         saigConPLANO.ResumeLayout(True)
         Me.ResumeLayout(True)

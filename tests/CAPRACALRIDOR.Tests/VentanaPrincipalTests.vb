@@ -520,4 +520,20 @@ Public Class VentanaPrincipalTests
         Assert.Null(BuscaNodoTag(F.ArbolCapas.Nodes, "META2CAPA_" & SAIG.SAIGView.Capas(0).ID))
     End Sub
 
+    '15.13 Explorador de datos: cerrar su ventana flotante lo devuelve en su orden de acople; su X apaga el botón de la barra
+    <Fact>
+    Public Sub ExploradorVuelveEnSuOrdenYSuXApagaElBoton()
+        Dim F As frmPrincipal = Ventana()
+        Dim Panel As Control = F.tscContFONDO.ContentPanel
+        If Not F.pnExpDat.Visible Then F.mnuVerExpDat.PerformClick()
+        Dim Orden = Panel.Controls.Cast(Of Control).ToList
+        F.btDesWIN2.PerformClick()
+        Assert.IsType(Of frmVenHerr)(F.pnExpDat.Parent)
+        F.OwnedForms.OfType(Of frmVenHerr).First.Close()
+        Assert.Equal(Orden, Panel.Controls.Cast(Of Control).ToList)
+        Assert.True(F.tsbExpDat.Checked)
+        F.btCerrarWIN2.PerformClick()
+        Assert.False(F.tsbExpDat.Checked)
+    End Sub
+
 End Class
