@@ -465,8 +465,10 @@ Public Class VentanaPrincipalTests
         Dim T As Timer = Responder(Textos, "Yes")
         Try
             F.CrearArbolDatos()
-            Assert.NotNull(BuscaNodoTag(F.twExpDatos.Nodes, Path.Combine(Dir, "sismo.AME")))
-            F.twExpDatos.SelectedNode = F.twExpDatos.Nodes(0)
+            Dim Ame As TreeNode = BuscaNodoTag(F.twExpDatos.Nodes, Path.Combine(Dir, "sismo.AME"))
+            Assert.NotNull(Ame)
+            F.twExpDatos.Nodes(0).ExpandAll()
+            F.twExpDatos.SelectedNode = Ame 'quitar carpeta desde un archivo suyo
             InvocaPrivado(F, "btElimCarp_Click", F.btElimCarp, EventArgs.Empty)
             Assert.Equal(0, F.twExpDatos.Nodes.Count)
             InvocaPrivado(F, "btElimCarp_Click", F.btElimCarp, EventArgs.Empty)
