@@ -186,12 +186,12 @@ Public Class frmCalCam
       Exit Sub
     End If
     Funcion = UCase(Trim(tbNomCampo.Text)) & " = " & Trim(tbExpresion.Text)
-    Me.Hide()
+    Me.DialogResult = DialogResult.OK
   End Sub
 
   Private Sub btCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btCancel.Click
     Funcion = ""
-    Me.Hide()
+    Me.DialogResult = DialogResult.Cancel
   End Sub
 
 End Class

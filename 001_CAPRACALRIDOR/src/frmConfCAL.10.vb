@@ -30,6 +30,11 @@ Partial Public Class frmConfCAL
         Actualizar_Hoja()
     End Sub
 
+    'El mensaje entero se lee en la ayuda emergente de la etiqueta
+    Private Sub lbMensaje_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lbMensaje.TextChanged
+        TtMensaje.SetToolTip(lbMensaje, lbMensaje.Text)
+    End Sub
+
     Private Sub tvETAPA_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tvETAPA.Click
         If Not IsNothing(tvETAPA.SelectedNode) Then IrAHoja(tvETAPA.SelectedNode.Index)
     End Sub
@@ -207,7 +212,7 @@ Partial Public Class frmConfCAL
         Dim Arch As String = ""
         Dim Sel As Integer
         Dim Frm As frmExpVul
-        If sender Is btExpFunVun1 Then
+        If sender Is btExpFunVun2 Then
             Sel = IndiceAME(cbAmeDeter.SelectedIndex)
         Else
             Sel = IndiceAME(dgTempor.CurrentRowIndex)
@@ -219,7 +224,8 @@ Partial Public Class frmConfCAL
         End If
         lbMensaje.Text = My.Resources.ModVentanas.ConPlayTxt26
         Frm = New frmExpVul
-        If Frm.Open(Arch) Then Frm.Show(Me)
+        If Frm.Open(Arch) Then Frm.ShowDialog(Me)
+        Frm.Dispose()
     End Sub
 
 #End Region
@@ -313,6 +319,8 @@ Partial Public Class frmConfCAL
 
         PROSCalc = New Thread(AddressOf Calcular)
         PROSCalc.Start()
+        btCAPPAUSE.Enabled = True
+        btCAPSTOP.Enabled = True
         tmCronACT.Start()
         tmFinCal.Start()
     End Sub
@@ -391,6 +399,8 @@ Partial Public Class frmConfCAL
         If PROSCalc.IsAlive Then Exit Sub
         tmFinCal.Stop()
         tmCronACT.Stop()
+        btCAPPAUSE.Enabled = False
+        btCAPSTOP.Enabled = False
         PROSCalc = Nothing
         If Cancelar Or Not Finalizado Then
             lbMensaje.Text = My.Resources.ModVentanas.ConPlayTxt4
@@ -405,6 +415,8 @@ Partial Public Class frmConfCAL
         'Segundos que tomó el cálculo (distinto de cero: hay resultados)
         Proyecto.Totalcálculo = Math.Max((Now - TNuevo).TotalSeconds, 0.001)
         If Proyecto.Archivo <> "" Then Proyecto.Save(Proyecto.Archivo)
+        'Las tablas de resultados se unen a sus capas, como al abrir el proyecto
+        FrmPrin.VINCULAR_RESULTADOS()
         pbProgreso1.Value = 100
         pbProgreso2.Value = 100
         lbTieTot.Text = Timer2Str(Proyecto.Totalcálculo)
@@ -535,6 +547,12 @@ Partial Public Class frmConfCAL
 
     Private Sub btAgregar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btAgregar.Click
         Dim Per As Double = ValNum(tbNewRet.Text)
+        'Sin periodo escrito el botón muestra la caja; Enter en ella lo agrega
+        If sender Is btAgregar And Trim(tbNewRet.Text) = "" Then
+            tbNewRet.Show()
+            tbNewRet.Focus()
+            Exit Sub
+        End If
         If Trim(tbNewRet.Text) = "" Or Per <= 0 Then
             lbMensaje.Text = My.Resources.ModVentanas.ConPlayTxt13
             Beep()

@@ -199,7 +199,7 @@ Partial Public Class frmConfCAL
                 NomLOG = My.Resources.ModVentanas.ConfCreaLog3 & Proyecto.NumEven + 1 & ")"
             End If
 
-            PrintLine(MiLog, My.Resources.ModVentanas.ConfCreaLog4) 'L3.1
+            PrintLine(MiLog, My.Resources.ModVentanas.ConfCreaLog4 & " " & UCase(Format(Now, "dd/MM/yy hh:mm:ss tt"))) 'L3.1
             PrintLine(MiLog, NomLOG)
             PrintLine(MiLog, "")
             PrintLine(MiLog, My.Resources.ModVentanas.ConfCreaLog5) 'L5
@@ -230,8 +230,8 @@ Partial Public Class frmConfCAL
                     TitCol(0) = NomDirCorto(NombreFILE(SAIGView.Capas.Item(I).ShapeAsoc.Archivo), 25)
                     ObjInf = My.Computer.FileSystem.GetFileInfo(SAIGView.Capas.Item(I).ShapeAsoc.Archivo)
                     TitCol(1) = Format(ObjInf.LastWriteTime, "dd/MM/yy hh:mm:ss")
-                    ' Locations are polylines plus circles of the layer.
-                    TitCol(2) = SAIGView.Capas.Item(I).CapPoliLineas.Count + SAIGView.Capas.Item(I).CapCirculos.Count
+                    ' Locations are polylines plus circles of the layer; each Count is the last index.
+                    TitCol(2) = SAIGView.Capas.Item(I).CapPoliLineas.Count + SAIGView.Capas.Item(I).CapCirculos.Count + 2
                     PrintLine(MiLog, FilaTabla(TitCol, TamFila))
                 End If
             Next
@@ -302,7 +302,7 @@ Partial Public Class frmConfCAL
             Else
 
                 'DETERMINISTICO
-                PrintLine(MiLog, My.Resources.ModVentanas.ConfCreaLog10) 'L19
+                PrintLine(MiLog, My.Resources.ModVentanas.ConfCreaLog9) 'L19
 
                 ReDim TitCol(1)
                 ReDim TamFila(1)
@@ -349,6 +349,7 @@ Partial Public Class frmConfCAL
             End If
 
             PrintLine(MiLog, "")
+            PrintLine(MiLog, My.Resources.ModVentanas.ConfCreaLog10)
             FileClose(MiLog)
 
         End If

@@ -192,7 +192,8 @@ Partial Public Class frmConfCAL
         ReDim Preserve Frm.Prohibidos(Frm.Prohibidos.Length)
         Frm.Prohibidos(Frm.Prohibidos.Length - 1) = "ID"
         ReDim Frm.Tablas(0)
-        Frm.Tablas(0).ID = 0
+        ' The grouping file is no source table: its ID is that of no table of the lists.
+        Frm.Tablas(0).ID = IIf(Frm.ModAgrupar, -1, 0)
         Frm.Tablas(0).Nombre = UCase(TN)
         ' ReDim Preserve allocates a new array, so grouping names appended to Prohibidos later do
         ' not appear in this column list.
@@ -232,7 +233,7 @@ Partial Public Class frmConfCAL
                 Frm.Tablas(Frm.Tablas.Length - 1).Columnas = ModPrincipal.NomCamposDBF(Frm.Tablas(Frm.Tablas.Length - 1).Nombre, True)
             End If
         Next
-        ' Tablas(0) keeps ID 0 unless a primary file shares its root name.
+        ' Tablas(0) keeps its ID unless a primary file shares its root name.
         For J = 0 To ArcPosPro.Length - 1
             If UCase(SAIG.modManFiles.NombreRAIZ(ArcPosPro(J))) = UCase(SAIG.modManFiles.NombreRAIZ(Frm.Tablas(0).Nombre)) Then
                 Frm.Tablas(0).ID = J
@@ -250,7 +251,7 @@ Partial Public Class frmConfCAL
                 If UCase(SAIG.modManFiles.NombreRAIZ(ArcPosPro(J))) <> UCase(SAIG.modManFiles.NombreRAIZ(Frm.Tablas(0).Nombre)) Then
                     ReDim Preserve Frm.Tablas(Frm.Tablas.Length)
                     Frm.Tablas(Frm.Tablas.Length - 1).ID = J
-                    Frm.Tablas(Frm.Tablas.Length - 1).Nombre = UCase(ArcPosPro(J))
+                    Frm.Tablas(Frm.Tablas.Length - 1).Nombre = ArcPosPro(J)
                     Frm.Tablas(Frm.Tablas.Length - 1).Columnas = ModPrincipal.NomCamposDBF(Frm.Tablas(Frm.Tablas.Length - 1).Nombre, True)
                 End If
             Next

@@ -114,24 +114,31 @@ Partial Public Class frmConfCAL
     '-------------------------------------------------------------------
     'Pasa la matriz de pasos (columnas T##) a Proyecto.EvenMulti. Cada
     'fila es una grilla de amenaza, en el orden de FormMultiTEMP, y se
-    'guarda con el índice de su grilla
+    'guarda con el índice de su grilla. En el cálculo probabilístico
+    'intervienen las amenazas activas en algún paso
     '-------------------------------------------------------------------
     Private Sub GuardarMatriz()
         Dim I, J, Fila As Integer
+        Dim Activa As Boolean
         If SetDATOS.Tables.Count = 0 Then Exit Sub
         Fila = -1
         For I = 0 To SAIGView.Grillas.Count
             If SAIGView.Grillas.Item(I).TipoObj <> "AME" Then Continue For
             Fila += 1
             If Fila > SetDATOS.Tables(0).Rows.Count - 1 Then Exit For
+            Activa = False
             For J = 0 To Proyecto.NumEven
                 If Not SetDATOS.Tables(0).Columns.Contains("T" & Format(J + 1, "00")) Then Continue For
                 If CBool(IIf(IsDBNull(SetDATOS.Tables(0).Rows(Fila)("T" & Format(J + 1, "00"))), False, SetDATOS.Tables(0).Rows(Fila)("T" & Format(J + 1, "00")))) Then
                     Proyecto.EvenMulti(I, J) = 1
+                    Activa = True
                 Else
                     Proyecto.EvenMulti(I, J) = 0
                 End If
             Next
+            If Proyecto.MultiRiesgo = ClsProyCAPRA.TipoRiesgo.Multiriesgo Then
+                SAIGView.Grillas.Item(I).SelRiesgo = IIf(Activa, SAIGView.SiNO.Si, SAIGView.SiNO.No)
+            End If
         Next
     End Sub
 

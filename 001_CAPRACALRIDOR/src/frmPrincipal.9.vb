@@ -52,7 +52,7 @@ Partial Public Class frmPrincipal
 
     Sub btCAPDESP_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btCAPDESP.Click
         Dim archCALC(), dirCapa, fil As String
-        Dim ArchCALCS(4) As String
+        Dim ArchCALCS(6) As String
         Dim rta, i, j As Int32
         Dim SinResultados As String = ""
 
@@ -155,8 +155,10 @@ Partial Public Class frmPrincipal
         ArchCALCS(2) = ".log"
         ArchCALCS(3) = "_Humana.res"
         ArchCALCS(4) = "_Total.res"
+        ArchCALCS(5) = "_Escenarios.res"
+        ArchCALCS(6) = ".cpr"
 
-        For i = 0 To 4
+        For i = 0 To 6
             fil = NombreRAIZ(Proyecto.Archivo) & ArchCALCS(i)
             If My.Computer.FileSystem.FileExists(fil) Then
                 My.Computer.FileSystem.DeleteFile(fil)

@@ -8,8 +8,8 @@ Public Class frmSelCol
     Dim NomCam1(), NomCam2() As String
 
     Private Sub btCancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btCancelar.Click
-        ' Hidden rather than closed, so the caller can still read RelTabla.
-        Me.Hide()
+        ' The dialog result ends ShowDialog; the caller can still read RelTabla.
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
     Private Sub rbTipVinculo1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbTipVinculo1.Click, rbTipVinculo2.Click
@@ -88,7 +88,7 @@ Public Class frmSelCol
             RelTabla(4) = ""
         End If
 
-        Me.Hide()
+        Me.DialogResult = DialogResult.OK
     End Sub
 
     Private Sub frmSelCol_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

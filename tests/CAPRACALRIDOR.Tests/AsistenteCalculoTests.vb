@@ -35,6 +35,7 @@ Public Class AsistenteCalculoTests
             SAIGView.Grillas.Add(G)
             G.Vulnerabilidad = Fvu
             G.SelRiesgo = SAIGView.SiNO.Si
+            Proyecto.EvenMulti(K - 1, 0) = 1
         Next
         Dim Pts(NumPuntos - 1) As PointType, Vals(NumPuntos - 1)() As Object
         For I As Integer = 0 To NumPuntos - 1
@@ -109,9 +110,8 @@ Public Class AsistenteCalculoTests
         Assert.True(Wiz.clbInfraestructura.GetItemChecked(0))
         Llama(Wiz, "btTemp_Click")
         Dim Tabla As DataTable = CType(Campo(Wiz, "SetDATOS"), DataSet).Tables(0)
-        'La primera amenaza queda fuera del cálculo: el .CPR lleva sólo la fila de la segunda
-        SAIGView.Grillas(0).SelRiesgo = SAIGView.SiNO.No
-        Tabla.Rows(0)("T01") = True : Tabla.Rows(0)("T02") = True
+        'La primera amenaza no está en ningún paso: el .CPR lleva sólo la fila de la segunda
+        Tabla.Rows(0)("T01") = False : Tabla.Rows(0)("T02") = False
         Tabla.Rows(1)("T01") = False : Tabla.Rows(1)("T02") = True
         Llama(Wiz, "btSiguiente_Click")
         Assert.Equal(1, Wiz.ContHOJA)
@@ -284,6 +284,116 @@ Public Class AsistenteCalculoTests
         Assert.Equal(N + 1, Wiz.clbPer.Items.Count)
     End Sub
 
+
+    'Aplica Accion al primer diálogo modal que se abra (mensaje, visor o calculadora) y se detiene
+    Private Shared Function Contestar(ByVal Accion As Action(Of Form)) As Timer
+        Dim T As New Timer With {.Interval = 200}
+        AddHandler T.Tick, Sub()
+                               Dim F As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(X) X.Modal AndAlso X.Visible)
+                               If F Is Nothing Then Exit Sub
+                               T.Stop()
+                               Accion(F)
+                           End Sub
+        T.Start()
+        Return T
+    End Function
+
+    Private Shared Sub PulsarSi(ByVal F As Form)
+        F.Controls.OfType(Of Button).First(Function(B) B.Text.Contains("Yes")).PerformClick()
+    End Sub
+
+    'Calcula el único escenario 2 de la primera amenaza y espera el fin
+    Private Sub CalcularEscenario()
+        Wiz.rbTipoAnal1.Checked = True
+        Wiz.cbAmeDeter.SelectedIndex = 0
+        Wiz.lbEscenario.SelectedIndex = 1
+        Llama(Wiz, "btCAPPLAY_Click")
+        Esperar(AddressOf FinDelCalculo)
+    End Sub
+
+    'Asunto 16.1: en el modo probabilístico calcula la amenaza activa en un paso de la matriz aunque
+    'nada la haya seleccionado, y no calcula si ninguna amenaza está activa
+    <Fact>
+    Public Sub ProbabilisticoCalculaLasAmenazasActivasEnLaMatriz()
+        Preparar(1)
+        SAIGView.Grillas(0).SelRiesgo = SAIGView.SiNO.No
+        Dim Tabla As DataTable = CType(Campo(Wiz, "SetDATOS"), DataSet).Tables(0)
+        Tabla.Rows(0)("T01") = False
+        Llama(Wiz, "btCAPPLAY_Click")
+        Assert.Equal(CAPRACALRIDOR.My.Resources.ModVentanas.ConPlayTxt15, Wiz.lbMensaje.Text)
+        Assert.False(File.Exists(Path.Combine(Dir, "p.cpr")))
+        Tabla.Rows(0)("T01") = True
+        Llama(Wiz, "btCAPPLAY_Click")
+        Esperar(AddressOf FinDelCalculo)
+        Assert.Equal("1 ", File.ReadAllLines(Path.Combine(Dir, "p.cpr"))(3))
+        Assert.True(Proyecto.Totalcálculo > 0)
+    End Sub
+
+    'Asunto 16.2: "+" muestra la caja del periodo nuevo y agrega lo escrito en ella
+    <Fact>
+    Public Sub AgregarMuestraLaCajaDelPeriodo()
+        Preparar(1)
+        Wiz.ContHOJA = 4
+        Llama(Wiz, "btSiguiente_Click")
+        Assert.False(Wiz.tbNewRet.Visible)
+        Llama(Wiz, "btAgregar_Click", Wiz.btAgregar)
+        Assert.True(Wiz.tbNewRet.Visible)
+        Assert.Same(Wiz.tbNewRet, Wiz.ActiveControl)
+        Wiz.tbNewRet.Text = "500"
+        Llama(Wiz, "btAgregar_Click", Wiz.btAgregar)
+        Assert.Contains("500", Wiz.clbPer.Items.Cast(Of String))
+    End Sub
+
+    'Asunto 16.3 y 4: cada botón abre la vulnerabilidad de la amenaza de su panel, y el visor se
+    'cierra con su botón
+    <Fact>
+    Public Sub CadaBotonAbreLaVulnerabilidadDeSuPanel()
+        Preparar(2)
+        Dim Fvu As String = SAIGView.Grillas(0).Vulnerabilidad, Otra As String = Path.Combine(Dir, "g.fvu")
+        File.Copy(Fvu, Otra)
+        SAIGView.Grillas(1).Vulnerabilidad = Otra
+        Wiz.rbTipoAnal1.Checked = True
+        Wiz.cbAmeDeter.SelectedIndex = 1
+        Dim Abiertos As New List(Of String)
+        For Each B As Button In {Wiz.btExpFunVun2, Wiz.btExpFunVun1}
+            Contestar(Sub(F)
+                          Abiertos.Add(CType(F, frmExpVul).FileAct)
+                          CType(F, frmExpVul).btCancel.PerformClick()
+                      End Sub)
+            Llama(Wiz, "btExpFunVun1_Click", B)
+        Next
+        Assert.Equal({Otra, Fvu}, Abiertos.ToArray)
+    End Sub
+
+    'Asunto 16.5: la bitácora de un escenario dice lo calculado, en su orden
+    <Fact>
+    Public Sub BitacoraDeUnEscenario()
+        Preparar(1, 12)
+        CalcularEscenario()
+        Dim L() As String = File.ReadAllLines(Path.Combine(Dir, "p.log")).Where(Function(X) X.Trim <> "").ToArray
+        Dim Linea = Function(Inicio As String) Array.FindIndex(L, Function(X) X.StartsWith(Inicio))
+        Assert.DoesNotContain(L, Function(X) X.Contains("multiamenaza"))
+        Assert.Contains(Format(Now, "dd/MM/yy"), L(Linea("Fecha del cálculo:")))
+        Assert.EndsWith("| 12", L(Linea("edif.shp")).TrimEnd)
+        Dim Ame As Integer = Linea(Path.GetFileName(SAIGView.Grillas(0).Archivo))
+        Assert.True(Linea("Archivos de amenaza") < Ame And Ame < Linea("f.fvu"))
+        Assert.Equal("2. " & SAIGView.Grillas(0).NomEscenario(1), L(Linea("Escenario") + 1))
+        'Tras la bitácora del asistente el cálculo agrega la suya
+        Assert.Equal("Fin de la bitácora.", L(Linea("* CALCULO") - 1))
+    End Sub
+
+    'Asunto 16.6: al terminar muestra la fecha de inicio y los tiempos
+    <Fact>
+    Public Sub TiemposDelCalculo()
+        Preparar(1)
+        Wiz.ContHOJA = 1
+        Llama(Wiz, "btSiguiente_Click")
+        Llama(Wiz, "btCAPPLAY_Click")
+        Esperar(AddressOf FinDelCalculo)
+        Assert.StartsWith(Format(Now, "dd/MM/yy"), Wiz.lbFecIni.Text)
+        Assert.Matches("^\d\d:\d\d:\d\d$", Wiz.lbTieTot.Text)
+        Assert.Matches("^\d\d:\d\d:\d\d$", Wiz.lbTieAct.Text)
+    End Sub
 
     'Capa de polígonos rectangulares (.shp y .dbf con un campo ID)
     Private Shared Sub EscribePoligonos(ByVal Raiz As String, ByVal Rects() As RectangleF)
