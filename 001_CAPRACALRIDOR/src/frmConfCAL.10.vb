@@ -430,12 +430,7 @@ Partial Public Class frmConfCAL
             Print(NF, MensajeFinal)
             FileClose(NF)
         End If
-        Try
-            FormateaVisual()
-        Catch ex As NullReferenceException
-            'El RichTextBox de Mono puede fallar al dar formato a la selección: el registro queda sin resaltar
-            Me.Cursor = Cursors.Default
-        End Try
+        FormateaVisual()
         LlenarResultados()
         If ErrCAL Then
             lbMensaje.Text = My.Resources.ModVentanas.ConPlayTxt19 & NomDirCorto(FE, 40) & "]"

@@ -402,10 +402,12 @@ Partial Public Class frmConfCAL
                 System.Windows.Forms.Application.DoEvents()
 
                 ' InStr is 1-based and finds the LF, so BUSC - 1 is the 0-based index of the "*"
-                ' and the selection runs through the line's own LF.
+                ' and the selection ends before the line's own LF (at the end of the text on the
+                ' last line): a selection into the next line leaves Mono's RichTextBox without caret.
                 BUSC = InStr(BUSC, rtbProyPros.Text, Archivo) + 1
 
-                SELPOS = InStr(BUSC, rtbProyPros.Text, vbLf) + 1
+                SELPOS = InStr(BUSC, rtbProyPros.Text, vbLf)
+                If SELPOS = 0 Then SELPOS = Len(rtbProyPros.Text) + 1
 
                 rtbProyPros.SelectionStart = BUSC - 1
                 rtbProyPros.SelectionLength = SELPOS - BUSC

@@ -391,8 +391,124 @@ Public Class AsistenteCalculoTests
         Llama(Wiz, "btCAPPLAY_Click")
         Esperar(AddressOf FinDelCalculo)
         Assert.StartsWith(Format(Now, "dd/MM/yy"), Wiz.lbFecIni.Text)
-        Assert.Matches("^\d\d:\d\d:\d\d$", Wiz.lbTieTot.Text)
-        Assert.Matches("^\d\d:\d\d:\d\d$", Wiz.lbTieAct.Text)
+        For Each L As Label In {Wiz.lbFecIni, Wiz.lbTieTot, Wiz.lbTieAct}
+            Assert.Matches("\d\d:\d\d:\d\d", L.Text)
+            Assert.True(Tinta(L) > 0, L.Name)
+        Next
+    End Sub
+
+    'Puntos oscuros del control dibujado (Mono no dibuja el texto que no cabe)
+    Private Shared Function Tinta(ByVal C As Control) As Integer
+        Dim Bm As New Bitmap(C.Width, C.Height)
+        C.DrawToBitmap(Bm, New Rectangle(Point.Empty, C.Size))
+        Return Enumerable.Range(0, C.Width * C.Height).Count(Function(K) Bm.GetPixel(K Mod C.Width, K \ C.Width).GetBrightness < 0.5)
+    End Function
+
+    'Asunto 16.7: el mensaje entero queda en la ayuda emergente y en la etiqueta, que no tapa "Anterior"
+    <Fact>
+    Public Sub MensajeEnteroYAnteriorLegible()
+        Preparar(1)
+        Llama(Wiz, "btRemFile_Click")
+        Dim Msg As String = CAPRACALRIDOR.My.Resources.ModVentanas.ConPlayTxt27
+        Assert.Equal(Msg, Wiz.TtMensaje.GetToolTip(Wiz.lbMensaje))
+        Msg = CAPRACALRIDOR.My.Resources.ModVentanas.ConPlayTxt11
+        Assert.True(TextRenderer.MeasureText(Msg, Wiz.lbMensaje.Font, New Size(Wiz.lbMensaje.Width, 0), TextFormatFlags.WordBreak).Height <= Wiz.lbMensaje.Height)
+        Assert.False(Wiz.lbMensaje.Bounds.IntersectsWith(Wiz.btAnterior.Bounds))
+        Dim ConTexto As Integer = Tinta(Wiz.btAnterior)
+        Wiz.btAnterior.Text = ""
+        Assert.True(ConTexto > Tinta(Wiz.btAnterior))
+    End Sub
+
+    'Asunto 16.9: los controles del posproceso se usan: la calculadora da la fórmula que se aplica,
+    'y los vínculos abren su diálogo
+    <Fact>
+    Public Sub PosprocesoUsable()
+        Preparar(1)
+        Assert.True(Wiz.cbShapeDest.Enabled And Wiz.btCalShape1.Enabled And Wiz.btAgrVinc.Enabled)
+        Dim Abierto As Form = Nothing
+        Contestar(Sub(F)
+                      Abierto = F
+                      CType(F, frmSelCol).btCancelar.PerformClick()
+                  End Sub)
+        Llama(Wiz, "btAgrVinc_Click", Wiz.btAgrVinc)
+        Assert.IsType(Of frmSelCol)(Abierto)
+        Assert.Equal(0, Wiz.lbRelTablas.Items.Count)
+    End Sub
+
+    'Asunto 16.11: OK de la calculadora deja la fórmula y el asistente sigue atendiendo
+    <Fact>
+    Public Sub CalculadoraDevuelveLaFormulaYLiberaElAsistente()
+        Preparar(1)
+        Wiz.cbShapeDest.SelectedIndex = 0
+        Contestar(Sub(F)
+                      With CType(F, frmCalCam)
+                          .tbNomCampo.Text = "doble"
+                          .tbExpresion.Text = .TextoCampo(0, "VALFIS") & " * 2"
+                          .btOK.PerformClick()
+                      End With
+                  End Sub)
+        Llama(Wiz, "btCalShape1_Click", Wiz.btCalShape1)
+        Assert.Equal("DOBLE = [0|EDIF!VALFIS] * 2", Wiz.tbComando.Text)
+        Assert.True(Wiz.btAplicarFun1.Enabled)
+        Assert.True(Wiz.Enabled And FrmPrin.Enabled)
+    End Sub
+
+    'Asunto 16.10: Pausar y Detener se pueden usar mientras corre el cálculo
+    <Fact>
+    Public Sub PausarYDetenerMientrasCalcula()
+        Preparar(1, 2000)
+        Assert.False(Wiz.btCAPPAUSE.Enabled Or Wiz.btCAPSTOP.Enabled)
+        Llama(Wiz, "btCAPPLAY_Click")
+        Assert.True(Wiz.btCAPPAUSE.Enabled And Wiz.btCAPSTOP.Enabled)
+        Esperar(AddressOf FinDelCalculo)
+        Assert.False(Wiz.btCAPPAUSE.Enabled Or Wiz.btCAPSTOP.Enabled)
+    End Sub
+
+    'Asunto 16.12: la agrupación ve los campos de la exposición y suma VALFIS por polígono
+    <Fact>
+    Public Sub AgrupacionConLaCalculadora()
+        Preparar(1, 12)
+        Dim Pol As String = Path.Combine(Dir, "zonas")
+        EscribePoligonos(Pol, {New RectangleF(0, 0, 2.5, 10), New RectangleF(2.5, 0, 7.5, 10)})
+        Wiz.GetType.GetField("NomShaReunion2", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Wiz, Pol & ".shp")
+        Dim Tablas() As frmCalCam.TablaCalc = Nothing
+        Contestar(Sub(F)
+                      With CType(F, frmCalCam)
+                          Tablas = .Tablas
+                          .cbFuncion.SelectedIndex = 4
+                          .tbNomCampo.Text = "SUMVF"
+                          .tbExpresion.Text = .TextoCampo(1, "VALFIS")
+                          .btOK.PerformClick()
+                      End With
+                  End Sub)
+        Llama(Wiz, "btCalShape1_Click", Wiz.btCalShape2)
+        Assert.Contains("VALFIS", Tablas(1).Columnas)
+        Assert.NotEqual(Tablas(0).ID, Tablas(1).ID)
+        Llama(Wiz, "btAplicarFun2_Click")
+        Dim T As DataTable = ArchivosDePrueba.LeeTabla(Pol & ".dbf")
+        Assert.Equal({48.0, 108.0}, T.Rows.Cast(Of DataRow).Select(Function(R) CDbl(R("SUMVF"))).ToArray)
+    End Sub
+
+    'Asunto 16.13: "Rehacer bitácora" tras un cálculo rehace y muestra la bitácora
+    <Fact>
+    Public Sub RehacerBitacoraTrasElCalculo()
+        Preparar(1)
+        CalcularEscenario()
+        Llama(Wiz, "btResLog_Click")
+        Assert.Contains("* FIN", Wiz.rtbProyPros.Text)
+        Assert.Equal(CAPRACALRIDOR.My.Resources.ModVentanas.ConfForVis2, Wiz.lbMensaje.Text)
+    End Sub
+
+    'Asunto 16.15: Reiniciar borra todo lo que escribió el cálculo
+    <Fact>
+    Public Sub ReiniciarBorraLosArchivosDelCalculo()
+        Preparar(1)
+        CalcularEscenario()
+        Assert.True(File.Exists(Path.Combine(Dir, "p_Escenarios.res")))
+        Contestar(AddressOf PulsarSi)
+        Llama(Wiz, "btReiniciar_Click", Wiz.btReiniciar)
+        Assert.Equal(0.0, Proyecto.Totalcálculo)
+        Assert.Equal({"A1", "edif.dbf", "edif.shp", "f.fvu", "p.cpv"}, Directory.GetFileSystemEntries(Dir).Select(AddressOf Path.GetFileName).OrderBy(Function(X) X, StringComparer.Ordinal).ToArray)
     End Sub
 
     'Capa de polígonos rectangulares (.shp y .dbf con un campo ID)
