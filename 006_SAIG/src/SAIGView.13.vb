@@ -298,8 +298,8 @@ Partial Public Class SAIGView
             Dim LinP As Integer
             Dim ConFich As Integer
             Dim LinPL As PoliLinea
-            Dim valMin As Double = 1.0E+25
-            Dim valMax As Double = -1.0E+25
+            Dim valMin() As Double
+            Dim valMax() As Double
             '
             If newDx <= 0 Then Return False
             If newDy <= 0 Then Return False
@@ -308,8 +308,10 @@ Partial Public Class SAIGView
             If CampsEXP.Length <= 0 Then Return False
             '
             '' Generamos tantos ficheros como campos nos han definido desde la interfaz
-            ReDim FileNums(CampsEXP.Length - 1)
+            ' Each field keeps its own range.
+            ReDim FileNums(CampsEXP.Length - 1), valMin(CampsEXP.Length - 1), valMax(CampsEXP.Length - 1)
             For ConFich = 0 To CampsEXP.Length - 1
+                valMin(ConFich) = 1.0E+25 : valMax(ConFich) = -1.0E+25
                 tmpStr = NomFile & "[" & CampsEXP(ConFich) & "].grd"
                 FileNums(ConFich) = FreeFile()
                 FileOpen(FileNums(ConFich), tmpStr, OpenMode.Binary, OpenAccess.Write)
@@ -323,8 +325,8 @@ Partial Public Class SAIGView
                 FilePut(FileNums(ConFich), CDbl(LimMaxX))
                 FilePut(FileNums(ConFich), CDbl(LimMinY))
                 FilePut(FileNums(ConFich), CDbl(LimMaxY))
-                FilePut(FileNums(ConFich), CDbl(valMin))
-                FilePut(FileNums(ConFich), CDbl(valMax))
+                FilePut(FileNums(ConFich), CDbl(valMin(ConFich)))
+                FilePut(FileNums(ConFich), CDbl(valMax(ConFich)))
             Next
             '' ahora insertamos el resto de la cabecera
             colX = CShort((LimMaxX - LimMinX) / newDx)
@@ -358,8 +360,8 @@ Partial Public Class SAIGView
                                 Else
                                     tmpVal = CSng(TomFile)
                                 End If
-                                If valMin > tmpVal Then valMin = tmpVal
-                                If valMax < tmpVal Then valMax = tmpVal
+                                If valMin(ConFich) > tmpVal Then valMin(ConFich) = tmpVal
+                                If valMax(ConFich) < tmpVal Then valMax(ConFich) = tmpVal
                                 ' Cells are 4-byte Single values, while the min/max in the
                                 ' header are 8-byte Double.
                                 FilePut(FileNums(ConFich), CSng(tmpVal))
@@ -376,8 +378,8 @@ Partial Public Class SAIGView
                             tmpVal = 0
                             ' Zero-filled cells also take part in the range, so valMin is at
                             ' most 0 whenever any point misses all polylines.
-                            If valMin > tmpVal Then valMin = tmpVal
-                            If valMax < tmpVal Then valMax = tmpVal
+                            If valMin(ConFich) > tmpVal Then valMin(ConFich) = tmpVal
+                            If valMax(ConFich) < tmpVal Then valMax(ConFich) = tmpVal
                             FilePut(FileNums(ConFich), CSng(tmpVal))
                         Next
                     End If
@@ -397,15 +399,15 @@ Partial Public Class SAIGView
                 ' The header takes the counted ColP and LinP, not colX and colY. A Step loop
                 ' includes its end value, so a span of 20 with step 0.5 gives colX = 40 but
                 ' can write 41 cells per row. ColP holds the count of the last row, and every
-                ' row has the same count.
+                ' row has the same count. The upper limits are those of the last node written.
                 FilePut(FileNums(ConFich), CShort(ColP))
                 FilePut(FileNums(ConFich), CShort(LinP))
                 FilePut(FileNums(ConFich), CDbl(LimMinX))
-                FilePut(FileNums(ConFich), CDbl(LimMaxX))
+                FilePut(FileNums(ConFich), CDbl(LimMinX + (ColP - 1) * newDx))
                 FilePut(FileNums(ConFich), CDbl(LimMinY))
-                FilePut(FileNums(ConFich), CDbl(LimMaxY))
-                FilePut(FileNums(ConFich), CDbl(valMin))
-                FilePut(FileNums(ConFich), CDbl(valMax))
+                FilePut(FileNums(ConFich), CDbl(LimMinY + (LinP - 1) * newDy))
+                FilePut(FileNums(ConFich), CDbl(valMin(ConFich)))
+                FilePut(FileNums(ConFich), CDbl(valMax(ConFich)))
                 FileClose(FileNums(ConFich))
             Next
             Return True

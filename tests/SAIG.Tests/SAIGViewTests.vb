@@ -342,4 +342,23 @@ Public Class SAIGViewTests
     Public Sub CapaSinDatosDeExposicionNoEsInfraestructura()
         Assert.Equal(SAIGView.SiNO.No, CapaCuadros().Infraestructura)
     End Sub
+    <Fact>
+    Public Sub CamposAGrillasConSuRangoYSuExtension()
+        ' Two fields exported together at a step (0.4) that doesn't divide the 3 x 1 extent: each
+        ' file has its own field's range and the extent of the nodes it holds (0..2.8, 0..0.8)
+        ArchivosPrueba.EscribirPoligonos(Path.Combine(Dir, "cuadros"), New Double(,) {{0, 0, 1}, {2, 0, 1}}, {"A", "B"}, {1.5, 3})
+        ArchivosPrueba.EscribirDBF(Path.Combine(Dir, "cuadros.dbf"), {"VAL", "AREA"}, {"N"c, "N"c}, {8, 8}, {2, 2}, New List(Of String()) From {New String() {"1.50", "10.00"}, New String() {"3.00", "20.00"}})
+        Dim Cap As New SAIGView.Capa(Path.Combine(Dir, "cuadros.shp"))
+        SAIGView.Capas.Add(Cap)
+        Assert.True(Cap.ExportGRD(Path.Combine(Dir, "ras"), {"VAL", "AREA"}, 0.4, 0.4))
+        For Each Campo In {("VAL", 3.0), ("AREA", 20.0)}
+            Using L As New BinaryReader(File.OpenRead(Path.Combine(Dir, "ras[" & Campo.Item1 & "].grd")))
+                L.ReadBytes(4)
+                Assert.Equal({8S, 3S}, {L.ReadInt16, L.ReadInt16})
+                Dim Cab() As Double = Enumerable.Range(0, 6).Select(Function(K) L.ReadDouble).ToArray
+                Assert.Equal({0, 2.8, 0, 0.8, 0, Campo.Item2}, Cab.Select(Function(V) Math.Round(V, 6)))
+            End Using
+        Next
+    End Sub
+
 End Class
