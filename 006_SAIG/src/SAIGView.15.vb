@@ -540,6 +540,8 @@ Partial Public Class SAIGView
                     End If
                 End If
                 If Relleno Then Graficos.FillEllipse(Broc, RectF)
+                ' A point is too small to show its fill: its dot takes the fill's colour.
+                If Relleno And Sel <> TipoSelección.Borde And W <= 2 Then Lpz = New Pen(Broc)
                 If ConBorde Then Graficos.DrawEllipse(Lpz, RectF)
                 ' The label is Tag followed by "[ID]", centred on the circle.
                 If Not Cap.VerTag And Not Cap.VerID Then Exit Sub

@@ -511,6 +511,24 @@ Public Class AsistenteCalculoTests
         Assert.Equal({"A1", "edif.dbf", "edif.shp", "f.fvu", "p.cpv"}, Directory.GetFileSystemEntries(Dir).Select(AddressOf Path.GetFileName).OrderBy(Function(X) X, StringComparer.Ordinal).ToArray)
     End Sub
 
+    'Asunto 16.16: al terminar el cálculo los resultados se unen a la capa, y colorear por uno de
+    'ellos desde el árbol del proyecto pinta los puntos con su clase
+    <Fact>
+    Public Sub ColorearPorResultadosTrasElCalculo()
+        Preparar(1)
+        CalcularEscenario()
+        Dim C As SAIGView.Capa = SAIGView.Capas(0)
+        Dim Nodo As New TreeNode("PERFIS") With {.Name = "RESULTADOS_CAP_0_COLDAT_PERFIS(ESC 2)", .Tag = "PERFIS"}
+        FrmPrin.GetType.GetMethod("tvExpCal_NodeMouseDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(FrmPrin, {FrmPrin.tvExpCal, New TreeNodeMouseClickEventArgs(Nodo, MouseButtons.Left, 2, 0, 0)})
+        Assert.Equal("PERFIS(ESC 2)", C.FondoAsoc)
+        FrmPrin.saigConPLANO.Herramienta = SAIGView.Comandos.ZoomTotal
+        SAIGView.Grillas(0).Visible = False
+        SAIGView.Redibujar(True, True, True)
+        Dim Img As New Bitmap(FrmPrin.saigConPLANO.Imagen(False, False))
+        Dim Punto As Color = Img.GetPixel(CInt(SAIGView.Geo2DibX(1)), CInt(SAIGView.Geo2DibY(1)))
+        Assert.Equal(CType(C.CapCirculos(0).Brocha, SolidBrush).Color.ToArgb, Punto.ToArgb)
+    End Sub
+
     'Capa de polígonos rectangulares (.shp y .dbf con un campo ID)
     Private Shared Sub EscribePoligonos(ByVal Raiz As String, ByVal Rects() As RectangleF)
         Dim Largo As Integer = 50 + Rects.Length * (4 + 64)
