@@ -35,6 +35,7 @@ Public Class AsistenteCalculoTests
             SAIGView.Grillas.Add(G)
             G.Vulnerabilidad = Fvu
             G.SelRiesgo = SAIGView.SiNO.Si
+            Proyecto.EvenMulti(K - 1, 0) = 1
         Next
         Dim Pts(NumPuntos - 1) As PointType, Vals(NumPuntos - 1)() As Object
         For I As Integer = 0 To NumPuntos - 1
@@ -109,9 +110,8 @@ Public Class AsistenteCalculoTests
         Assert.True(Wiz.clbInfraestructura.GetItemChecked(0))
         Llama(Wiz, "btTemp_Click")
         Dim Tabla As DataTable = CType(Campo(Wiz, "SetDATOS"), DataSet).Tables(0)
-        'La primera amenaza queda fuera del cálculo: el .CPR lleva sólo la fila de la segunda
-        SAIGView.Grillas(0).SelRiesgo = SAIGView.SiNO.No
-        Tabla.Rows(0)("T01") = True : Tabla.Rows(0)("T02") = True
+        'La primera amenaza no está en ningún paso: el .CPR lleva sólo la fila de la segunda
+        Tabla.Rows(0)("T01") = False : Tabla.Rows(0)("T02") = False
         Tabla.Rows(1)("T01") = False : Tabla.Rows(1)("T02") = True
         Llama(Wiz, "btSiguiente_Click")
         Assert.Equal(1, Wiz.ContHOJA)
@@ -284,6 +284,250 @@ Public Class AsistenteCalculoTests
         Assert.Equal(N + 1, Wiz.clbPer.Items.Count)
     End Sub
 
+
+    'Aplica Accion al primer diálogo modal que se abra (mensaje, visor o calculadora) y se detiene
+    Private Shared Function Contestar(ByVal Accion As Action(Of Form)) As Timer
+        Dim T As New Timer With {.Interval = 200}
+        AddHandler T.Tick, Sub()
+                               Dim F As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(X) X.Modal AndAlso X.Visible)
+                               If F Is Nothing Then Exit Sub
+                               T.Stop()
+                               Accion(F)
+                           End Sub
+        T.Start()
+        Return T
+    End Function
+
+    Private Shared Sub PulsarSi(ByVal F As Form)
+        F.Controls.OfType(Of Button).First(Function(B) B.Text.Contains("Yes")).PerformClick()
+    End Sub
+
+    'Calcula el único escenario 2 de la primera amenaza y espera el fin
+    Private Sub CalcularEscenario()
+        Wiz.rbTipoAnal1.Checked = True
+        Wiz.cbAmeDeter.SelectedIndex = 0
+        Wiz.lbEscenario.SelectedIndex = 1
+        Llama(Wiz, "btCAPPLAY_Click")
+        Esperar(AddressOf FinDelCalculo)
+    End Sub
+
+    'Asunto 16.1: en el modo probabilístico calcula la amenaza activa en un paso de la matriz aunque
+    'nada la haya seleccionado, y no calcula si ninguna amenaza está activa
+    <Fact>
+    Public Sub ProbabilisticoCalculaLasAmenazasActivasEnLaMatriz()
+        Preparar(1)
+        SAIGView.Grillas(0).SelRiesgo = SAIGView.SiNO.No
+        Dim Tabla As DataTable = CType(Campo(Wiz, "SetDATOS"), DataSet).Tables(0)
+        Tabla.Rows(0)("T01") = False
+        Llama(Wiz, "btCAPPLAY_Click")
+        Assert.Equal(CAPRACALRIDOR.My.Resources.ModVentanas.ConPlayTxt15, Wiz.lbMensaje.Text)
+        Assert.False(File.Exists(Path.Combine(Dir, "p.cpr")))
+        Tabla.Rows(0)("T01") = True
+        Llama(Wiz, "btCAPPLAY_Click")
+        Esperar(AddressOf FinDelCalculo)
+        Assert.Equal("1 ", File.ReadAllLines(Path.Combine(Dir, "p.cpr"))(3))
+        Assert.True(Proyecto.Totalcálculo > 0)
+    End Sub
+
+    'Asunto 16.2: "+" muestra la caja del periodo nuevo y agrega lo escrito en ella
+    <Fact>
+    Public Sub AgregarMuestraLaCajaDelPeriodo()
+        Preparar(1)
+        Wiz.ContHOJA = 4
+        Llama(Wiz, "btSiguiente_Click")
+        Assert.False(Wiz.tbNewRet.Visible)
+        Llama(Wiz, "btAgregar_Click", Wiz.btAgregar)
+        Assert.True(Wiz.tbNewRet.Visible)
+        Assert.Same(Wiz.tbNewRet, Wiz.ActiveControl)
+        Wiz.tbNewRet.Text = "500"
+        Llama(Wiz, "btAgregar_Click", Wiz.btAgregar)
+        Assert.Contains("500", Wiz.clbPer.Items.Cast(Of String))
+    End Sub
+
+    'Asunto 16.3 y 4: cada botón abre la vulnerabilidad de la amenaza de su panel, y el visor se
+    'cierra con su botón
+    <Fact>
+    Public Sub CadaBotonAbreLaVulnerabilidadDeSuPanel()
+        Preparar(2)
+        Dim Fvu As String = SAIGView.Grillas(0).Vulnerabilidad, Otra As String = Path.Combine(Dir, "g.fvu")
+        File.Copy(Fvu, Otra)
+        SAIGView.Grillas(1).Vulnerabilidad = Otra
+        Wiz.rbTipoAnal1.Checked = True
+        Wiz.cbAmeDeter.SelectedIndex = 1
+        Dim Abiertos As New List(Of String)
+        For Each B As Button In {Wiz.btExpFunVun2, Wiz.btExpFunVun1}
+            Contestar(Sub(F)
+                          Abiertos.Add(CType(F, frmExpVul).FileAct)
+                          CType(F, frmExpVul).btCancel.PerformClick()
+                      End Sub)
+            Llama(Wiz, "btExpFunVun1_Click", B)
+        Next
+        Assert.Equal({Otra, Fvu}, Abiertos.ToArray)
+    End Sub
+
+    'Asunto 16.5: la bitácora de un escenario dice lo calculado, en su orden
+    <Fact>
+    Public Sub BitacoraDeUnEscenario()
+        Preparar(1, 12)
+        CalcularEscenario()
+        Dim L() As String = File.ReadAllLines(Path.Combine(Dir, "p.log")).Where(Function(X) X.Trim <> "").ToArray
+        Dim Linea = Function(Inicio As String) Array.FindIndex(L, Function(X) X.StartsWith(Inicio))
+        Assert.DoesNotContain(L, Function(X) X.Contains("multiamenaza"))
+        Assert.Contains(Format(Now, "dd/MM/yy"), L(Linea("Fecha del cálculo:")))
+        Assert.EndsWith("| 12", L(Linea("edif.shp")).TrimEnd)
+        Dim Ame As Integer = Linea(Path.GetFileName(SAIGView.Grillas(0).Archivo))
+        Assert.True(Linea("Archivos de amenaza") < Ame And Ame < Linea("f.fvu"))
+        Assert.Equal("2. " & SAIGView.Grillas(0).NomEscenario(1), L(Linea("Escenario") + 1))
+        'Tras la bitácora del asistente el cálculo agrega la suya
+        Assert.Equal("Fin de la bitácora.", L(Linea("* CALCULO") - 1))
+    End Sub
+
+    'Asunto 16.6: al terminar muestra la fecha de inicio y los tiempos
+    <Fact>
+    Public Sub TiemposDelCalculo()
+        Preparar(1)
+        Wiz.ContHOJA = 1
+        Llama(Wiz, "btSiguiente_Click")
+        Llama(Wiz, "btCAPPLAY_Click")
+        Esperar(AddressOf FinDelCalculo)
+        Assert.StartsWith(Format(Now, "dd/MM/yy"), Wiz.lbFecIni.Text)
+        For Each L As Label In {Wiz.lbFecIni, Wiz.lbTieTot, Wiz.lbTieAct}
+            Assert.Matches("\d\d:\d\d:\d\d", L.Text)
+            Assert.True(Tinta(L) > 0, L.Name)
+        Next
+    End Sub
+
+    'Puntos oscuros del control dibujado (Mono no dibuja el texto que no cabe)
+    Private Shared Function Tinta(ByVal C As Control) As Integer
+        Dim Bm As New Bitmap(C.Width, C.Height)
+        C.DrawToBitmap(Bm, New Rectangle(Point.Empty, C.Size))
+        Return Enumerable.Range(0, C.Width * C.Height).Count(Function(K) Bm.GetPixel(K Mod C.Width, K \ C.Width).GetBrightness < 0.5)
+    End Function
+
+    'Asunto 16.7: el mensaje entero queda en la ayuda emergente y en la etiqueta, que no tapa "Anterior"
+    <Fact>
+    Public Sub MensajeEnteroYAnteriorLegible()
+        Preparar(1)
+        Llama(Wiz, "btRemFile_Click")
+        Dim Msg As String = CAPRACALRIDOR.My.Resources.ModVentanas.ConPlayTxt27
+        Assert.Equal(Msg, Wiz.TtMensaje.GetToolTip(Wiz.lbMensaje))
+        Msg = CAPRACALRIDOR.My.Resources.ModVentanas.ConPlayTxt11
+        Assert.True(TextRenderer.MeasureText(Msg, Wiz.lbMensaje.Font, New Size(Wiz.lbMensaje.Width, 0), TextFormatFlags.WordBreak).Height <= Wiz.lbMensaje.Height)
+        Assert.False(Wiz.lbMensaje.Bounds.IntersectsWith(Wiz.btAnterior.Bounds))
+        Dim ConTexto As Integer = Tinta(Wiz.btAnterior)
+        Wiz.btAnterior.Text = ""
+        Assert.True(ConTexto > Tinta(Wiz.btAnterior))
+    End Sub
+
+    'Asunto 16.9: los controles del posproceso se usan: la calculadora da la fórmula que se aplica,
+    'y los vínculos abren su diálogo
+    <Fact>
+    Public Sub PosprocesoUsable()
+        Preparar(1)
+        Assert.True(Wiz.cbShapeDest.Enabled And Wiz.btCalShape1.Enabled And Wiz.btAgrVinc.Enabled)
+        Dim Abierto As Form = Nothing
+        Contestar(Sub(F)
+                      Abierto = F
+                      CType(F, frmSelCol).btCancelar.PerformClick()
+                  End Sub)
+        Llama(Wiz, "btAgrVinc_Click", Wiz.btAgrVinc)
+        Assert.IsType(Of frmSelCol)(Abierto)
+        Assert.Equal(0, Wiz.lbRelTablas.Items.Count)
+    End Sub
+
+    'Asunto 16.11: OK de la calculadora deja la fórmula y el asistente sigue atendiendo
+    <Fact>
+    Public Sub CalculadoraDevuelveLaFormulaYLiberaElAsistente()
+        Preparar(1)
+        Wiz.cbShapeDest.SelectedIndex = 0
+        Contestar(Sub(F)
+                      With CType(F, frmCalCam)
+                          .tbNomCampo.Text = "doble"
+                          .tbExpresion.Text = .TextoCampo(0, "VALFIS") & " * 2"
+                          .btOK.PerformClick()
+                      End With
+                  End Sub)
+        Llama(Wiz, "btCalShape1_Click", Wiz.btCalShape1)
+        Assert.Equal("DOBLE = [0|EDIF!VALFIS] * 2", Wiz.tbComando.Text)
+        Assert.True(Wiz.btAplicarFun1.Enabled)
+        Assert.True(Wiz.Enabled And FrmPrin.Enabled)
+    End Sub
+
+    'Asunto 16.10: Pausar y Detener se pueden usar mientras corre el cálculo
+    <Fact>
+    Public Sub PausarYDetenerMientrasCalcula()
+        Preparar(1, 2000)
+        Assert.False(Wiz.btCAPPAUSE.Enabled Or Wiz.btCAPSTOP.Enabled)
+        Llama(Wiz, "btCAPPLAY_Click")
+        Assert.True(Wiz.btCAPPAUSE.Enabled And Wiz.btCAPSTOP.Enabled)
+        Esperar(AddressOf FinDelCalculo)
+        Assert.False(Wiz.btCAPPAUSE.Enabled Or Wiz.btCAPSTOP.Enabled)
+    End Sub
+
+    'Asunto 16.12: la agrupación ve los campos de la exposición y suma VALFIS por polígono
+    <Fact>
+    Public Sub AgrupacionConLaCalculadora()
+        Preparar(1, 12)
+        Dim Pol As String = Path.Combine(Dir, "zonas")
+        EscribePoligonos(Pol, {New RectangleF(0, 0, 2.5, 10), New RectangleF(2.5, 0, 7.5, 10)})
+        Wiz.GetType.GetField("NomShaReunion2", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Wiz, Pol & ".shp")
+        Dim Tablas() As frmCalCam.TablaCalc = Nothing
+        Contestar(Sub(F)
+                      With CType(F, frmCalCam)
+                          Tablas = .Tablas
+                          .cbFuncion.SelectedIndex = 4
+                          .tbNomCampo.Text = "SUMVF"
+                          .tbExpresion.Text = .TextoCampo(1, "VALFIS")
+                          .btOK.PerformClick()
+                      End With
+                  End Sub)
+        Llama(Wiz, "btCalShape1_Click", Wiz.btCalShape2)
+        Assert.Contains("VALFIS", Tablas(1).Columnas)
+        Assert.NotEqual(Tablas(0).ID, Tablas(1).ID)
+        Llama(Wiz, "btAplicarFun2_Click")
+        Dim T As DataTable = ArchivosDePrueba.LeeTabla(Pol & ".dbf")
+        Assert.Equal({48.0, 108.0}, T.Rows.Cast(Of DataRow).Select(Function(R) CDbl(R("SUMVF"))).ToArray)
+    End Sub
+
+    'Asunto 16.13: "Rehacer bitácora" tras un cálculo rehace y muestra la bitácora
+    <Fact>
+    Public Sub RehacerBitacoraTrasElCalculo()
+        Preparar(1)
+        CalcularEscenario()
+        Llama(Wiz, "btResLog_Click")
+        Assert.Contains("* FIN", Wiz.rtbProyPros.Text)
+        Assert.Equal(CAPRACALRIDOR.My.Resources.ModVentanas.ConfForVis2, Wiz.lbMensaje.Text)
+    End Sub
+
+    'Asunto 16.15: Reiniciar borra todo lo que escribió el cálculo
+    <Fact>
+    Public Sub ReiniciarBorraLosArchivosDelCalculo()
+        Preparar(1)
+        CalcularEscenario()
+        Assert.True(File.Exists(Path.Combine(Dir, "p_Escenarios.res")))
+        Contestar(AddressOf PulsarSi)
+        Llama(Wiz, "btReiniciar_Click", Wiz.btReiniciar)
+        Assert.Equal(0.0, Proyecto.Totalcálculo)
+        Assert.Equal({"A1", "edif.dbf", "edif.shp", "f.fvu", "p.cpv"}, Directory.GetFileSystemEntries(Dir).Select(AddressOf Path.GetFileName).OrderBy(Function(X) X, StringComparer.Ordinal).ToArray)
+    End Sub
+
+    'Asunto 16.16: al terminar el cálculo los resultados se unen a la capa, y colorear por uno de
+    'ellos desde el árbol del proyecto pinta los puntos con su clase
+    <Fact>
+    Public Sub ColorearPorResultadosTrasElCalculo()
+        Preparar(1)
+        CalcularEscenario()
+        Dim C As SAIGView.Capa = SAIGView.Capas(0)
+        Dim Nodo As New TreeNode("PERFIS") With {.Name = "RESULTADOS_CAP_0_COLDAT_PERFIS(ESC 2)", .Tag = "PERFIS"}
+        FrmPrin.GetType.GetMethod("tvExpCal_NodeMouseDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(FrmPrin, {FrmPrin.tvExpCal, New TreeNodeMouseClickEventArgs(Nodo, MouseButtons.Left, 2, 0, 0)})
+        Assert.Equal("PERFIS(ESC 2)", C.FondoAsoc)
+        FrmPrin.saigConPLANO.Herramienta = SAIGView.Comandos.ZoomTotal
+        SAIGView.Grillas(0).Visible = False
+        SAIGView.Redibujar(True, True, True)
+        Dim Img As New Bitmap(FrmPrin.saigConPLANO.Imagen(False, False))
+        Dim Punto As Color = Img.GetPixel(CInt(SAIGView.Geo2DibX(1)), CInt(SAIGView.Geo2DibY(1)))
+        Assert.Equal(CType(C.CapCirculos(0).Brocha, SolidBrush).Color.ToArgb, Punto.ToArgb)
+    End Sub
 
     'Capa de polígonos rectangulares (.shp y .dbf con un campo ID)
     Private Shared Sub EscribePoligonos(ByVal Raiz As String, ByVal Rects() As RectangleF)
