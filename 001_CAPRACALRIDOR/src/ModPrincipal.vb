@@ -286,7 +286,8 @@ GC.WaitForPendingFinalizers()
       ' Whatever text remains is treated as a project file and opened only if it exists.
       Comando = BuscaReemplaza(Comando, Chr(34), "")
       If My.Computer.FileSystem.FileExists(Comando) Then
-        FrmPrin.Visible = True
+        'La ventana no se muestra antes de su ShowDialog (Mono la dejaría deshabilitada); el mapa vacío no tiene cambios
+        FrmPrin.saigConPLANO.Cambios = False
         FrmPrin.ActProyectosArbol(Comando)
       End If
     End If
