@@ -11,7 +11,18 @@ PROGRAMA=tests/CAPRACALRIDOR.Tests/bin/Debug/CAPRACALRIDOR.Tests.dll
 DLLS=$(ls tests/*/bin/Debug/*.Tests.dll | grep -v CAPRACALRIDOR.Tests.dll)
 # The tests read and write the program's settings (~/.mono/registry): they start from none.
 export HOME=$(mktemp -d)
-xvfb-run -a mono "$RUNNER" $DLLS -parallel none -noshadow
+# Mono 6.8 now and then aborts in native drawing code (libgdiplus/cairo); a run that ends by a signal,
+# not by a failed test, is run once more.
+correr() {
+  local R=0
+  xvfb-run -a mono "$RUNNER" "$@" -parallel none -noshadow || R=$?
+  if [ $R -ge 128 ]; then
+    echo "runner ended by signal ($R): running again"
+    R=0; xvfb-run -a mono "$RUNNER" "$@" -parallel none -noshadow || R=$?
+  fi
+  return $R
+}
+correr $DLLS
 for CLASE in $(sed -n 's/^Public Class \([A-Za-z0-9]*Tests\)\r\?$/\1/p' tests/CAPRACALRIDOR.Tests/*.vb); do
-  xvfb-run -a mono "$RUNNER" "$PROGRAMA" -class "CAPRACALRIDOR.Tests.$CLASE" -parallel none -noshadow
+  correr "$PROGRAMA" -class "CAPRACALRIDOR.Tests.$CLASE"
 done

@@ -120,6 +120,8 @@ Public Class AsistenteCalculoTests
         Llama(Wiz, "btCAPPLAY_Click")
         Llama(Wiz, "btCAPPAUSE_Click")
         Dim Hilo As Threading.Thread = Campo(Wiz, "PROSCalc")
+        'Suspend vuelve antes de que el hilo se detenga (SuspendRequested)
+        Esperar(Function() Hilo.ThreadState = Threading.ThreadState.Suspended, 10)
         Assert.Equal(Threading.ThreadState.Suspended, Hilo.ThreadState)
         Assert.Equal(CAPRACALRIDOR.My.Resources.ModVentanas.ConPlayTxt3, Wiz.lbMensaje.Text)
         Llama(Wiz, "btCAPPAUSE_Click")
