@@ -113,11 +113,7 @@ Public Class EventosVentanaTests
             For k = 1 To 2 : For m = 1 To 2
                     Dim Nom As String = "e" & e & "i" & k & "m" & m & ".grd"
                     Esc.AppendFormat("<Malla IDIntensidad=""{0}"" IDMomento=""{1}"">{2}</Malla>", k, m, Nom)
-                    Using W As New BinaryWriter(File.Create(Path.Combine(Dir, Nom)))
-                        W.Write(Encoding.ASCII.GetBytes("DSBB")) : W.Write(CShort(2)) : W.Write(CShort(2))
-                        For Each V In {0.0, 1.0, 0.0, 1.0, 1.0, 4.0} : W.Write(V) : Next
-                        For Each V In {1.0!, 2.0!, 3.0!, 4.0!} : W.Write(V * e * k) : Next
-                    End Using
+                    EscribeGRD(Path.Combine(Dir, Nom), 2, 2, {0, 1, 0, 1, 1, 4}, {1 * e * k, 2 * e * k, 3 * e * k, 4 * e * k})
             Next : Next
             Esc.Append("</ESCENARIO>")
         Next

@@ -6,17 +6,7 @@ Public Class ProgramaTests
 
     'Grilla Surfer binaria (DSBB) de 2 x 2 valores
     Private Shared Function GrillaPrueba(ByVal Dir As String) As String
-        Dim Arch As String = Path.Combine(Dir, "prueba.grd")
-        Using Esc As New BinaryWriter(File.Create(Arch))
-            Esc.Write("DSBB".ToCharArray) : Esc.Write(CShort(2)) : Esc.Write(CShort(2))
-            For Each V As Double In New Double() {-75, -74, 4, 5, 1, 4}
-                Esc.Write(V)
-            Next
-            For Each V As Single In New Single() {1, 2, 3, 4}
-                Esc.Write(V)
-            Next
-        End Using
-        Return Arch
+        Return EscribeGRD(Path.Combine(Dir, "prueba.grd"), 2, 2, {-75, -74, 4, 5, 1, 4}, {1, 2, 3, 4})
     End Function
 
     Private Shared Function DirPrueba() As String

@@ -65,17 +65,7 @@ Public Class VentanaPrincipalTests
 
     ''' <summary> Una grilla DSBB de 3 x 3 sobre [0, 10]² con valores 1..9 </summary>
     Private Shared Function Grilla(ByVal Dir As String) As String
-        Dim Arch As String = Path.Combine(Dir, "malla.grd")
-        Using Esc As New BinaryWriter(File.Create(Arch))
-            Esc.Write("DSBB".ToCharArray) : Esc.Write(CShort(3)) : Esc.Write(CShort(3))
-            For Each V As Double In New Double() {0, 10, 0, 10, 1, 9}
-                Esc.Write(V)
-            Next
-            For V As Integer = 1 To 9
-                Esc.Write(CSng(V))
-            Next
-        End Using
-        Return Arch
+        Return EscribeGRD(Path.Combine(Dir, "malla.grd"), 3, 3, {0, 10, 0, 10, 1, 9}, {1, 2, 3, 4, 5, 6, 7, 8, 9})
     End Function
 
     ''' <summary> Una capa de exposición de dos puntos </summary>

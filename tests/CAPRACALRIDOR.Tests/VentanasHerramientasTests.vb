@@ -203,16 +203,7 @@ Public Class VentanasHerramientasTests
     <Fact>
     Public Sub PropiedadesDeGrillaMaximoIgualAlMedio()
         Dim Dir As String = Carpeta()
-        Dim Arch As String = Path.Combine(Dir, "malla.grd")
-        Using Esc As New BinaryWriter(File.Create(Arch))
-            Esc.Write("DSBB".ToCharArray) : Esc.Write(CShort(2)) : Esc.Write(CShort(2))
-            For Each V As Double In New Double() {0, 10, 0, 10, 1, 4}
-                Esc.Write(V)
-            Next
-            For V As Single = 1 To 4
-                Esc.Write(V)
-            Next
-        End Using
+        Dim Arch As String = EscribeGRD(Path.Combine(Dir, "malla.grd"), 2, 2, {0, 10, 0, 10, 1, 4}, {1, 2, 3, 4})
         Dim Gri As New SAIG.SAIGView.Grilla(Arch)
         SAIG.SAIGView.Grillas.Add(Gri)
         Using C As New frmVenConf
@@ -294,16 +285,7 @@ Public Class VentanasHerramientasTests
     '15.10 Propiedades de la grilla: seis rangos entre 0, 150 y 300 terminan en el máximo escrito
     <Fact>
     Public Sub GrillaConRangosParesTerminaEnElMaximo()
-        Dim Arch As String = Path.Combine(Carpeta(), "malla.grd")
-        Using Esc As New BinaryWriter(File.Create(Arch))
-            Esc.Write("DSBB".ToCharArray) : Esc.Write(CShort(2)) : Esc.Write(CShort(2))
-            For Each V As Double In New Double() {0, 10, 0, 10, 0, 300}
-                Esc.Write(V)
-            Next
-            For Each V As Single In New Single() {0, 100, 200, 300}
-                Esc.Write(V)
-            Next
-        End Using
+        Dim Arch As String = EscribeGRD(Path.Combine(Carpeta(), "malla.grd"), 2, 2, {0, 10, 0, 10, 0, 300}, {0, 100, 200, 300})
         FrmPrin.LoadFiles({Arch})
         Dim Gri As SAIG.SAIGView.Grilla = SAIG.SAIGView.Grillas(SAIG.SAIGView.Grillas.Count)
         FrmPrin.ObjEdit = Gri

@@ -66,6 +66,20 @@ Friend Module ArchivosDePrueba
         Return Archivo
     End Function
 
+    ''' <summary> Una grilla DSBB: encabezado Xlo, Xhi, Ylo, Yhi, Zlo, Zhi y Nx * Ny valores, fila a fila desde Ylo </summary>
+    Function EscribeGRD(ByVal Archivo As String, ByVal Nx As Short, ByVal Ny As Short, ByVal Limites() As Double, ByVal Valores() As Single) As String
+        Using Esc As New BinaryWriter(File.Create(Archivo))
+            Esc.Write("DSBB".ToCharArray) : Esc.Write(Nx) : Esc.Write(Ny)
+            For Each V As Double In Limites
+                Esc.Write(V)
+            Next
+            For Each V As Single In Valores
+                Esc.Write(V)
+            Next
+        End Using
+        Return Archivo
+    End Function
+
     ''' <summary> Una capa de puntos: .shp y su .dbf con los campos dados </summary>
     Sub EscribeExposicion(ByVal Raiz As String, ByVal Puntos() As PointType, ByVal Campos() As String, ByVal Valores()() As Object)
         Using BW As New BinaryWriter(File.Create(Raiz & ".shp"))
