@@ -364,9 +364,11 @@ Salir:
         Code = BuscaReemplaza(Code, "PI()", Math.PI)
         Code = BuscaReemplaza(Code, "RND()", Rnd())
         ' Rewrites scientific notation into plain operators, e.g. "1.5E-3" becomes
-        ' "1.5*(10^(-3))". A sign is accepted only directly after the E.
+        ' "1.5*(10^(-3))". A sign is accepted only directly after the E; an E that does not follow
+        ' a number's digit and lead an exponent belongs to a name (EXP, AREA).
         Tmp = InStr(Code, "E")
         Do While Tmp > 0
+            If Not Mid(Code, Tmp - 1, 1) Like "[0-9.]" Or Not Mid(Code, Tmp + 1, 1) Like "[-+0-9]" Then Tmp = InStr(Tmp + 1, Code, "E") : Continue Do
             For F = Tmp + 1 To Len(Code)
                 Car = Mid(Code, F, 1)
                 Stack = Car = "+" And F = Tmp + 1
@@ -378,7 +380,7 @@ Salir:
                     Exit For
                 End If
             Next
-            Tmp = InStr(Code, "E")
+            Tmp = InStr(Tmp + 1, Code, "E")
         Loop
 
         '***PASO 1: CODIFICAR EXPRESION

@@ -14,7 +14,7 @@ Namespace WELTEZO.Capra
         Public Shared Function Lee(ByVal Archivo As String, ByVal Avance As Action(Of Double)) As List(Of PointType)
             Dim Lista As New List(Of PointType)
             Using FS As New FileStream(Archivo, FileMode.Open, FileAccess.Read, FileShare.Read), BR As New BinaryReader(FS)
-                If FS.Length < 100 OrElse EnteroGrande(BR) <> 9994 Then Throw New InvalidDataException("Not a shapefile: " & Archivo)
+                If FS.Length < 100 OrElse EnteroGrande(BR) <> 9994 Then Throw New InvalidDataException("No es un shapefile: " & Archivo)
                 FS.Position = 100
                 Dim Ultimo As Integer = -1
                 While FS.Position + 8 <= FS.Length
@@ -32,7 +32,7 @@ Namespace WELTEZO.Capra
                             Dim Xmax As Double = BR.ReadDouble(), Ymax As Double = BR.ReadDouble()
                             Lista.Add(New PointType((Xmin + Xmax) / 2, (Ymin + Ymax) / 2, 0))
                         Case Else
-                            Throw New InvalidDataException("Unknown shape type " & Tipo & " in " & Archivo)
+                            Throw New InvalidDataException("Tipo de figura desconocido " & Tipo & " en " & Archivo)
                     End Select
                     FS.Position = Inicio + Largo
                     If Avance IsNot Nothing Then

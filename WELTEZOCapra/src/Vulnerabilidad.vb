@@ -175,7 +175,13 @@ Namespace WELTEZO.Capra
 
         ''' <summary> Lee un archivo .fvu </summary>
         Public Shared Function LeeFVU(ByVal Archivo As String) As VulnerabilityItem
-            Dim Item As VulnerabilityItem = DesdeXml(XDocument.Load(Archivo).Root)
+            Dim Doc As XDocument
+            Try
+                Doc = XDocument.Load(Archivo)
+            Catch ex As Xml.XmlException
+                Throw New InvalidDataException("No es una función de vulnerabilidad: el archivo no es XML", ex)
+            End Try
+            Dim Item As VulnerabilityItem = DesdeXml(Doc.Root)
             Item.FileName = Archivo
             Return Item
         End Function
@@ -189,7 +195,7 @@ Namespace WELTEZO.Capra
         Friend Shared Function DesdeXml(ByVal Raiz As XElement) As VulnerabilityItem
             Dim Item As New VulnerabilityItem
             If Raiz.Name.LocalName <> "VulnerabilityItem" Then
-                Throw New InvalidDataException("Not a vulnerability function: <" & Raiz.Name.LocalName & ">")
+                Throw New InvalidDataException("No es una función de vulnerabilidad: <" & Raiz.Name.LocalName & ">")
             End If
             Item.Description = Texto(Raiz.Element("Description"))
             Item.HazardType = LeeEnum(Of TipoAmenaza)(Raiz.Element("HazardType"), Item.HazardType)
@@ -296,7 +302,7 @@ Namespace WELTEZO.Capra
             Dim Raiz As XElement = XDocument.Load(Archivo).Root
             Dim Carpeta As String = Path.GetDirectoryName(Path.GetFullPath(Archivo))
             If Raiz.Name.LocalName <> "VulnerabilidadCAPRA" Then
-                Throw New InvalidDataException("Not a vulnerability library: <" & Raiz.Name.LocalName & ">")
+                Throw New InvalidDataException("No es una biblioteca de funciones de vulnerabilidad: <" & Raiz.Name.LocalName & ">")
             End If
             mvarClaves.Clear()
             mvarElementos.Clear()

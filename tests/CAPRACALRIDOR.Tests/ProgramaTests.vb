@@ -65,6 +65,18 @@ Public Class ProgramaTests
         Assert.Equal(4, ModPrincipal.PosSwitch("/x /r ""/root/a.cpr""", "/R"))
     End Sub
 
+    'La calculadora de campos: EXP( y los nombres con E no son notación científica; 1.5E2 sí
+    <Fact>
+    Public Sub EvaluarDistingueExponenteDeNombres()
+        Dim Err, ErrPOB As TipErrorEvaluar
+        Assert.Equal(Math.E, Evaluar("EXP(1)", 0, Err), 12)
+        Assert.Equal(150.0, Evaluar("1.5E2 + 1E-1 * 0", 0, Err))
+        Evaluar("AREA", 0, Err)
+        Evaluar("POB", 0, ErrPOB)
+        Assert.Equal(TipErrorEvaluar.Numero_Invalido, Err)
+        Assert.Equal(ErrPOB, Err)
+    End Sub
+
     'Un error que escapa de la ventana principal (Main lo atrapa así) llega al informe
     <Fact>
     Public Sub ErrorNoControladoLlegaAlInformeDeErrores()

@@ -190,6 +190,17 @@ Public Class EditorTests
         Assert.Equal({"Nueva"}, Formas.Principal.lbCurvas.Items.Cast(Of String).ToArray)
     End Sub
 
+    'Un archivo que no es función de vulnerabilidad no se lista y el mensaje está en español
+    <Fact>
+    Public Sub ArchivoQueNoEsFuncionSeAvisaEnEspanol()
+        Dim Arch As String = Path.Combine(DirPrueba(), "texto.fvu")
+        File.WriteAllText(Arch, "no es XML")
+        FunVuls = {}
+        Formas.Principal.AbrirCurvas({Arch})
+        Assert.Equal(0, Formas.Principal.lbCurvas.Items.Count)
+        Assert.Equal("texto.fvu: No es una función de vulnerabilidad: el archivo no es XML", Formas.Principal.tsslMensaje.Text)
+    End Sub
+
     '4. La vista de metadatos de la curva abierta, con sus títulos
     <Fact>
     Public Sub MetadatosDeLaCurvaAbiertaConSusTitulos()
