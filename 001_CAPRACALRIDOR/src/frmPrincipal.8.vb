@@ -335,6 +335,7 @@ Partial Public Class frmPrincipal
                     DataGrids(i).Parent = TP
                     DataGrids(i).Enabled = True
                     DataGrids(i).AllowNavigation = True
+                    DataGrids(i).Visible = True
                     DataGrids(i).Parent = TP
                     ' The three combos and DBFDataGRIDs are filled in the same order, so combo
                     ' index n refers to DBFDataGRIDs(n).
