@@ -155,6 +155,9 @@ Partial Public Class frmConfCAL
         For I = 0 To Proyecto.NumEven
             ' Step columns are Boolean, so width is set through the base column style.
             dgTempor.TableStyles(0).GridColumnStyles("T" & Format(I + 1, "00")).Width = 30
+            ' Mono's check column starts as if row 0 were being edited and draws that cell empty;
+            ' ending that edit draws the value.
+            If SetDATOS.Tables(0).Rows.Count > 0 Then dgTempor.EndEdit(dgTempor.TableStyles(0).GridColumnStyles("T" & Format(I + 1, "00")), 0, True)
         Next
         dgTempor.Controls(0).Enabled = True
         dgTempor.Controls(1).Enabled = True

@@ -406,6 +406,15 @@ Public Class AsistenteCalculoTests
         Return Enumerable.Range(0, C.Width * C.Height).Count(Function(K) Bm.GetPixel(K Mod C.Width, K \ C.Width).GetBrightness < 0.5)
     End Function
 
+    'Asunto 22.9: al abrir el asistente la matriz muestra marcado el paso activo de la primera fila
+    <Fact>
+    Public Sub MatrizMuestraElPasoActivo()
+        Preparar(1)
+        Dim Marcado As Integer = Tinta(Wiz.dgTempor)
+        CType(Campo(Wiz, "SetDATOS"), DataSet).Tables(0).Rows(0)("T01") = False
+        Assert.True(Marcado > Tinta(Wiz.dgTempor))
+    End Sub
+
     'Asunto 16.7: el mensaje entero queda en la ayuda emergente y en la etiqueta, que no tapa "Anterior"
     <Fact>
     Public Sub MensajeEnteroYAnteriorLegible()
