@@ -70,11 +70,11 @@ Partial Public Class frmVenConf
                 tDes = PalEdit.TotalRangos - 1
                 Select Case Dentro
                     Case 0
-                        ' The steps are split as the ranges are below, at Fix(tDes / 2): 9 steps
-                        ' give 5 above the medium and 4 below it.
-                        tOri = ValNum(tbShpMaxRanPal.Text) : temp = ValNum(tbShpMedRanPal.Text) : tDes = tDes - Fix(tDes / 2)
+                        ' The steps are split as the ranges are below, at the medium's index tDes / 2
+                        ' rounded half to even: 9 steps give 5 above the medium and 4 below it.
+                        tOri = ValNum(tbShpMaxRanPal.Text) : temp = ValNum(tbShpMedRanPal.Text) : tDes = tDes - CInt(tDes / 2)
                     Case 1
-                        tOri = ValNum(tbShpMedRanPal.Text) : temp = ValNum(tbShpMinRanPal.Text) : tDes = Fix(tDes / 2)
+                        tOri = ValNum(tbShpMedRanPal.Text) : temp = ValNum(tbShpMinRanPal.Text) : tDes = CInt(tDes / 2)
                     Case 2
                         tOri = ValNum(tbShpMaxRanPal.Text) : temp = ValNum(tbShpMinRanPal.Text)
                 End Select
@@ -97,20 +97,20 @@ Partial Public Class frmVenConf
                                 ' With 11 ranges the split is 5: indices 0 to 4 climb from the
                                 ' minimum and indices 5 to 10 climb from the medium, so Rangos(5)
                                 ' = 50 and Rangos(10) = 100.
-                                If Dentro < Fix((PalEdit.TotalRangos - 1) / 2) Then
+                                If Dentro < CInt((PalEdit.TotalRangos - 1) / 2) Then
                                     PalEdit.Rangos(Dentro) = anch(1) * Dentro + bajo(1)
                                 Else
-                                    PalEdit.Rangos(Dentro) = anch(0) * (Dentro - Fix((PalEdit.TotalRangos - 1) / 2)) + bajo(0)
+                                    PalEdit.Rangos(Dentro) = anch(0) * (Dentro - CInt((PalEdit.TotalRangos - 1) / 2)) + bajo(0)
                                 End If
                             End If
                         Case 1
                             If conRan = 1 Then
                                 PalEdit.Rangos(Dentro) = anch(2) * Dentro + bajo(2)
                             Else
-                                If Dentro < Fix((PalEdit.TotalRangos - 1) / 2) Then
+                                If Dentro < CInt((PalEdit.TotalRangos - 1) / 2) Then
                                     PalEdit.Rangos(Dentro) = anch(1) * Dentro + bajo(1)
                                 Else
-                                    PalEdit.Rangos(Dentro) = anch(0) * (Dentro - Fix((PalEdit.TotalRangos - 1) / 2)) + bajo(0)
+                                    PalEdit.Rangos(Dentro) = anch(0) * (Dentro - CInt((PalEdit.TotalRangos - 1) / 2)) + bajo(0)
                                 End If
                             End If
                         ' Modes 3 and 4 set only the two end values and leave the loop early.

@@ -122,6 +122,7 @@ Partial Public Class SAIGView
 
                             '/////////////// ASIGNAR DATOS DE LA PALETA DE COLORES ////////////////
                             If Ij = 3 Or Ij = 5 Then 'Paleta usada para el color de Objetos
+                                PalCOL.CapaAsociada = Me
                                 numInt = PalCOL.TotalRangos - 1
                                 For l = 0 To numInt
                                     PalCOL.Lapiz(l).Brush = PalCOL.Brocha(l)

@@ -282,6 +282,27 @@ Public Class VentanasHerramientasTests
         End Using
     End Sub
 
+    'Propiedades de la capa cargada: cuatro rangos recolorean cada objeto por su valor y el medio escrito queda como límite medio
+    <Fact>
+    Public Sub CapaCargadaConCuatroRangos()
+        FrmPrin.LoadFiles({VentanaPrincipalTests.Capa(Carpeta())})
+        Dim Cap As SAIG.SAIGView.Capa = SAIG.SAIGView.Capas(SAIG.SAIGView.Capas.Count)
+        FrmPrin.ObjEdit = Cap
+        FrmPrin.btConProp_Click(FrmPrin.btConProp, EventArgs.Empty)
+        Using C As frmVenConf = Application.OpenForms.OfType(Of frmVenConf).First
+            C.btShpActCam.PerformClick()
+            C.cbShpFondo.SelectedIndex = C.cbShpFondo.Items.IndexOf("VALFIS")
+            C.btRedib.PerformClick()
+            C.tbShpRanPal.Text = "4"
+            C.cbShpConRan1.Checked = True : C.cbShpConRan2.Checked = True : C.cbShpConRan3.Checked = True
+            C.tbShpMaxRanPal.Text = "2000" : C.tbShpMedRanPal.Text = "1500" : C.tbShpMinRanPal.Text = "1000"
+            C.cbShpConRan1.BackColor = Color.Red : C.cbShpConRan3.BackColor = Color.Cyan
+            C.btRedib.PerformClick()
+            Assert.Equal("1500", C.tbShpMedRanPal.Text)
+            Assert.Equal(Cap.PalCOLOR.Brocha(2).Color.ToArgb, CType(Cap.CapCirculos(1).Brocha, SolidBrush).Color.ToArgb)
+        End Using
+    End Sub
+
     '15.10 Propiedades de la grilla: seis rangos entre 0, 150 y 300 terminan en el máximo escrito
     <Fact>
     Public Sub GrillaConRangosParesTerminaEnElMaximo()
