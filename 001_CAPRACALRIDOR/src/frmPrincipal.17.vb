@@ -507,7 +507,8 @@ Partial Public Class frmPrincipal
     '-------------------------------------------------------------------
     'Cambia en el bloque del mapa (desde Inicio) cada ruta guardada
     '(longitud Integer y caracteres) por la nueva, y corre las
-    'posiciones del índice final (Long, base 1) de grillas y capas
+    'posiciones del índice final (Long, base 1) de grillas y capas y
+    'las que cada capa y grilla guarda al final de su registro
     '-------------------------------------------------------------------
     Private Function RutasMapa(ByVal Datos() As Byte, ByVal Inicio As Integer, ByVal Nuevos As Dictionary(Of String, String)) As Byte()
         Dim Cambios As New SortedDictionary(Of Integer, KeyValuePair(Of Integer, Byte()))
@@ -545,6 +546,8 @@ Partial Public Class frmPrincipal
                 If Cam.Key < Valor - 1 Then Corr += Cam.Value.Value.Length - Cam.Value.Key
             Next
             BitConverter.GetBytes(Valor + Corr).CopyTo(Datos, I)
+            'Par (inicio, fin): el registro termina con los dos; el lector busca el siguiente desde el fin
+            If (Datos.Length - 22 - I) Mod 16 = 8 Then Array.Copy(Datos, I - 8, Datos, Valor + Corr - 9, 16)
         Next
         Return Datos
     End Function

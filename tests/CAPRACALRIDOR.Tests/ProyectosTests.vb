@@ -106,6 +106,28 @@ Public Class ProyectosTests
         Assert.Equal(Antes, Recientes())
     End Sub
 
+    '6. El proyecto exportado (rutas de otra longitud) abre con todas sus capas y grillas
+    <Fact>
+    Public Sub ProyectoExportadoAbreConTodasSusCapas()
+        Dim F As frmPrincipal = VentanaPrincipalTests.Ventana()
+        Dim Dir As String = Carpeta(), Destino As String = Path.Combine(Carpeta(), "copia")
+        F.LoadFiles({VentanaPrincipalTests.Capa(Dir, "a"), VentanaPrincipalTests.Capa(Dir, "b"),
+                     EscribeGRD(Path.Combine(Dir, "a.grd"), 2, 2, {0, 10, 0, 10, 1, 4}, {1, 2, 3, 4}), EscribeGRD(Path.Combine(Dir, "b.grd"), 2, 2, {0, 10, 0, 10, 1, 4}, {1, 2, 3, 4})})
+        Assert.True(Proyecto.Save(Path.Combine(Dir, "p1.cpv")))
+        F.fbdBuscaDirs.SelectedPath = Destino
+        Dim Textos As New List(Of String)
+        Dim T As Timer = VentanaPrincipalTests.Responder(Textos, "OK")
+        Try
+            F.mnuEXPPro2Dir.PerformClick()
+            F.AbrirPROYECTO(Path.Combine(Destino, "p1.cpv"))
+        Finally
+            T.Stop()
+        End Try
+        Assert.Equal(1, SAIG.SAIGView.Capas.Count)
+        Assert.Equal(1, SAIG.SAIGView.Grillas.Count)
+        Assert.Equal(1, SAIG.SAIGView.Capas(1).CapCirculos.Count)
+    End Sub
+
     Private Shared Function Todos(ByVal C As Control) As IEnumerable(Of Control)
         Return C.Controls.Cast(Of Control).SelectMany(Function(H) {H}.Concat(Todos(H)))
     End Function
