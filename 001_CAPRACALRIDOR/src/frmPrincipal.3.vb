@@ -376,6 +376,9 @@ CalculosTablaGrid:
         Dim A As Integer
         Dim X As Integer
 
+        ' The selection is dropped first: removing the selected node would select the next one,
+        ' whose tag may name a layer that is gone.
+        ArbolCapas.SelectedNode = Nothing
         ArbolCapas.Nodes.Clear()
 
         ' DistArbol runs before CapaEst is read, because the nodes are built from that structure.

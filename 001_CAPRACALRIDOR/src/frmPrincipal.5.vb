@@ -366,9 +366,11 @@ Partial Public Class frmPrincipal
             elform.Visible = False
 
             System.Windows.Forms.Application.DoEvents()
+            ' The border goes first: placing the panel then lays out its anchored buttons (^, X)
+            ' in the client area that the border leaves.
+            Quepanel.BorderStyle = BorderStyle.Fixed3D
             Quepanel.Parent = tscContFONDO.ContentPanel
             Quepanel.Dock = PanelDock
-            Quepanel.BorderStyle = BorderStyle.Fixed3D
             ' Hidden and shown again, the panel moved out of the hidden form draws its controls.
             If Quepanel.Visible Then Quepanel.Hide() : Quepanel.Show()
             elform.OmitirCLOSE = True

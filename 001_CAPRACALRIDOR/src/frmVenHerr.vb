@@ -26,7 +26,7 @@ Public Class frmVenHerr
         ElseIf Me.Tag = "pnAsisCALC" Then
             Pane = FrmPrin.pnAsisCALC : dock1 = Pane.Dock
         End If
-        Me.Visible = False : Pane.Parent = FrmPrin.tscContFONDO.ContentPanel : Pane.Dock = dock1 : Pane.BorderStyle = BorderStyle.Fixed3D
+        Me.Visible = False : Pane.BorderStyle = BorderStyle.Fixed3D : Pane.Parent = FrmPrin.tscContFONDO.ContentPanel : Pane.Dock = dock1
         ' Hidden and shown again, the panel moved out of the hidden form draws its controls.
         If Pane.Visible Then Pane.Hide() : Pane.Show()
         Para = False

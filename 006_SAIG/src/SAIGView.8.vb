@@ -735,6 +735,8 @@ Partial Public Class SAIGView
             Dim posPaleEsc() As Point
             Dim visiPaleC() As Boolean
             Dim visiPaleEsc() As Boolean
+            ' The visibility switched and put back for the overview is no change of the map.
+            Dim CamAnt As Boolean = CamCONF
 
             CancelarUndo = True
 
@@ -850,6 +852,7 @@ Partial Public Class SAIGView
             ' replaced by the redraw.
             ImaResp = PlanoAux
             PlanoAux = Nothing
+            CamCONF = CamAnt
             CancelarUndo = False
         End Sub
 

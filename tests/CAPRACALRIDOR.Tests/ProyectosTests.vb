@@ -106,6 +106,49 @@ Public Class ProyectosTests
         Assert.Equal(Antes, Recientes())
     End Sub
 
+    '6. Nuevo proyecto tras uno con capas: el árbol de capas queda vacío, como el mapa
+    <Fact>
+    Public Sub NuevoProyectoVaciaElArbolDeCapas()
+        Dim F As frmPrincipal = VentanaPrincipalTests.Ventana()
+        Dim Dir As String = Carpeta()
+        F.LoadFiles({VentanaPrincipalTests.Capa(Dir, "a"), VentanaPrincipalTests.Capa(Dir, "b")})
+        F.ArbolCapas.SelectedNode = F.ArbolCapas.Nodes(0)
+        Proyecto.Cambios = False
+        Dim T As New Timer With {.Interval = 200}
+        AddHandler T.Tick, Sub()
+                               For Each N As frmNewPROY In Application.OpenForms.OfType(Of frmNewPROY).ToList
+                                   T.Stop() : N.tbNomProy.Text = Path.Combine(Dir, "nuevo.cpv") : N.btOK.PerformClick()
+                               Next
+                           End Sub
+        T.Start()
+        Try
+            F.mnuNueProy.PerformClick()
+        Finally
+            T.Stop()
+        End Try
+        Assert.Equal(0, F.ArbolCapas.Nodes.Count)
+    End Sub
+
+    '7. Un proyecto abierto con Abrir no tiene cambios sin guardar; cargar una capa sí es un cambio
+    <Fact>
+    Public Sub ProyectoAbiertoNoTieneCambios()
+        Dim F As frmPrincipal = VentanaPrincipalTests.Ventana()
+        Dim Dir As String = Carpeta(), P As String = Path.Combine(Dir, "p.cpv")
+        F.LoadFiles({VentanaPrincipalTests.Capa(Dir, "a")})
+        Assert.True(Proyecto.Save(P))
+        Proyecto.Close()
+        Dim T As Timer = VentanaPrincipalTests.ResponderArchivo(P)
+        Try
+            F.mnuAbrProy.PerformClick()
+        Finally
+            T.Stop()
+        End Try
+        Assert.Equal(P, Proyecto.Archivo)
+        Assert.False(Proyecto.Cambios)
+        F.LoadFiles({VentanaPrincipalTests.Capa(Dir, "b")})
+        Assert.True(Proyecto.Cambios)
+    End Sub
+
     Private Shared Function Todos(ByVal C As Control) As IEnumerable(Of Control)
         Return C.Controls.Cast(Of Control).SelectMany(Function(H) {H}.Concat(Todos(H)))
     End Function

@@ -216,7 +216,7 @@ Public Class VentanaPrincipalTests
     End Sub
 
     ''' <summary> Contesta el diálogo de archivo que se abra con el nombre dado (cuadro de nombre editable y botón Guardar/Abrir) </summary>
-    Private Shared Function ResponderArchivo(ByVal Archivo As String) As Timer
+    Friend Shared Function ResponderArchivo(ByVal Archivo As String) As Timer
         Dim T As New Timer With {.Interval = 200}
         AddHandler T.Tick, Sub()
                                For Each F As Form In Application.OpenForms
@@ -519,13 +519,35 @@ Public Class VentanaPrincipalTests
         Dim Panel As Control = F.tscContFONDO.ContentPanel
         If Not F.pnExpDat.Visible Then F.mnuVerExpDat.PerformClick()
         Dim Orden = Panel.Controls.Cast(Of Control).ToList
+        Dim Lugar As Integer = F.btCerrarWIN2.Left
+        F.btDesWIN2.PerformClick() : F.btDesWIN2.PerformClick() 'fuera y de vuelta con ^: sus botones no se corren
         F.btDesWIN2.PerformClick()
         Assert.IsType(Of frmVenHerr)(F.pnExpDat.Parent)
         F.OwnedForms.OfType(Of frmVenHerr).First.Close()
         Assert.Equal(Orden, Panel.Controls.Cast(Of Control).ToList)
+        Assert.Equal(Lugar, F.btCerrarWIN2.Left)
         Assert.True(F.tsbExpDat.Checked)
         F.btCerrarWIN2.PerformClick()
         Assert.False(F.tsbExpDat.Checked)
+    End Sub
+
+    '15.15 Capas: quitar (Sí) una capa que no es la última la quita sin la ventana de error; queda la otra
+    <Fact>
+    Public Sub QuitarUnaCapaQueNoEsLaUltima()
+        Dim F As frmPrincipal = Ventana()
+        Dim Dir As String = Carpeta()
+        F.LoadFiles({Capa(Dir, "a"), Capa(Dir, "b")})
+        F.ArbolCapas.SelectedNode = BuscaNodoTag(F.ArbolCapas.Nodes, "CAPA_0")
+        Dim Textos As New List(Of String)
+        Dim T As Timer = Responder(Textos)
+        Try
+            F.btElimCapa.PerformClick()
+        Finally
+            T.Stop()
+        End Try
+        Assert.Single(Textos)
+        Assert.Equal(0, SAIG.SAIGView.Capas.Count)
+        Assert.Equal("b", SAIG.SAIGView.Capas(0).Nombre)
     End Sub
 
 End Class
