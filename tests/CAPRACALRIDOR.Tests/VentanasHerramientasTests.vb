@@ -260,19 +260,26 @@ Public Class VentanasHerramientasTests
         End Using
     End Sub
 
+    'Carga la capa, abre sus propiedades como el botón Propiedades y pone su fondo por el campo VALFIS
+    Private Shared Function FondoPorVALFIS(ByVal Arch As String, ByRef Cap As SAIG.SAIGView.Capa) As frmVenConf
+        FrmPrin.LoadFiles({Arch})
+        Cap = SAIG.SAIGView.Capas(SAIG.SAIGView.Capas.Count)
+        FrmPrin.ObjEdit = Cap
+        FrmPrin.btConProp_Click(FrmPrin.btConProp, EventArgs.Empty)
+        Dim C As frmVenConf = Application.OpenForms.OfType(Of frmVenConf).First
+        C.btShpActCam.PerformClick()
+        C.cbShpFondo.SelectedIndex = C.cbShpFondo.Items.IndexOf("VALFIS")
+        Return C
+    End Function
+
     '15.9 Propiedades de la capa: el fondo por un campo con un esquema de colores pinta cada objeto con el color de su valor
     <Fact>
     Public Sub CapaColoreadaPorUnCampoConEsquema()
         Dim Dir As String = Carpeta()
         EscribeExposicion(Path.Combine(Dir, "expo"), {New PointType(2, 5, 0), New PointType(6, 5, 0)},
                           {"VALFIS", "VALHUM", "FUNVUL"}, {New Object() {1000.0, 10.0, "A"}, New Object() {2000.0, 20.0, "A"}})
-        FrmPrin.LoadFiles({Path.Combine(Dir, "expo.shp")})
-        Dim Cap As SAIG.SAIGView.Capa = SAIG.SAIGView.Capas(SAIG.SAIGView.Capas.Count)
-        FrmPrin.ObjEdit = Cap
-        FrmPrin.btConProp_Click(FrmPrin.btConProp, EventArgs.Empty)
-        Using C As frmVenConf = Application.OpenForms.OfType(Of frmVenConf).First
-            C.btShpActCam.PerformClick()
-            C.cbShpFondo.SelectedIndex = C.cbShpFondo.Items.IndexOf("VALFIS")
+        Dim Cap As SAIG.SAIGView.Capa = Nothing
+        Using C As frmVenConf = FondoPorVALFIS(Path.Combine(Dir, "expo.shp"), Cap)
             C.cbShpAutoColPal.SelectedIndex = SAIG.SAIGView.ColDist.Rojo_Azul - 1
             C.btRedib.PerformClick()
             Assert.Equal(SAIG.SAIGView.ColDist.Rojo_Azul, Cap.PalCOLOR.AutoColor)
@@ -285,13 +292,8 @@ Public Class VentanasHerramientasTests
     'Propiedades de la capa cargada: cuatro rangos recolorean cada objeto por su valor y el medio escrito queda como límite medio
     <Fact>
     Public Sub CapaCargadaConCuatroRangos()
-        FrmPrin.LoadFiles({VentanaPrincipalTests.Capa(Carpeta())})
-        Dim Cap As SAIG.SAIGView.Capa = SAIG.SAIGView.Capas(SAIG.SAIGView.Capas.Count)
-        FrmPrin.ObjEdit = Cap
-        FrmPrin.btConProp_Click(FrmPrin.btConProp, EventArgs.Empty)
-        Using C As frmVenConf = Application.OpenForms.OfType(Of frmVenConf).First
-            C.btShpActCam.PerformClick()
-            C.cbShpFondo.SelectedIndex = C.cbShpFondo.Items.IndexOf("VALFIS")
+        Dim Cap As SAIG.SAIGView.Capa = Nothing
+        Using C As frmVenConf = FondoPorVALFIS(VentanaPrincipalTests.Capa(Carpeta()), Cap)
             C.btRedib.PerformClick()
             C.tbShpRanPal.Text = "4"
             C.cbShpConRan1.Checked = True : C.cbShpConRan2.Checked = True : C.cbShpConRan3.Checked = True
