@@ -61,7 +61,7 @@ Partial Public Class frmConfCAL
             ' Looks just before "[" for a function name such as "Prom(", ignoring case. The token
             ' is then recorded as the full call, so the whole call is what gets replaced.
             For I1 = 0 To Nomfuncion.Length - 1
-                If UCase(Mid(tbComando.Text, IPos - Len(Nomfuncion(I1)), Len(Nomfuncion(I1)))) = UCase(Nomfuncion(I1)) Then
+                If IPos > Len(Nomfuncion(I1)) AndAlso UCase(Mid(tbComando.Text, IPos - Len(Nomfuncion(I1)), Len(Nomfuncion(I1)))) = UCase(Nomfuncion(I1)) Then
                     CamposAgr(0, UBound(CamposAgr, 2)) = Nomfuncion(I1) & CamposAgr(0, UBound(CamposAgr, 2)) & ")"
                     Exit For
                 End If

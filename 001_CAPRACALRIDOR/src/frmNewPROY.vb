@@ -132,6 +132,7 @@ Public Class frmNewPROY
       'Los árboles de capas y de cálculo muestran el proyecto nuevo, vacío
       FrmPrin.CrearArbolCapas()
       FrmPrin.CrearArbolProyACT()
+      Proyecto_Abierto()
     End If
     WinLibre()
     Me.DialogResult = DialogResult.OK

@@ -314,7 +314,7 @@ Partial Public Class frmPrincipal
         ReDim DBFDataGRIDs(-1)
 
         ' Each grid is first parked hidden on the panel, and only grids whose Tag matches a tab
-        ' are shown again.
+        ' are placed in it again. A grid stays hidden until its table is loaded (btActDat_Click).
         For i = 0 To ConDatGrid
             DataGrids(i).Parent = pnGridDat
             DataGrids(i).Visible = False
@@ -335,7 +335,6 @@ Partial Public Class frmPrincipal
                     DataGrids(i).Parent = TP
                     DataGrids(i).Enabled = True
                     DataGrids(i).AllowNavigation = True
-                    DataGrids(i).Visible = True
                     DataGrids(i).Parent = TP
                     ' The three combos and DBFDataGRIDs are filled in the same order, so combo
                     ' index n refers to DBFDataGRIDs(n).

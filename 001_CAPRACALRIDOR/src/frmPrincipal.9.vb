@@ -223,7 +223,8 @@ Partial Public Class frmPrincipal
 
         nf.Dispose()
 
-        Actual_PLANO()
+        ' A cancelled dialog leaves the project and its tables as they were.
+        If rta = DialogResult.OK Then Actual_PLANO()
         WinLibre()
 
     End Sub

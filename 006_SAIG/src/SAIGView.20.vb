@@ -319,8 +319,11 @@ Partial Public Class SAIGView
 
             Next
 
-            ' The palette is shown only after drawing ends or is cancelled.
+            ' The palette is shown only after drawing ends or is cancelled. Showing it is no change
+            ' of the map.
+            Dim CamAnt As Boolean = CamCONF
             GrillPal.Visible = SiNO.Si
+            CamCONF = CamAnt
             RefinarVista(EspX, EspY, DIniX, DIniY, TamX, TamY, IniX, IniY, FinX, FinY)
         End Sub
 

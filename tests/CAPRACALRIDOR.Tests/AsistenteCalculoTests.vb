@@ -205,18 +205,18 @@ Public Class AsistenteCalculoTests
         Assert.Equal(1.0, Suma, 4)
     End Sub
 
-    'Trabajo 4: calculadora de campos (SDev es la desviación, no la varianza) y agrupación
-    'espacial en una capa de polígonos
+    'Trabajo 4: calculadora de campos (SDev es la desviación, no la varianza; un nombre corto deja
+    'el primer "[" cerca del comienzo) y agrupación espacial en una capa de polígonos
     <Fact>
     Public Sub CalculadoraDeCamposYAgrupacion()
         Preparar(1)
         Wiz.cbShapeDest.SelectedIndex = 0
-        Wiz.tbComando.Text = "DOBLE = [0|EDIF.DBF!VALFIS] * 2 + SDev([0|EDIF.DBF!VALFIS])"
+        Wiz.tbComando.Text = "VF2 = [0|EDIF.DBF!VALFIS] * 2 + SDev([0|EDIF.DBF!VALFIS])"
         Llama(Wiz, "btAplicarFun1_Click")
         'La capa está abierta: la columna nueva queda en su tabla (se escribe al guardar la capa)
         Dim T As DataTable = SAIGView.Capas(0).TablaObjetos
         Assert.True(SAIGView.Capas(0).ShapeAsoc.CambiosDBF)
-        Assert.Equal({6.0, 10.0, 14.0}, T.Rows.Cast(Of DataRow).Select(Function(R) CDbl(R("DOBLE"))).ToArray)
+        Assert.Equal({6.0, 10.0, 14.0}, T.Rows.Cast(Of DataRow).Select(Function(R) CDbl(R("VF2"))).ToArray)
 
         Dim Pol As String = Path.Combine(Dir, "zonas")
         EscribePoligonos(Pol, {New RectangleF(0, 0, 2.5, 10), New RectangleF(2.5, 0, 7.5, 10)})

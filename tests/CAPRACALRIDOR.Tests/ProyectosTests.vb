@@ -128,35 +128,29 @@ Public Class ProyectosTests
         Assert.Equal(1, SAIG.SAIGView.Capas(1).CapCirculos.Count)
     End Sub
 
-    '7. Nuevo proyecto tras uno con capas: el árbol de capas queda vacío, como el mapa
+    '7. Nuevo proyecto tras uno con capas y una grilla: el árbol de capas y la barra de amenaza quedan vacíos, como el mapa
     <Fact>
     Public Sub NuevoProyectoVaciaElArbolDeCapas()
         Dim F As frmPrincipal = VentanaPrincipalTests.Ventana()
         Dim Dir As String = Carpeta()
-        F.LoadFiles({VentanaPrincipalTests.Capa(Dir, "a"), VentanaPrincipalTests.Capa(Dir, "b")})
+        F.LoadFiles({VentanaPrincipalTests.Capa(Dir, "a"), VentanaPrincipalTests.Capa(Dir, "b"), EscribeGRD(Path.Combine(Dir, "m1.grd"), 2, 2, {0, 10, 0, 10, 1, 4}, {1, 2, 3, 4})})
+        Assert.Equal(1, F.tscAMEFile.Items.Count)
         F.ArbolCapas.SelectedNode = F.ArbolCapas.Nodes(0)
         Proyecto.Cambios = False
-        Dim T As New Timer With {.Interval = 200}
-        AddHandler T.Tick, Sub()
-                               For Each N As frmNewPROY In Application.OpenForms.OfType(Of frmNewPROY).ToList
-                                   T.Stop() : N.tbNomProy.Text = Path.Combine(Dir, "nuevo.cpv") : N.btOK.PerformClick()
-                               Next
-                           End Sub
-        T.Start()
-        Try
-            F.mnuNueProy.PerformClick()
-        Finally
-            T.Stop()
-        End Try
+        NuevoProyecto(F, Sub(N)
+                             N.tbNomProy.Text = Path.Combine(Dir, "nuevo.cpv") : N.btOK.PerformClick()
+                         End Sub)
         Assert.Equal(0, F.ArbolCapas.Nodes.Count)
+        Assert.Equal(0, F.tscAMEFile.Items.Count)
     End Sub
 
-    '8. Un proyecto abierto con Abrir no tiene cambios sin guardar; cargar una capa sí es un cambio
+    '8. Un proyecto con una grilla abierto con Abrir no tiene cambios sin guardar, tampoco tras Nuevo y Cancelar;
+    'cargar una capa sí es un cambio
     <Fact>
     Public Sub ProyectoAbiertoNoTieneCambios()
         Dim F As frmPrincipal = VentanaPrincipalTests.Ventana()
         Dim Dir As String = Carpeta(), P As String = Path.Combine(Dir, "p.cpv")
-        F.LoadFiles({VentanaPrincipalTests.Capa(Dir, "a")})
+        F.LoadFiles({VentanaPrincipalTests.Capa(Dir, "a"), EscribeGRD(Path.Combine(Dir, "m1.grd"), 2, 2, {0, 10, 0, 10, 1, 4}, {1, 2, 3, 4})})
         Assert.True(Proyecto.Save(P))
         Proyecto.Close()
         Dim T As Timer = VentanaPrincipalTests.ResponderArchivo(P)
@@ -167,8 +161,27 @@ Public Class ProyectosTests
         End Try
         Assert.Equal(P, Proyecto.Archivo)
         Assert.False(Proyecto.Cambios)
+        NuevoProyecto(F, Sub(N) N.btCancel.PerformClick())
+        Assert.Equal(P, Proyecto.Archivo)
+        Assert.False(Proyecto.Cambios)
         F.LoadFiles({VentanaPrincipalTests.Capa(Dir, "b")})
         Assert.True(Proyecto.Cambios)
+    End Sub
+
+    'Proyecto > Nuevo proyecto, con la respuesta dada en la ventana del proyecto nuevo
+    Private Shared Sub NuevoProyecto(ByVal F As frmPrincipal, ByVal Responde As Action(Of frmNewPROY))
+        Dim T As New Timer With {.Interval = 200}
+        AddHandler T.Tick, Sub()
+                               For Each N As frmNewPROY In Application.OpenForms.OfType(Of frmNewPROY).ToList
+                                   T.Stop() : Responde(N)
+                               Next
+                           End Sub
+        T.Start()
+        Try
+            F.mnuNueProy.PerformClick()
+        Finally
+            T.Stop()
+        End Try
     End Sub
 
     Private Shared Function Todos(ByVal C As Control) As IEnumerable(Of Control)

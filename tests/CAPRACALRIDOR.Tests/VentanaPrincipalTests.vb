@@ -233,7 +233,7 @@ Public Class VentanaPrincipalTests
         Return T
     End Function
 
-    '5. Tabla de atributos: la tabla de la capa se carga en su pestaña y se exporta a .csv
+    '5. Tabla de atributos: Guardar... recién cargada la capa (sin Actualizar) carga la tabla en su pestaña y la exporta a .csv
     <Fact>
     Public Sub TablaDeLaCapaSeExportaACsv()
         Dim F As frmPrincipal = Ventana()
@@ -242,7 +242,6 @@ Public Class VentanaPrincipalTests
         SAIG.SAIGView.Capas(0).VerTabla = SAIG.SAIGView.SiNO.Sí 'en la cuadrícula de propiedades
         F.Actual_PLANO()
         F.tabDatos.SelectedIndex = 0
-        F.btActDat_Click(F.btActDat, EventArgs.Empty)
         Dim Csv As String = Path.Combine(Dir, "tabla.csv")
         Dim T As Timer = ResponderArchivo(Csv)
         F.tsmSoloTabla.PerformClick()
