@@ -127,13 +127,7 @@ Public Class frmNewPROY
       MsgBox(FormatStr(My.Resources.ModVentanas.NewProyTxt10, 50), MsgBoxStyle.Critical)
       Exit Sub
     End If
-    If Not IsNothing(FrmPrin) Then
-      FrmPrin.Text = "CAPRA-GIS [ " & NombreFILE(Arch) & " ]"
-      'Los árboles de capas y de cálculo muestran el proyecto nuevo, vacío
-      FrmPrin.CrearArbolCapas()
-      FrmPrin.CrearArbolProyACT()
-      Proyecto_Abierto()
-    End If
+    If Not IsNothing(FrmPrin) Then FrmPrin.Text = "CAPRA-GIS [ " & NombreFILE(Arch) & " ]"
     WinLibre()
     Me.DialogResult = DialogResult.OK
     Me.Close()

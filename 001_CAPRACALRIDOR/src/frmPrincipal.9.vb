@@ -223,8 +223,14 @@ Partial Public Class frmPrincipal
 
         nf.Dispose()
 
-        ' A cancelled dialog leaves the project and its tables as they were.
-        If rta = DialogResult.OK Then Actual_PLANO()
+        ' A cancelled dialog leaves the project as it was. After OK the layer and calculation
+        ' trees, the hazard bar and the tables show the new, empty project.
+        If rta = DialogResult.OK Then
+            CrearArbolCapas()
+            CrearArbolProyACT()
+            Proyecto_Abierto()
+            Actual_PLANO()
+        End If
         WinLibre()
 
     End Sub
