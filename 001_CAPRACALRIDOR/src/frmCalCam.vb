@@ -56,7 +56,7 @@ Public Class frmCalCam
     cbFuncion.SelectedIndex = 0
     pnOperadores.SetBounds(270, 68, 110, 150)
     For Each Op As String In New String() {"+", "-", "*", "/", "^", "(", ")", "LN(", "LOG(", "EXP(", "SIN("}
-      Oper = New Button : Oper.Text = Op : Oper.Size = New Size(48, 23) : Oper.Tag = Op
+      Oper = New Button : Oper.Text = Op : Oper.Size = New Size(48, 23) : Oper.Margin = New Padding(1) : Oper.Tag = Op
       AddHandler Oper.Click, AddressOf Operador_Click
       pnOperadores.Controls.Add(Oper)
     Next

@@ -84,13 +84,11 @@ Partial Public Class frmConfCAL
         Return -1
     End Function
 
-    Private Sub clbInfraestructura_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles clbInfraestructura.Click
-        Dim I As Integer = IndiceInfra(clbInfraestructura.SelectedIndex)
+    Private Sub clbInfraestructura_ItemCheck(ByVal sender As Object, ByVal e As ItemCheckEventArgs) Handles clbInfraestructura.ItemCheck
+        Dim I As Integer = IndiceInfra(e.Index)
         If I < 0 Then Exit Sub
-        With SAIGView.Capas(I)
-            .SelRiesgo = IIf(.SelRiesgo = SAIGView.SiNO.Si, SAIGView.SiNO.No, SAIGView.SiNO.Si)
-            clbInfraestructura.SetItemChecked(clbInfraestructura.SelectedIndex, .SelRiesgo = SAIGView.SiNO.Si)
-        End With
+        SAIGView.Capas(I).SelRiesgo = IIf(e.NewValue = CheckState.Checked, SAIGView.SiNO.Si, SAIGView.SiNO.No)
+        LlenarDestinos()
     End Sub
 
     Private Sub cbAmeDeter_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbAmeDeter.SelectedIndexChanged

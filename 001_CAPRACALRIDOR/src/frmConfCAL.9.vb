@@ -32,16 +32,7 @@ Partial Public Class frmConfCAL
         LlenarResultados()
 
         'Tablas de las capas de exposición (destino de la calculadora)
-        ReDim ArcPosPro(-1)
-        cbShapeDest.Items.Clear()
-        For I = 0 To SAIGView.Capas.Count
-            If IsNothing(SAIGView.Capas(I).ShapeAsoc) Then Continue For
-            If SAIGView.Capas(I).Infraestructura And SAIGView.Capas(I).SelRiesgo Then
-                ReDim Preserve ArcPosPro(ArcPosPro.Length)
-                ArcPosPro(ArcPosPro.Length - 1) = NombreRAIZ(SAIGView.Capas(I).ShapeAsoc.Archivo) & ".dbf"
-                cbShapeDest.Items.Add(UCase(NomDirCorto(NombreFILE(ArcPosPro(ArcPosPro.Length - 1)), 50)))
-            End If
-        Next
+        LlenarDestinos()
 
         'Capas de exposición (marcadas las que entran al cálculo) y capas
         'que se pueden pasar a grillas
@@ -91,6 +82,27 @@ Partial Public Class frmConfCAL
 
         FormMultiTEMP()
         Actualizar_Hoja()
+    End Sub
+
+    '-------------------------------------------------------------------
+    'Destinos de la calculadora: las tablas de las capas de exposición
+    'marcadas para el cálculo (ArcPosPro) y después las añadidas (TabVinAdi)
+    '-------------------------------------------------------------------
+    Private Sub LlenarDestinos()
+        Dim I As Integer
+        ReDim ArcPosPro(-1)
+        cbShapeDest.Items.Clear()
+        For I = 0 To SAIGView.Capas.Count
+            If IsNothing(SAIGView.Capas(I).ShapeAsoc) Then Continue For
+            If SAIGView.Capas(I).Infraestructura And SAIGView.Capas(I).SelRiesgo Then
+                ReDim Preserve ArcPosPro(ArcPosPro.Length)
+                ArcPosPro(ArcPosPro.Length - 1) = NombreRAIZ(SAIGView.Capas(I).ShapeAsoc.Archivo) & ".dbf"
+                cbShapeDest.Items.Add(UCase(NomDirCorto(NombreFILE(ArcPosPro(ArcPosPro.Length - 1)), 50)))
+            End If
+        Next
+        For I = 0 To TabVinAdi.Length - 1
+            cbShapeDest.Items.Add(UCase(NomDirCorto(NombreFILE(TabVinAdi(I)), 50)))
+        Next
     End Sub
 
     '-------------------------------------------------------------------

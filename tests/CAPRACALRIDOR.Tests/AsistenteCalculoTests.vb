@@ -262,16 +262,18 @@ Public Class AsistenteCalculoTests
         Next
     End Sub
 
-    'Trabajo 6: lo que el asistente revisa antes de calcular y al agregar un periodo de retorno
+    'Trabajo 6: lo que el asistente revisa antes de calcular y al agregar un periodo de retorno;
+    'la lista Destino del posproceso sigue a las capas marcadas
     <Fact>
     Public Sub ErroresQueRevisaElAsistente()
         Preparar(1)
-        Wiz.clbInfraestructura.SelectedIndex = 0
-        Llama(Wiz, "clbInfraestructura_Click")
+        Wiz.clbInfraestructura.SetItemChecked(0, False)
         Assert.Equal(SAIGView.SiNO.No, SAIGView.Capas(0).SelRiesgo)
+        Assert.Equal(0, Wiz.cbShapeDest.Items.Count)
         Llama(Wiz, "btCAPPLAY_Click")
         Assert.Equal(CAPRACALRIDOR.My.Resources.ModVentanas.ConPlayTxt11, Wiz.lbMensaje.Text)
-        Llama(Wiz, "clbInfraestructura_Click")
+        Wiz.clbInfraestructura.SetItemChecked(0, True)
+        Assert.Equal("EDIF.DBF", Wiz.cbShapeDest.Items(0))
         SAIGView.Grillas(0).Vulnerabilidad = ""
         Llama(Wiz, "btCAPPLAY_Click")
         Assert.StartsWith(CAPRACALRIDOR.My.Resources.ModVentanas.ConPlayTxt12, Wiz.lbMensaje.Text)
