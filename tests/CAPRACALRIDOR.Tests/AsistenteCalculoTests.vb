@@ -542,32 +542,4 @@ Public Class AsistenteCalculoTests
         Assert.Equal(CType(C.CapCirculos(0).Brocha, SolidBrush).Color.ToArgb, Punto.ToArgb)
     End Sub
 
-    'Capa de polígonos rectangulares (.shp y .dbf con un campo ID)
-    Private Shared Sub EscribePoligonos(ByVal Raiz As String, ByVal Rects() As RectangleF)
-        Dim Largo As Integer = 50 + Rects.Length * (4 + 64)
-        Using BW As New BinaryWriter(File.Create(Raiz & ".shp"))
-            Grande(BW, 9994)
-            For I As Integer = 1 To 5 : Grande(BW, 0) : Next
-            Grande(BW, Largo)
-            BW.Write(1000) : BW.Write(5)
-            For Each V As Double In {0, 0, 10, 10, 0, 0, 0, 0} : BW.Write(V) : Next
-            For I As Integer = 0 To Rects.Length - 1
-                Dim R As RectangleF = Rects(I)
-                Grande(BW, I + 1) : Grande(BW, 64)
-                BW.Write(5)
-                For Each V As Double In {R.Left, R.Top, R.Right, R.Bottom} : BW.Write(V) : Next
-                BW.Write(1) : BW.Write(5) : BW.Write(0)
-                For Each P As PointF In {New PointF(R.Left, R.Top), New PointF(R.Left, R.Bottom), New PointF(R.Right, R.Bottom), New PointF(R.Right, R.Top), New PointF(R.Left, R.Top)}
-                    BW.Write(CDbl(P.X)) : BW.Write(CDbl(P.Y))
-                Next
-            Next
-        End Using
-        ArchivosDePrueba.EscribeExposicion(Raiz & "_t", {New PointType}, {"ID"}, Rects.Select(Function(R, I) New Object() {CDbl(I)}).ToArray)
-        File.Move(Raiz & "_t.dbf", Raiz & ".dbf")
-    End Sub
-
-    Private Shared Sub Grande(ByVal BW As BinaryWriter, ByVal V As Integer)
-        BW.Write(New Byte() {CByte((V >> 24) And 255), CByte((V >> 16) And 255), CByte((V >> 8) And 255), CByte(V And 255)})
-    End Sub
-
 End Class

@@ -19,7 +19,7 @@ Public Class ProyectosTests
         F.LoadFiles({VentanaPrincipalTests.Capa(Dir, "expo")})
         Dim P1 As String = Path.Combine(Dir, "p1.cpv"), P1b As String = Path.Combine(Dir, "p1b.cpv")
         Assert.True(Proyecto.Save(P1))
-        EscribePoligonos(Path.Combine(Dir, "muni"))
+        EscribePoligonos(Path.Combine(Dir, "muni"), {New RectangleF(1, 1, 3, 3)})
         F.LoadFiles({Path.Combine(Dir, "muni.shp")})
         Assert.True(Proyecto.Save(P1b))
         Dim Textos As New List(Of String)
@@ -187,23 +187,5 @@ Public Class ProyectosTests
     Private Shared Function Todos(ByVal C As Control) As IEnumerable(Of Control)
         Return C.Controls.Cast(Of Control).SelectMany(Function(H) {H}.Concat(Todos(H)))
     End Function
-
-    'Un polígono cuadrado (.shp y .dbf con un campo ID)
-    Private Shared Sub EscribePoligonos(ByVal Raiz As String)
-        Using BW As New BinaryWriter(File.Create(Raiz & ".shp"))
-            For Each V As Integer In {9994, 0, 0, 0, 0, 0, 50 + 4 + 64}
-                BW.Write(BitConverter.GetBytes(V).Reverse.ToArray)
-            Next
-            BW.Write(1000) : BW.Write(5)
-            For Each V As Double In {0, 0, 10, 10, 0, 0, 0, 0} : BW.Write(V) : Next
-            BW.Write(BitConverter.GetBytes(1).Reverse.ToArray) : BW.Write(BitConverter.GetBytes(64).Reverse.ToArray)
-            BW.Write(5)
-            For Each V As Double In {1, 1, 4, 4} : BW.Write(V) : Next
-            BW.Write(1) : BW.Write(5) : BW.Write(0)
-            For Each V As Double In {1, 1, 1, 4, 4, 4, 4, 1, 1, 1} : BW.Write(V) : Next
-        End Using
-        EscribeExposicion(Raiz & "_t", {New Crisis.Geometry.PointType}, {"ID"}, {New Object() {1.0}})
-        File.Move(Raiz & "_t.dbf", Raiz & ".dbf")
-    End Sub
 
 End Class

@@ -122,6 +122,31 @@ Friend Module ArchivosDePrueba
         Con.Close()
     End Sub
 
+    ''' <summary> Una capa de polígonos rectangulares: .shp y su .dbf con un campo ID </summary>
+    Sub EscribePoligonos(ByVal Raiz As String, ByVal Rects() As RectangleF)
+        Using BW As New BinaryWriter(File.Create(Raiz & ".shp"))
+            EnteroGrande(BW, 9994)
+            For i As Integer = 1 To 5
+                EnteroGrande(BW, 0)
+            Next
+            EnteroGrande(BW, 50 + Rects.Length * (4 + 64))
+            BW.Write(1000) : BW.Write(5)
+            For Each V As Double In {0, 0, 10, 10, 0, 0, 0, 0} : BW.Write(V) : Next
+            For i As Integer = 0 To Rects.Length - 1
+                Dim R As RectangleF = Rects(i)
+                EnteroGrande(BW, i + 1) : EnteroGrande(BW, 64)
+                BW.Write(5)
+                For Each V As Double In {R.Left, R.Top, R.Right, R.Bottom} : BW.Write(V) : Next
+                BW.Write(1) : BW.Write(5) : BW.Write(0)
+                For Each P As PointF In {New PointF(R.Left, R.Top), New PointF(R.Left, R.Bottom), New PointF(R.Right, R.Bottom), New PointF(R.Right, R.Top), New PointF(R.Left, R.Top)}
+                    BW.Write(CDbl(P.X)) : BW.Write(CDbl(P.Y))
+                Next
+            Next
+        End Using
+        EscribeExposicion(Raiz & "_t", {New PointType}, {"ID"}, Rects.Select(Function(R, i) New Object() {CDbl(i)}).ToArray)
+        File.Move(Raiz & "_t.dbf", Raiz & ".dbf")
+    End Sub
+
     ''' <summary> Los registros de una tabla .dbf </summary>
     Function LeeTabla(ByVal Archivo As String) As DataTable
         Dim Con As New OleDb.OleDbConnection
