@@ -265,6 +265,23 @@ Partial Public Class frmPrincipal
         End If
         ActBotonesHerra()
     End Sub
+    '-------------------------------------------------------------------
+    'Vuelve a acoplar en la ventana un panel traído de su ventana propia
+    '(frmVenHerr) y deja los paneles en su orden de acoplado
+    '-------------------------------------------------------------------
+    Friend Sub AcoplarPanel(ByVal Quepanel As Panel, ByVal PanelDock As DockStyle)
+        ' The border goes first: placing the panel then lays out its anchored buttons (^, X)
+        ' in the client area that the border leaves.
+        Quepanel.BorderStyle = BorderStyle.Fixed3D
+        Quepanel.Parent = tscContFONDO.ContentPanel
+        Quepanel.Dock = PanelDock
+        ' Hidden and shown again, the panel moved out of the hidden form draws its controls.
+        If Quepanel.Visible Then Quepanel.Hide() : Quepanel.Show()
+        ' A control at the back of the z-order docks first, so the panels are put back in their
+        ' first order: pnGruHer at the outer edge, then the grid, the explorer and the wizard.
+        pnAsisCALC.SendToBack() : pnExpDat.SendToBack() : pnGridDat.SendToBack() : pnGruHer.SendToBack()
+    End Sub
+
     Private Sub DibujarControlVertical(ByVal Control As PictureBox)
         Dim fondtap As New SolidBrush(Color.White)
         Dim grafTEMP As Graphics
@@ -366,22 +383,12 @@ Partial Public Class frmPrincipal
             elform.Visible = False
 
             System.Windows.Forms.Application.DoEvents()
-            ' The border goes first: placing the panel then lays out its anchored buttons (^, X)
-            ' in the client area that the border leaves.
-            Quepanel.BorderStyle = BorderStyle.Fixed3D
-            Quepanel.Parent = tscContFONDO.ContentPanel
-            Quepanel.Dock = PanelDock
-            ' Hidden and shown again, the panel moved out of the hidden form draws its controls.
-            If Quepanel.Visible Then Quepanel.Hide() : Quepanel.Show()
+            AcoplarPanel(Quepanel, PanelDock)
             elform.OmitirCLOSE = True
             elform.Close()
             Me.Activate()
 
         End If
-
-        ' A control at the back of the z-order docks first, so the panels are put back in their
-        ' first order: pnGruHer at the outer edge, then the grid, the explorer and the wizard.
-        pnAsisCALC.SendToBack() : pnExpDat.SendToBack() : pnGridDat.SendToBack() : pnGruHer.SendToBack()
 
         saigConPLANO.ResumeLayout(True)
         Me.ResumeLayout(True)

@@ -26,13 +26,8 @@ Public Class frmVenHerr
         ElseIf Me.Tag = "pnAsisCALC" Then
             Pane = FrmPrin.pnAsisCALC : dock1 = Pane.Dock
         End If
-        Me.Visible = False : Pane.BorderStyle = BorderStyle.Fixed3D : Pane.Parent = FrmPrin.tscContFONDO.ContentPanel : Pane.Dock = dock1
-        ' Hidden and shown again, the panel moved out of the hidden form draws its controls.
-        If Pane.Visible Then Pane.Hide() : Pane.Show()
+        Me.Visible = False : FrmPrin.AcoplarPanel(Pane, dock1)
         Para = False
-        ' The control at the back docks first, so the panels are put back in their first order:
-        ' pnGruHer claims its edge before the grid, the explorer and the wizard.
-        FrmPrin.pnAsisCALC.SendToBack() : FrmPrin.pnExpDat.SendToBack() : FrmPrin.pnGridDat.SendToBack() : FrmPrin.pnGruHer.SendToBack()
     End Sub
 
     Private Sub frmVenHerr_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
