@@ -84,11 +84,23 @@ Partial Public Class frmConfCAL
         Return -1
     End Function
 
+    'Un clic en la lista elige o quita la capa del cálculo (SelRiesgo)
+    Private Sub clbInfraestructura_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles clbInfraestructura.Click
+        Dim I As Integer = IndiceInfra(clbInfraestructura.SelectedIndex)
+        If I < 0 Then Exit Sub
+        With SAIGView.Capas(I)
+            .SelRiesgo = IIf(.SelRiesgo = SAIGView.SiNO.Si, SAIGView.SiNO.No, SAIGView.SiNO.Si)
+            clbInfraestructura.SetItemChecked(clbInfraestructura.SelectedIndex, .SelRiesgo = SAIGView.SiNO.Si)
+        End With
+        LlenarDestinos()
+    End Sub
+
+    'La casilla muestra siempre SelRiesgo, también cuando la lista la cambia por sí sola
+    '(tras el clic en el elemento ya elegido, o con la barra espaciadora)
     Private Sub clbInfraestructura_ItemCheck(ByVal sender As Object, ByVal e As ItemCheckEventArgs) Handles clbInfraestructura.ItemCheck
         Dim I As Integer = IndiceInfra(e.Index)
         If I < 0 Then Exit Sub
-        SAIGView.Capas(I).SelRiesgo = IIf(e.NewValue = CheckState.Checked, SAIGView.SiNO.Si, SAIGView.SiNO.No)
-        LlenarDestinos()
+        e.NewValue = IIf(SAIGView.Capas(I).SelRiesgo = SAIGView.SiNO.Si, CheckState.Checked, CheckState.Unchecked)
     End Sub
 
     Private Sub cbAmeDeter_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbAmeDeter.SelectedIndexChanged

@@ -103,6 +103,9 @@ Partial Public Class frmConfCAL
         For I = 0 To TabVinAdi.Length - 1
             cbShapeDest.Items.Add(UCase(NomDirCorto(NombreFILE(TabVinAdi(I)), 50)))
         Next
+        'La fórmula numeraba las tablas de la lista anterior
+        tbComando.Text = ""
+        btAplicarFun1.Enabled = False
     End Sub
 
     '-------------------------------------------------------------------

@@ -263,16 +263,29 @@ Public Class AsistenteCalculoTests
     End Sub
 
     'Trabajo 6: lo que el asistente revisa antes de calcular y al agregar un periodo de retorno;
-    'la lista Destino del posproceso sigue a las capas marcadas
+    'un clic en la lista de capas la quita del cálculo aunque la lista cambie luego su casilla
+    '(Mono, en el elemento ya elegido), y la lista Destino la sigue sin guardar la fórmula
+    'escrita para la lista anterior
     <Fact>
     Public Sub ErroresQueRevisaElAsistente()
         Preparar(1)
-        Wiz.clbInfraestructura.SetItemChecked(0, False)
+        Wiz.GetType.GetField("TabVinAdi", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Wiz, {Path.Combine(Dir, "otra.dbf")})
+        Wiz.cbShapeDest.SelectedIndex = 0
+        Wiz.tbComando.Text = "T1 = [0|EDIF!VALFIS]"
+        Wiz.clbInfraestructura.SelectedIndex = 0
+        Dim Clic As MethodInfo = GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Clic.Invoke(Wiz.clbInfraestructura, {EventArgs.Empty})
+        Wiz.clbInfraestructura.SetItemChecked(0, True)
         Assert.Equal(SAIGView.SiNO.No, SAIGView.Capas(0).SelRiesgo)
-        Assert.Equal(0, Wiz.cbShapeDest.Items.Count)
+        Assert.False(Wiz.clbInfraestructura.GetItemChecked(0))
+        Assert.Equal({"OTRA.DBF"}, Wiz.cbShapeDest.Items.Cast(Of String).ToArray)
+        Wiz.cbShapeDest.SelectedIndex = 0
+        Assert.Equal("", Wiz.tbComando.Text)
+        Assert.False(Wiz.btAplicarFun1.Enabled)
         Llama(Wiz, "btCAPPLAY_Click")
         Assert.Equal(CAPRACALRIDOR.My.Resources.ModVentanas.ConPlayTxt11, Wiz.lbMensaje.Text)
-        Wiz.clbInfraestructura.SetItemChecked(0, True)
+        Clic.Invoke(Wiz.clbInfraestructura, {EventArgs.Empty})
+        Assert.True(Wiz.clbInfraestructura.GetItemChecked(0))
         Assert.Equal("EDIF.DBF", Wiz.cbShapeDest.Items(0))
         SAIGView.Grillas(0).Vulnerabilidad = ""
         Llama(Wiz, "btCAPPLAY_Click")
