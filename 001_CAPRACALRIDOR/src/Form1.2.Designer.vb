@@ -2492,7 +2492,7 @@ Partial Class Form1
         '
         'hpAyuda
         '
-        Me.hpAyuda.HelpNamespace = "D:\Usuario\Proyectos\CAPRA\Soft\CAPRA-GIS\bin\Debug\CAPRA-GIS.chm"
+        Me.hpAyuda.HelpNamespace = System.IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "CAPRA-GIS.chm")
         '
         'TtMensaje
         '
