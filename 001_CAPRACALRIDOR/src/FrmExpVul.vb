@@ -175,7 +175,13 @@ Public Class frmExpVul
 
             ' Replaces the whole entry. Only Archivo and ID carry over, because they are passed in
             ' and copied back.
-            LibFunVul.Archivos(i) = LeerFVUFile(LibFunVul.Archivos(i).Archivo, LibFunVul.Archivos(i).ID)
+            Try
+                LibFunVul.Archivos(i) = LeerFVUFile(LibFunVul.Archivos(i).Archivo, LibFunVul.Archivos(i).ID)
+            Catch exc As Exception
+                MsgError &= vbCrLf & LibFunVul.Archivos(i).Archivo & ": " & exc.Message
+                LibFunVul.Archivos(i).Fisica.TotPun = 0
+                LibFunVul.Archivos(i).Humana.TotPun = 0
+            End Try
 
             Dim CurItem As System.Windows.Forms.ListViewItem = lvFunIndi.Items.Add(LibFunVul.Archivos(i).ID)
             CurItem.ToolTipText = ""
@@ -251,6 +257,7 @@ Public Class frmExpVul
         Next
 
         ' Se calcula el valor medio
+        If Peor = 0 Then Peor = 1
         ReDim SDxdn(CurFun.Fisica.TotPun - 1)
         ' The mean is the curve's intensities weighted by each step's rise in MDR over the largest
         ' MDR (Peor). For intensities 0, 10, 20 with MDR 0, 0.5, 1.0, Peor is 1, the steps are 0.5
@@ -272,8 +279,8 @@ Public Class frmExpVul
             m = m + (SDxdn(n) / Peor * (CurFun.Fisica.Curva(0, n) - CurFun.Fisica.Media) ^ 2)
         Next
 
-        ' The sum is divided by TotPun - 2, so in the example 25 / 1 gives a deviation of 5.
-        CurFun.Fisica.DesStd = (m / (CurFun.Fisica.TotPun - 2)) ^ 0.5
+        ' The sum is already the weighted variance, so in the example 25 gives a deviation of 5.
+        CurFun.Fisica.DesStd = m ^ 0.5
 
         ' Finalmente repite el proceso para la componente humana
         CurFun.Humana.TotPun = CurFVU.FVHumana.NumPuntos
@@ -289,6 +296,7 @@ Public Class frmExpVul
         Next
 
         ' Se calcula el valor medio
+        If Peor = 0 Then Peor = 1
         ReDim SDxdnx(CurFun.Humana.TotPun - 1)
         m = 0
         For n = 0 To CurFun.Humana.TotPun - 2
@@ -303,12 +311,12 @@ Public Class frmExpVul
             m = m + (SDxdnx(n) / Peor * (CurFun.Humana.Curva(0, n) - CurFun.Humana.Media) ^ 2)
         Next
 
-        CurFun.Humana.DesStd = (m / (CurFun.Humana.TotPun - 2)) ^ 0.5
+        CurFun.Humana.DesStd = m ^ 0.5
 
         ' FINALMENTE SE ARMA LA INFORMACION ADICIONAL DEL DOCUMENTO
         CurFun.InfoExtra = "Tipo Amenaza: " + CurFVU.Description
         CurFun.InfoExtra += vbCrLf & "Creador: " + CurFVU.MetaData.Creator
-        CurFun.InfoExtra += vbCrLf & "Fecha: " + Format(CurFVU.MetaData.CreationDate, "dd/MM/yyyy h:mm")
+        CurFun.InfoExtra += vbCrLf & "Fecha: " + Format(CurFVU.MetaData.CreationDate, "dd/MM/yyyy H:mm")
         CurFun.InfoExtra += vbCrLf & "Tipo Intensidad: " + CurFVU.MetaData.IntensityType.ToString
         CurFun.InfoExtra += vbCrLf & "Unidad: " + CurFVU.MetaData.IntensityUnits.ToString
 
@@ -356,6 +364,7 @@ Public Class frmExpVul
 
         lvFunIndi.Items(i).Selected = True
         lvFunIndi.Items(i).EnsureVisible()
+        Me.Cursor = Cursors.Default
     End Sub
 
     Private Sub btBuscar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btBuscar.Click
@@ -391,6 +400,7 @@ Public Class frmExpVul
         Print(ArcTemp, LibFunVul.Archivos(Idx).InfoExtra)
         FileClose(ArcTemp)
         rtbProyPros.LoadFile(NameT, RichTextBoxStreamType.PlainText)
+        My.Computer.FileSystem.DeleteFile(NameT)
         Dim Txt As String = ": "
         Dim Ini As Integer = 1
         Dim n As Integer
@@ -421,7 +431,9 @@ Public Class frmExpVul
         Dim Idx As Integer = lvFunIndi.SelectedIndices.Item(0)
         Me.Cursor = Cursors.WaitCursor
         ' Se borra el gráfico
+        Dim Ant As Image = pbVisPrevia.Image
         pbVisPrevia.Image = New Bitmap(pbVisPrevia.Width + 5, pbVisPrevia.Height + 5, Imaging.PixelFormat.Format24bppRgb)
+        If Ant IsNot Nothing Then Ant.Dispose()
 
         Dim n As Integer
 
