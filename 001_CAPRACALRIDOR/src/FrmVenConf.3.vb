@@ -100,11 +100,14 @@ Partial Public Class frmVenConf
         tbShpDes.Text = CapaEdit.Descripcion
         tbShpIma.Text = CapaEdit.Fotos
         ' The preview is cleared when no image is set or the file is missing.
+        If pbShpImaVisPrev.Image IsNot Nothing Then pbShpImaVisPrev.Image.Dispose()
         If tbShpIma.Text = "" Then
             pbShpImaVisPrev.Image = Nothing
         Else
             If My.Computer.FileSystem.FileExists(tbShpIma.Text) Then
-                pbShpImaVisPrev.Image = Image.FromFile(tbShpIma.Text)
+                Using imgArchivo As Image = Image.FromFile(tbShpIma.Text)
+                    pbShpImaVisPrev.Image = New Bitmap(imgArchivo)
+                End Using
             Else
                 pbShpImaVisPrev.Image = Nothing
             End If
@@ -150,6 +153,7 @@ Partial Public Class frmVenConf
         FrmPrin.saigConPLANO.HabilitarRedibujado = False
 
         If tbShpNom.Text = "" Then
+            FrmPrin.saigConPLANO.HabilitarRedibujado = True
             Me.lbMensaje.Text = My.Resources.ModVentanas.VenConfTxt8
             Beep()
             Exit Sub
@@ -382,6 +386,10 @@ Partial Public Class frmVenConf
     Private Sub AplicarGRILLA()
         Dim cambio As Boolean = False
         If Me.VerficarPaleta() = False Then
+            Beep()
+            Exit Sub
+        End If
+        If Not IsNumeric(tbAMEPaso.Text) Then
             Beep()
             Exit Sub
         End If
