@@ -244,13 +244,13 @@ GC.WaitForPendingFinalizers()
       If Not JAut Then
         Numero = Idioma
         Do
-          DirPorDef = GetSetting("CAPRASIG", "PROYECTOS", "PROY" & Numero, "")
-          If DirPorDef = "" Then Exit Do
+          Valor = GetSetting("CAPRASIG", "PROYECTOS", "PROY" & Numero, "")
+          If Valor = "" Then Exit Do
           ' Each key takes the value of the next key. The copying stops at the first empty key, so
           ' the old last entry becomes empty and the list stays without gaps.
           SaveSetting("CAPRASIG", "PROYECTOS", "PROY" & Numero, GetSetting("CAPRASIG", "PROYECTOS", "PROY" & (Numero + 1), ""))
           Numero = Numero + 1
-        Loop While DirPorDef <> ""
+        Loop While Valor <> ""
         Idioma = Idioma - 1
       End If
       Idioma = Idioma + 1
@@ -631,7 +631,7 @@ GC.WaitForPendingFinalizers()
         'Set pattern
         With regEx
           'Visual Basic RegExp Pattern. This will require escape characters "\" for special characters.
-          .Pattern = "^(ht|f)tp(s?)\:\/\/[0-9a-zA-Z]([-.\w]*[0-9a-zA-Z])*(:(0-9)*)*(\/?)( [a-zA-Z0-9\-\.\?\,\'\/\\\+&%\$#_]*)?$"
+          .Pattern = "^(ht|f)tp(s?)\:\/\/[0-9a-zA-Z]([-.\w]*[0-9a-zA-Z])*(:[0-9]*)*(\/?)([a-zA-Z0-9\-\.\?\,\'\/\\\+&%\$#_]*)?$"
           .IgnoreCase = True
           .Global = True
         End With
@@ -666,7 +666,7 @@ GC.WaitForPendingFinalizers()
 
     End Try
   End Function
-  Private Declare Function InternetCheckConnection Lib "wininet.dll" Alias "InternetCheckConnectionA" (ByVal lpszUrl As String, ByVal dwFlags As Long, ByVal dwReserved As Long) As Long
+  Private Declare Function InternetCheckConnection Lib "wininet.dll" Alias "InternetCheckConnectionA" (ByVal lpszUrl As String, ByVal dwFlags As Integer, ByVal dwReserved As Integer) As Integer
 
 
   '-------------------------------------------------------------------
@@ -831,6 +831,7 @@ GC.WaitForPendingFinalizers()
     Catch ex As Exception
       Table2TXT = False
     Finally
+      If Not StWr Is Nothing Then StWr.Close()
       StWr = Nothing
     End Try
   End Function
@@ -904,12 +905,17 @@ GC.WaitForPendingFinalizers()
         ' first.
         If My.Computer.FileSystem.FileExists(NOM) Then My.Computer.FileSystem.DeleteFile(NOM)
         My.Computer.FileSystem.CopyFile(HDF, NOM)
+        BorrarTemporal(HDF)
       Else
+        BorrarTemporal(HDF)
+        BorrarTemporal(TEMf)
         Return False
       End If
     Else
+      BorrarTemporal(TEMf)
       Return False
     End If
+    BorrarTemporal(TEMf)
     Return True
   End Function
     '-------------------------------------------------------------------
@@ -1031,7 +1037,7 @@ GC.WaitForPendingFinalizers()
     ' The table is created with no columns. Each exported column is then added with its own ALTER
     ' TABLE.
     cmd.CommandText = "CREATE TABLE [" & NomTabla & "]"
-    cmd.ExecuteNonQuery()
+    EjecutarComando(cn, cmd)
     FrmPrin.EstadoMensaje.Text = "Exportando campos.."
     FrmPrin.Refresh()
     'Busca el número de registros de la Tabla de datos
@@ -1124,7 +1130,7 @@ GC.WaitForPendingFinalizers()
         TMPL(TMPL.Length - 1) = OleDb.OleDbType.Integer
       End If
       cmd.CommandText = TMPf
-      cmd.ExecuteNonQuery()
+      EjecutarComando(cn, cmd)
 SCP:
     Next
     'Arma las sentencias SQL
@@ -1183,6 +1189,24 @@ SCP:
     End Try
     Return True
   End Function
+
+  Private Sub EjecutarComando(ByVal cn As OleDb.OleDbConnection, ByVal cmd As OleDb.OleDbCommand)
+    Try
+      cmd.ExecuteNonQuery()
+    Catch ex As Exception
+      cn.Close()
+      cn.Dispose()
+      cmd.Dispose()
+      Throw
+    End Try
+  End Sub
+
+  Private Sub BorrarTemporal(ByVal Archivo As String)
+    Try
+      If My.Computer.FileSystem.FileExists(Archivo) Then My.Computer.FileSystem.DeleteFile(Archivo)
+    Catch ex As Exception
+    End Try
+  End Sub
 
   '---------------------------------------------------------
   'Utilidades para CALCAPRA
@@ -1824,7 +1848,7 @@ SININ:
             MDE.CommandText = HDF
             'Carga de la tabla de datos
             MDR = MDE.ExecuteReader
-            If MDR.Read Then
+            If MDR.Read AndAlso Not IsDBNull(MDR.GetValue(0)) Then
                 Sumas(IdAma) = MDR.GetValue(0)
             Else
                 Sumas(IdAma) = 0
@@ -2071,9 +2095,9 @@ End Sub
   Public Function DentroPolilinea(ByRef Puntos() As Double, ByVal X1 As Single, ByVal Y1 As Single) As Boolean
     Static NumVert As Integer
     ' Point-in-polygon by angle sum. Puntos holds flattened x,y pairs. The vertices are sorted by
-    ' their polar angle around the point, and the angles the point subtends between neighbouring
-    ' sorted vertices are added, wrapping from the last back to the first. The point counts as
-    ' inside only when the total is within 1e-6 of 2π. Fewer than two doubles gives False.
+    ' their polar angle around the point. The signed angles the point subtends between neighbouring
+    ' vertices in ring order are added, wrapping from the last back to the first. The point counts
+    ' as inside only when the absolute total is within 1e-6 of 2π. Fewer than two doubles gives False.
     Dim SumaAng As Double
     Dim Angulo() As Single
     Dim PP As  System.Drawing.PointF
@@ -2115,15 +2139,13 @@ End Sub
     'Estudia el ángulo y la localidad relativa de los puntos
     SumaAng = 0
     For I = 0 To NumVert
-      ' The last sorted vertex pairs with the first one, which closes the fan around the point.
-      If I = P.Length - 1 Then
-
-        SumaAng = SumaAng + CalAngTriangulo(PP, P(NV(I)), P(NV(0)))
-      Else
-        SumaAng = SumaAng + CalAngTriangulo(PP, P(NV(I)), P(NV(I + 1)))
-      End If
+      ' The last vertex pairs with the first one, which closes the ring around the point.
+      If I = P.Length - 1 Then J = 0 Else J = I + 1
+      AngT = CalAngTriangulo(PP, P(I), P(J))
+      If CDbl(P(I).X - PP.X) * CDbl(P(J).Y - PP.Y) - CDbl(P(I).Y - PP.Y) * CDbl(P(J).X - PP.X) < 0 Then AngT = -AngT
+      SumaAng = SumaAng + AngT
     Next
-    SumaAng = Math.Abs(2 * Math.PI - SumaAng)
+    SumaAng = Math.Abs(2 * Math.PI - Math.Abs(SumaAng))
     P = Nothing
     NV = Nothing
     Angulo = Nothing
@@ -2333,6 +2355,8 @@ End Sub
     'Libera el objeto de trabajo
     GrafDat.Dispose()
     PinEJ.Dispose()
+    BrushText.Dispose()
+    Fuente.Dispose()
     TEXTO = Nothing
 
     'Garbage Collector se despeja
@@ -2414,7 +2438,12 @@ End Sub
     TOT = UBound(Datos, 2)
     ' TOT is the upper index, so at least two points are required. With fewer the image has
     ' already been cleared and False is returned.
-    If TOT < 1 Then Return False
+    If TOT < 1 Then
+      GrafDat.Dispose()
+      PinEJ.Dispose()
+      BrushText.Dispose()
+      Return False
+    End If
     For I = 0 To TOT
       If MaxVY < Datos(1, I) Then MaxVY = Datos(1, I)
       If MinVY > Datos(1, I) Then MinVY = Datos(1, I)
