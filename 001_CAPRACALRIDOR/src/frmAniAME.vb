@@ -22,6 +22,8 @@ Public Class frmAniAME
     ''' </summary>
     Dim BAND As Boolean = False 'Para indicar si se está corriendo o no la animación
     Dim Cancelar As Boolean = False 'Para verificar si se ha cancelado la animación
+    Dim Renderizando As Boolean = False 'Indica si se están generando las gráficas
+    Dim CierrePendiente As Boolean = False 'Indica si se pidió cerrar mientras se generaban las gráficas
     Public BanAni As Boolean = False 'Indica si se regresa a reanudar la animación circular
 
 
@@ -72,6 +74,7 @@ Public Class frmAniAME
             Next A
             ' Starts at -1 so it ends equal to the index of the last saved frame.
             TotCom = -1
+            Renderizando = True
             For A = 0 To UBound(CombGraf, 2)
                 If Cancelar Then
                     ' Reset so the next Play is not cancelled at once.
@@ -94,6 +97,7 @@ Public Class frmAniAME
                 Call Retardo(0.05, True)
                 TotCom = TotCom + 1
             Next A
+            Renderizando = False
         End If
 
         tmTieAni.Enabled = True 'se activa la Animacion en LARGO
@@ -103,6 +107,7 @@ Public Class frmAniAME
         btAniUlt.Enabled = True
         btAniStop.Enabled = False
         WinLibre()
+        If CierrePendiente Then Close()
     End Sub
 
     Private Sub btAniSig_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAniSig.Click
@@ -147,6 +152,7 @@ Public Class frmAniAME
     Private Sub frmAniAME_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         tmTieAni.Enabled = False
         Cancelar = True
+        If Renderizando Then e.Cancel = True : CierrePendiente = True
         While Cancelar = False
             Call Retardo(0.1, True)
         End While
