@@ -42,6 +42,7 @@ Partial Public Class frmConfCAL
             ' rows allow for single-precision stepping adding an iteration; unused rows keep a
             ' zero count and are skipped in the search below.
             ReDim DivGeo(110, 5)
+            Try
             If BaseMapa Then
                 cmd = CapaBASE.ShapeAsoc.RecordSQL
                 CadCon = cbDatAnal.Items.Item(cbDatAnal.SelectedIndex)
@@ -110,16 +111,21 @@ Partial Public Class frmConfCAL
                     WinOcupada()
                 End If
             Loop
-            Rcan.Close()
             CapDiv = CapaBASE
             ColCal = cbDatAnal.Text
+            Catch
+                WinLibre()
+                Throw
+            Finally
+            If Rcan IsNot Nothing Then Rcan.Close()
             ' The connection was opened here only in the dBASE branch. The map-layer command uses
             ' the layer's own connection, so that one is left open.
-            If Not BaseMapa Then
+            If Not BaseMapa AndAlso cnx IsNot Nothing Then
                 cnx.Close()
                 cmd.Dispose()
                 cnx.Dispose()
             End If
+            End Try
             Rcan = Nothing
             cmd = Nothing
             cnx = Nothing
@@ -258,7 +264,10 @@ Partial Public Class frmConfCAL
         End If
         Frm.ShowDialog(Me)
         ' An empty Funcion means the dialog produced no formula, so nothing changes.
-        If Frm.Funcion = "" Then Exit Sub
+        If Frm.Funcion = "" Then
+            Frm.Dispose()
+            Exit Sub
+        End If
         If sender Is btCalShape1 Then
             tbComando.Text = Frm.Funcion
             btAplicarFun1.Enabled = True
@@ -317,6 +326,7 @@ Partial Public Class frmConfCAL
             lbRelTablas.Items.Add(Cad)
         End If
         Frm.Close()
+        Frm.Dispose()
         Frm = Nothing
         If lbRelTablas.Items.Count = 0 Then
             btEliVinc.Enabled = False
