@@ -47,15 +47,15 @@ Public Class frmErrorProg
         End If
 
         If Len(Asunto) > 0 Then
-            VarMail = VarMail & "&Subject=" & Asunto
+            VarMail = VarMail & "&Subject=" & Uri.EscapeDataString(Asunto)
         End If
 
         If Len(Mensaje) > 0 Then
-            VarMail = VarMail & "&Body=" & Mensaje
+            VarMail = VarMail & "&Body=" & Uri.EscapeDataString(Mensaje)
         End If
 
         If Len(Archivo) > 0 Then
-            VarMail = VarMail & "&attachment='" & Archivo & "'"
+            VarMail = VarMail & "&attachment='" & Uri.EscapeDataString(Archivo) & "'"
         End If
 
         EM = "mailto:" & EM
