@@ -52,7 +52,7 @@ Public Class frmEscCal
                 ltEscenario.Items.AddRange(StrElem)
 
                 ' Reselects the stored choice; a stored -1 clears the selection.
-                If ltEscenario.Items.Count >= Proyecto.MultiRiesgo And Proyecto.MultiRiesgo > -2 Then ltEscenario.SelectedIndex = Proyecto.MultiRiesgo
+                If ltEscenario.Items.Count > Proyecto.MultiRiesgo And Proyecto.MultiRiesgo > -2 Then ltEscenario.SelectedIndex = Proyecto.MultiRiesgo
                 Exit Sub
             End If
         Next
