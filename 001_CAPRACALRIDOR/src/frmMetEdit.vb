@@ -1,4 +1,5 @@
 Imports System.Xml
+Imports System.Collections.Generic
 Imports WELTEZO.MetadatosCAPRA
 Imports Crisis.GeneralFunctions
 Imports WELTEZO.LossFunctions
@@ -42,20 +43,15 @@ Public Class frmMetEdit
 
         For ICam = 0 To ArrObjsCam.Length - 1
             'Buscar el XmlNode correspondiente
-            For Each Nd As XmlNode In UltListXml
-                If UCase(ArrObjsCam(ICam).tag) = UCase(Nd.Name) Then
-                    ' Writes into the first child, which holds the element's text.
-                    Nd.FirstChild.Value = ArrObjsCam(ICam).text
-                    Exit For
+            Dim NdCam As XmlNode = BuscarNodo(UltListXml, CStr(ArrObjsCam(ICam).tag))
+            If Not IsNothing(NdCam) Then
+                ' Writes into the first child, which holds the element's text.
+                If IsNothing(NdCam.FirstChild) Then
+                    NdCam.AppendChild(Xml.CreateTextNode(CStr(ArrObjsCam(ICam).text)))
                 Else
-                    For Each Nd2 As XmlNode In Nd.ChildNodes
-                        If UCase(ArrObjsCam(ICam).tag) = UCase(Nd2.Name) Then
-                            Nd2.FirstChild.Value = ArrObjsCam(ICam).text
-                            Exit For
-                        End If
-                    Next
+                    NdCam.FirstChild.Value = CStr(ArrObjsCam(ICam).text)
                 End If
-            Next
+            End If
         Next
 
         ' The whole document is saved over the file it was read from.
@@ -76,7 +72,7 @@ Public Class frmMetEdit
     Private Sub frmMetEdit_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If btAplicar.Enabled = True Then
             ' Anything but Yes cancels the close, including closing through the Esc/CancelButton.
-            Dim Resp As Integer = MsgBox(FormatStr(My.Resources.ModVentanas.VenMetEdit3, 50), MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.Critical)
+            Dim Resp As Integer = MsgBox(FormatStr(My.Resources.ModVentanas.VenMetEdit3, 50), MsgBoxStyle.Question Or MsgBoxStyle.YesNo)
             If Resp <> vbYes Then
                 e.Cancel = True
                 Exit Sub
@@ -181,9 +177,20 @@ Public Class frmMetEdit
         End If
 
         btAplicar.Enabled = False
+        ReDim ArrObjsCam(-1)
 
         pConExt.Visible = False
+        Dim Fuentes As New List(Of Font)
+        Dim CtlsAnt(pConExt.Controls.Count - 1) As Control
+        pConExt.Controls.CopyTo(CtlsAnt, 0)
         pConExt.Controls.Clear()
+        For Each Ctl As Control In CtlsAnt
+            ReunirFuentes(Ctl, Fuentes)
+            Ctl.Dispose()
+        Next
+        For Each Fte As Font In Fuentes
+            Fte.Dispose()
+        Next
 
         UltListXml = Xml.ChildNodes
 
@@ -445,5 +452,22 @@ Public Class frmMetEdit
 
         ReDim Preserve ArrObjsCam(ArrObjsCam.Length)
         ArrObjsCam(ArrObjsCam.Length - 1) = sender
+    End Sub
+
+    Private Function BuscarNodo(ByVal Lista As XmlNodeList, ByVal Etiq As String) As XmlNode
+        For Each Nd As XmlNode In Lista
+            If UCase(Etiq) = UCase(Nd.Name) Then Return Nd
+            If Not IsNothing(Nd.FirstChild) AndAlso UCase(Etiq) = UCase(Nd.Name & "/" & Nd.FirstChild.Name) Then Return Nd.FirstChild
+            Dim Hallado As XmlNode = BuscarNodo(Nd.ChildNodes, Etiq)
+            If Not IsNothing(Hallado) Then Return Hallado
+        Next
+        Return Nothing
+    End Function
+
+    Private Sub ReunirFuentes(ByVal Ctl As Control, ByVal Fuentes As List(Of Font))
+        Fuentes.Add(Ctl.Font)
+        For Each Hijo As Control In Ctl.Controls
+            ReunirFuentes(Hijo, Fuentes)
+        Next
     End Sub
 End Class
