@@ -346,6 +346,7 @@ salir:
         Me.Activate()
         LoadFiles(ofdOpenFile.FileNames)
 salir:
+        If Not IsNothing(folderOpenDialog) Then folderOpenDialog.Dispose()
         Me.Enabled = True
         saigConPLANO.HabilitarRedibujado = True
 
