@@ -489,6 +489,7 @@ Partial Public Class frmPrincipal
         ' The calculation form runs the calculation only when the call comes from btCalPer.
         i.EjecCapra = sender Is btCalPer
         i.ShowDialog(Me)
+        i.Dispose()
         WinLibre()
     End Sub
 
@@ -600,7 +601,7 @@ Partial Public Class frmPrincipal
         pos = Cursor.Position
         ' The menu opens 50 pixels above the cursor position.
         pos.Y = pos.Y - 50
-        Me.cmsMenuGuar.Show(Me, pos)
+        Me.cmsMenuGuar.Show(Me, Me.PointToClient(pos))
     End Sub
 
 End Class
