@@ -7,6 +7,7 @@ Partial Public Class frmPrincipal
     Inherits System.Windows.Forms.Form
 
 #Region "Declaraciones"
+    Private EstTmpFallo As Boolean
 #End Region
 
 #Region "Posterior a carga de la plantilla"
@@ -22,6 +23,7 @@ Partial Public Class frmPrincipal
         Dim nom As String
         Dim prom As Double, des As Double
 
+        If pbGrafEst.Image IsNot Nothing Then pbGrafEst.Image.Dispose()
         pbGrafEst.Image = Nothing
         txMaxEst.Text = ""
         txMinEst.Text = ""
@@ -110,10 +112,10 @@ Partial Public Class frmPrincipal
                 prom += valores(ByI)
             Next
 
-            ' Mean and sample variance (divided by n - 1) are only computed for more than three
+            ' Sample variance (divided by n - 1) is only computed for more than three
             ' values.
+            If valores.Length > 0 Then prom = prom / valores.Length
             If valores.Length > 3 Then
-                prom = prom / valores.Length
                 des = 0
                 For ByI = 0 To valores.Length - 1
                     des = des + ((valores(ByI) - prom) ^ 2)
@@ -131,7 +133,7 @@ Partial Public Class frmPrincipal
 
             If AutoRango.Checked Then
                 'Calcula el # de clases recomendado
-                ByI = 1 + 3.3 * Log10(valores.Length)
+                ByI = 1 + 3.3 * Log10(Math.Max(valores.Length, 1))
                 If ByI > NumClases.Maximum Then ByI = NumClases.Maximum
                 If ByI < 2 Then ByI = 2
                 ' Setting Value raises NumClases_ValueChanged, which exits while AutoRango is
@@ -143,12 +145,12 @@ Partial Public Class frmPrincipal
             ' relative frequency, per class.
             ReDim mat(0 To 2, 0 To NumClases.Value - 1)
 
-            ' Widens the limits by 10% (for positive values) so the extremes fall inside the
+            ' Widens the limits by 10% of their magnitude so the extremes fall inside the
             ' classes. Classes are open below and closed above (> lower, <= upper), so the minimum
             ' must lie strictly above the first lower limit. E.g. Min=10, Max=50 gives about 9 and
             ' 55.
-            Min = Min * 0.9 - 0.0000000001
-            Max = Max * 1.1 + 0.0000000001
+            Min = Min - Math.Abs(Min) * 0.1 - 0.0000000001
+            Max = Max + Math.Abs(Max) * 0.1 + 0.0000000001
 
             ' Class width, e.g. (55 - 9) / 8 classes = 5.75.
             Rango = (Max - Min) / NumClases.Value
@@ -185,7 +187,9 @@ Partial Public Class frmPrincipal
             '----------------
             nom = NomDirCorto(cbTablasDisp2.Text, 15) & "[" & NomDirCorto(cbVarAna.Text, 10) & "]"
 
-            GraficaFrecuencias(pbGrafEst.Image, New Font("Arial", 7, FontStyle.Regular), nom, mat)
+            Using fnt As New Font("Arial", 7, FontStyle.Regular)
+                GraficaFrecuencias(pbGrafEst.Image, fnt, nom, mat)
+            End Using
 
             EstadoMensaje.Text = My.Resources.ModPrin.ProyPrinTxt147
 
@@ -198,8 +202,8 @@ Partial Public Class frmPrincipal
             arch = NombreDIR(Application.ExecutablePath) & "\EstTmp.tmp"
 
             x = FreeFile()
-            ' Write errors are ignored here. The reader reports a failure if the file cannot be
-            ' read back.
+            ' A write error marks the temporary file as unusable, so the reader reports it as
+            ' missing.
             Try
                 FileOpen(x, arch, OpenMode.Binary)
                 ' The length goes first so the reader can size the string with Space before
@@ -215,7 +219,9 @@ Partial Public Class frmPrincipal
                 FilePut(x, saigConPLANO.MinY)
                 FilePut(x, saigConPLANO.MaxX)
                 FilePut(x, saigConPLANO.MaxY)
+                EstTmpFallo = False
             Catch
+                EstTmpFallo = True
             End Try
             FileClose(x)
             '----------
@@ -253,7 +259,7 @@ Partial Public Class frmPrincipal
         nf = FreeFile()
 
         Dim arch As String = NombreDIR(Application.ExecutablePath) & "\EstTmp.tmp"
-        If Not My.Computer.FileSystem.FileExists(arch) Then
+        If EstTmpFallo OrElse Not My.Computer.FileSystem.FileExists(arch) Then
             EstadoMensaje.Text = My.Resources.ModPrin.ProyPrinTxt148
             Exit Sub
         End If
