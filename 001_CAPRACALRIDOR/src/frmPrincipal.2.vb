@@ -20,6 +20,8 @@ Partial Public Class frmPrincipal
                 If valRes <> vbYes Then
                     Exit Sub
                 End If
+            Else
+                Exit Sub
             End If
             ' Clearing the flag is what tells the running process to stop.
             CancelPros = False
