@@ -54,6 +54,7 @@ Partial Public Class frmPrincipal
         ' below, so only the left 22-pixel icon strip keeps it.
         Rec = e.Bounds
         e.Graphics.FillRectangle(GradBrush, Rec)
+        GradBrush.Dispose()
 
         If mi.Text <> "-" Then
             If mi Is mnuAbrirFile Then
@@ -172,6 +173,7 @@ Partial Public Class frmPrincipal
             '*****************
             Rec = e.Bounds
             Rec.X = Rec.X + 22
+            Rec.Width = Rec.Width - 22
             If ((e.State And DrawItemState.Selected) <> 0) And mi.Enabled Then
                 BGBrush = New Drawing.Drawing2D.LinearGradientBrush(Rec, Drawing.SystemColors.Highlight, Drawing.SystemColors.Menu, 0.0F)
             Else
@@ -179,6 +181,7 @@ Partial Public Class frmPrincipal
             End If
 
             e.Graphics.FillRectangle(BGBrush, Rec)
+            If BGBrush IsNot Drawing.SystemBrushes.Menu Then BGBrush.Dispose()
 
             Dim mySf As New StringFormat
 
@@ -201,7 +204,9 @@ Partial Public Class frmPrincipal
             mySize = e.Graphics.MeasureString(myString, myFont)
             e.Graphics.DrawString(myString, myFont, BGBrush, e.Bounds.Left + 25, CInt(e.Bounds.Top + (e.Bounds.Height - mySize.Height) / 2), mySf)
             If mi.Shortcut <> Shortcut.None And mi.ShowShortcut Then
-                myFont = New Drawing.Font(myFont.Name, myFont.Size - 1, FontStyle.Bold)
+                Dim myFontReg As Drawing.Font = myFont
+                myFont = New Drawing.Font(myFontReg.Name, myFontReg.Size - 1, FontStyle.Bold)
+                myFontReg.Dispose()
                 Dim myTecla As Keys = mi.Shortcut
                 ' Shortcut values are Keys combinations, so the Keys converter turns them into
                 ' readable text such as Ctrl+S.
@@ -211,13 +216,18 @@ Partial Public Class frmPrincipal
                 ' item.
                 e.Graphics.DrawString(myString, myFont, BGBrush, Rec.Right - mySize.Width - 25, CInt(e.Bounds.Top + (e.Bounds.Height - mySize.Height) / 2), mySf)
             End If
+            myFont.Dispose()
+            BGBrush.Dispose()
+            mySf.Dispose()
         Else
             ' The separator also starts at X + 22 so the icon strip runs unbroken; the line sits
             ' one pixel below the item top.
             Rec.X = Rec.X + 22
             BGBrush = Drawing.SystemBrushes.Menu
             e.Graphics.FillRectangle(BGBrush, Rec)
-            e.Graphics.DrawLine(New Drawing.Pen(Drawing.SystemColors.ControlDarkDark), Rec.X, Rec.Y + 1, Rec.Width + Rec.X, Rec.Y + 1)
+            Using sepPen As New Drawing.Pen(Drawing.SystemColors.ControlDarkDark)
+                e.Graphics.DrawLine(sepPen, Rec.X, Rec.Y + 1, Rec.Width + Rec.X, Rec.Y + 1)
+            End Using
         End If
 
     End Sub
@@ -232,6 +242,11 @@ Partial Public Class frmPrincipal
             ' on the right; the 10000 limit keeps the text on one line.
             e.ItemHeight = 25
             e.ItemWidth = CInt(e.Graphics.MeasureString(sender.text, Me.Font, 10000, mySf).Width) + 50
+            If mi.Shortcut <> Shortcut.None And mi.ShowShortcut Then
+                Using scFont As New Drawing.Font(Me.Font.Name, Me.Font.Size - 1, FontStyle.Bold)
+                    e.ItemWidth += CInt(e.Graphics.MeasureString(System.ComponentModel.TypeDescriptor.GetConverter(GetType(Keys)).ConvertToString(mi.Shortcut), scFont).Width)
+                End Using
+            End If
         Else
             ' Separators are 3 pixels high, matching the line drawn one pixel below their top in
             ' Menus_DrawItem.
