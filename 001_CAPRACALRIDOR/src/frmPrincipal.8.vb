@@ -45,7 +45,7 @@ Partial Public Class frmPrincipal
                     ReDim Preserve Proyecto.EfecSitio(Proyecto.EfecSitio.Length)
                     Proyecto.EfecSitio(Proyecto.EfecSitio.Length - 1) = ofdOpenFile.FileNames(i)
 
-                    ' The value 2 is Cancel; it skips the grid question for this file.
+                    ' The value 2 is Cancel; it skips the grid question for this and every later file.
                     If ResMGrilla <> 2 Then
                         For gk = 0 To SAIGView.Grillas.Count
                             If UCase(SAIGView.Grillas(gk).Archivo) = UCase(MFile) Then Exit For
@@ -78,7 +78,7 @@ Partial Public Class frmPrincipal
                             EstadoMensaje.Text = My.Resources.ModPrin.ProyPrinTxt16
                         End If
                     End If
-                    ResMGrilla = 7
+                    If ResMGrilla <> 2 Then ResMGrilla = 7
                 End If
             End If
         Next
@@ -274,7 +274,7 @@ Partial Public Class frmPrincipal
         Next
 
         ReDim DataGridsLoad(ConDatGrid)
-        For j = 0 To ConDatGrid
+        For j = ConDatGrid To 0 Step -1
             For i = 0 To k
                 If ValNum(DataGrids(j).Tag) = IndCapOrd(i) Then Exit For
             Next
