@@ -161,7 +161,10 @@ Partial Public Class frmPrincipal
         For i = 0 To 6
             fil = NombreRAIZ(Proyecto.Archivo) & ArchCALCS(i)
             If My.Computer.FileSystem.FileExists(fil) Then
-                My.Computer.FileSystem.DeleteFile(fil)
+                Try
+                    My.Computer.FileSystem.DeleteFile(fil)
+                Catch
+                End Try
             End If
         Next i
 
@@ -216,7 +219,7 @@ Partial Public Class frmPrincipal
             rta = rta + 1
         End While
         nf.tbNomProy.Text = "ProyCapra" & CStr(rta) & ".cpv"
-        nf.sfdSaveFile.InitialDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\Proyectos CAPRA\ProyCapra"
+        nf.sfdSaveFile.InitialDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\Proyectos CAPRA"
         nf.sfdSaveFile.FileName = nf.tbNomProy.Text
 
         rta = nf.ShowDialog(Me)
