@@ -2820,7 +2820,7 @@ Partial Class frmPrincipal
         '
         'sfdSaveFile
         '
-        Me.sfdSaveFile.CheckFileExists = True
+        Me.sfdSaveFile.CheckFileExists = False
         '
         'ilApliExtra
         '
