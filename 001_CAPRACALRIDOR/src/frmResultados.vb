@@ -184,8 +184,9 @@ ScanPrimaFis:     Cadena = LineInput(NV) 'Lee hasta que encuentre la cabecera y 
 
         Dim NumPar As Integer = 50
         Dim TrMin As Double = 1.0#
-        ' txtTrMax must hold a number, or CDbl throws.
-        Dim TrMax As Double = CDbl(txtTrMax.Text)
+        ' txtTrMax must hold a number, or nothing is drawn.
+        Dim TrMax As Double
+        If Not Double.TryParse(txtTrMax.Text, TrMax) Then Exit Sub
         Dim LogTrMinRes, LogTrMaxRes, DeltaLogTmRes As Double
 
         LogTrMaxRes = TrMax
@@ -240,7 +241,8 @@ ScanPrimaFis:     Cadena = LineInput(NV) 'Lee hasta que encuentre la cabecera y 
     Private Sub txtTrMax_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtTrMax.KeyDown
         If Cargando Then Exit Sub
         If e.KeyCode = Keys.Enter Then
-            Dim Val As Double = CDbl(Me.txtTrMax.Text)
+            Dim Val As Double
+            If Not Double.TryParse(Me.txtTrMax.Text, Val) Then Val = 0.0#
             ' Out-of-range entries are corrected in the text box, and Dibuja rereads that text, so
             ' the corrected value is what gets drawn.
             If Val <= 0.0# Then
