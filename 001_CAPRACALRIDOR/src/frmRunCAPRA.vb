@@ -210,7 +210,7 @@ Public Class frmRunCAPRA
         If CorE >= 5 Then
             T0E = JB / CorE
             lbTieAct.Text = Timer2Str(T0E)
-            CorE = 1
+            CorE = 0
             JB = 0
         End If
 
