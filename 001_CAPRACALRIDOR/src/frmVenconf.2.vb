@@ -380,7 +380,9 @@ Partial Public Class frmVenConf
             Try
                 ' If the file cannot be loaded as an image, the path is cleared, so no unreadable
                 ' file is kept as the background.
+                Dim ImaAnt As Image = pbShpImaVisPrev.Image
                 pbShpImaVisPrev.Image = Image.FromFile(tbShpIma.Text)
+                If Not IsNothing(ImaAnt) Then ImaAnt.Dispose()
             Catch ex As Exception
                 tbShpIma.Text = ""
                 lbMensaje.Text = My.Resources.ModVentanas.VenConfTxt4
@@ -391,7 +393,9 @@ Partial Public Class frmVenConf
     'Borra el archivo actual
     Private Sub btShpImaEli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btShpImaEli.Click
         tbShpIma.Text = ""
+        Dim ImaAnt As Image = pbShpImaVisPrev.Image
         pbShpImaVisPrev.Image = Nothing
+        If Not IsNothing(ImaAnt) Then ImaAnt.Dispose()
     End Sub
 
 #End Region
