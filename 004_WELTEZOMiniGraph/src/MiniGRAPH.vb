@@ -396,7 +396,7 @@ Public Class MiniGRAPH
         'Prepara escala de los ejes
 
         ' Consigue el rectángulo que circunscribe al mayor número.
-        Dim sizen2 As SizeF = G.MeasureString(Format(Yhi, FmtY), newFont)
+        Dim sizen2 As SizeF = G.MeasureString(Format(If(banLogY, 10 ^ Yhi, Yhi), FmtY), newFont)
         Dim sizen1 As SizeF = G.MeasureString(Format(Xhi, FmtX), newFont)
         Dim sizeTituloX As SizeF = G.MeasureString(tituloX, newFont)
         Dim sizeTituloY As SizeF = G.MeasureString(tituloY, newFont)
@@ -542,6 +542,7 @@ Public Class MiniGRAPH
         ' The frame is drawn after the 1-pixel gridlines and with the AnchoEje width, so it covers
         ' the outer gridlines.
         G.DrawRectangle(usarnegro, Pix)
+        usarnegro.Dispose()
 
         'Dibuja curva(s)
         For i = 1 To NumCurvas
@@ -564,6 +565,7 @@ Public Class MiniGRAPH
                 Dim diameter As Integer = 8  'Para la marca de un punto aislado
                 G.DrawEllipse(pengrafica, p1.X - (diameter \ 2), p1.Y - (diameter \ 2), diameter, diameter)
             End If
+            pengrafica.Dispose()
         Next i
 
         'Dibuja mallas con una escala de color
@@ -591,6 +593,7 @@ Public Class MiniGRAPH
                     ' it gives the top edge.
                     Dim rect As Rectangle = Rectangle.FromLTRB(p11.X, p22.Y, p22.X, p11.Y)
                     G.FillRectangle(brush1, rect)
+                    brush1.Dispose()
                 Next iy
             Next ix
         Next i
@@ -650,11 +653,11 @@ Public Class MiniGRAPH
     Private Sub LimGrafLog(ByRef Xmin As Double, ByRef Xmax As Double, _
                            ByRef Nx As Integer, ByRef Dx As Double)
         'Se traba con los logaritmos decimales de los valores Xmin y Xmax
-        Xmax = CInt(Int(Math.Log10(Xmax)) + 1)
+        Xmax = CInt(Math.Ceiling(Math.Log10(Xmax)))
         Xmin = CInt(Int(Math.Log10(Xmin)))
         ' Data inside one decade, such as 20..50, would give 1..2. Widening to 0..2 ensures at
         ' least two decades are shown.
-        If Xmin = Xmax - 1 Then Xmin = Xmin - 1
+        If Xmin >= Xmax - 1 Then Xmin = Xmax - 2
 
         Nx = CInt(Xmax - Xmin + 1)
         Dx = 1
@@ -693,8 +696,8 @@ Public Class MiniGRAPH
             ' Reached when |Xmin| = |Xmax|, which covers a single repeated value: 3,3 becomes 0..6
             ' in steps of 3. The 0.005 floor keeps tiny values from giving a near-empty range, so
             ' 0.002 becomes -0.003..0.007.
-            Xmin = A - d
-            Xmax = A + d
+            Xmin = (Xmin + Xmax) / 2 - d
+            Xmax = Xmin + 2 * d
             Na = 3
             Dx = (Xmax - Xmin) / (Na - 1)
 
