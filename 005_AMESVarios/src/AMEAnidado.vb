@@ -161,12 +161,14 @@ Public Class AMEAnidado
         Dim Fich As String
         Dim I As Integer
         Dim ame As AMENormal
+        Dim cargadaAme As Boolean
 
         If Not IO.File.Exists(Archivo) Then Return False ' nada que hacer
         ' abrimos el fichero para leer, obtenemos el#identificador libre
         NumFil = FreeFile()
         FileSystem.FileOpen(NumFil, Archivo,
             OpenMode.Input, OpenAccess.Read, OpenShare.Default)
+        Try
 
         ' calculamos el path del directorio
         DirFich = IO.Path.GetDirectoryName(Archivo)
@@ -180,7 +182,6 @@ Public Class AMEAnidado
         ' Expected layout is a title line that is not used, a line with the count, then one file
         ' name per line with the master first.
         ReDim mvarSubAmes(NumAMEs - 1)
-        Dim cargadaAme As Boolean
         cargadaAme = True ' Suponemos que va bien
         ' seguidamente leemos los nombres de archivo, el primero es el maestro, los restantes son secundarios
 
@@ -205,6 +206,10 @@ Public Class AMEAnidado
                 mvarSubAmes(I - 1) = ame
             End If
         Next I
+        Catch
+            FileSystem.FileClose(NumFil)
+            Throw
+        End Try
 
         Dim arrFiles(0) As Integer
         arrFiles(0) = NumFil
