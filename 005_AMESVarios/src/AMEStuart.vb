@@ -75,9 +75,14 @@ Public Class AMEStuart
         mvarFs = New System.IO.FileStream(Archivo, FileMode.Open, FileAccess.Read)
         Dim Reader As New System.IO.BinaryReader(mvarFs)
 
-        Dim pepe As String = Reader.ReadString
-        mvarMetaDatos.leerBinario(Reader)
-        mvarNumScenarios = Reader.ReadInt32
+        Try
+            Dim pepe As String = Reader.ReadString
+            mvarMetaDatos.leerBinario(Reader)
+            mvarNumScenarios = Reader.ReadInt32
+        Catch
+            mvarFs.Close()
+            Throw
+        End Try
 
         mvarFileName = Archivo
         ' Fixed layout of one intensity and two moments; index 0 of mvarMom is never used.
@@ -85,6 +90,7 @@ Public Class AMEStuart
         mvarHazardType = HazardType.Maximum
         mvarNumMoments = 2
         ReDim mvarMom(2)
+        mvarCurrentScenarioNumber = 0
         ReDim mvarFrecuencias(mvarNumScenarios)
         ReDim mvarNombreEscenarios(mvarNumScenarios)
 
