@@ -62,32 +62,34 @@ Public Class AMETortuga
             Throw New IndexOutOfRangeException("An attempt has been made to read an unexistent scenario, number " & NumScenario)
         End If
         ' Any failure is rethrown naming the file at the intensity and moment where the loop
-        ' stopped. Grids loaded before the failure stay replaced, and the current scenario number
+        ' stopped. The grids already held are kept, and the current scenario number
         ' is not updated, so the next call reads the scenario again.
         Try
 
             Dim listaArchs(,) As String
+            Dim nuevasMallas(mvarNumIntensities, mvarNumMoments) As ModGRN
             For numInt = 1 To mvarNumIntensities
                 For numMom = 1 To mvarNumMoments
-                    mvarMallas(numInt, numMom) = New ModGRN()
+                    nuevasMallas(numInt, numMom) = New ModGRN()
                     listaArchs = mvarArchivos.Item(NumScenario - 1)
-                    mvarMallas(numInt, numMom).ReadGRNFromFile(GridFileName(NumScenario, numInt, numMom))
+                    nuevasMallas(numInt, numMom).ReadGRNFromFile(GridFileName(NumScenario, numInt, numMom))
                     ' Moment 1 is always scaled. Moment 2 is scaled only for Lognormal, Normal and
                     ' Gumbel; for other distributions it is left as read.
                     Select Case numMom
                         Case 1
                             'Escalamos el momento 0
-                            mvarMallas(numInt, numMom).Escala(mvarFactorUnidades)
+                            nuevasMallas(numInt, numMom).Escala(mvarFactorUnidades)
                         Case 2
                             Select Case mvarRandomType
                                 Case TipoDistribucion.Lognormal, TipoDistribucion.Normal, TipoDistribucion.Gumbel
                                     'Escalamos la media y la desviación típica
-                                    mvarMallas(numInt, numMom).Escala(mvarFactorUnidades)
+                                    nuevasMallas(numInt, numMom).Escala(mvarFactorUnidades)
                             End Select
 
                     End Select
                 Next numMom
             Next numInt
+            mvarMallas = nuevasMallas
         Catch
             Throw New Exception("Unexpexted error reading scenario file " & GridFileName(NumScenario, numInt, numMom))
         End Try
@@ -199,6 +201,7 @@ Public Class AMETortuga
                 mvarFileName = Archivo
                 ' The grid array must be sized before ReadScenario fills it.
                 ReDim mvarMallas(newRWAME.NumIntensities, newRWAME.NumMoments)
+                mvarCurrentScenarioNumber = 0
                 ReadScenario(1)
                 Return True
             End If
@@ -286,7 +289,7 @@ Public Class AMETortuga
             newAME.ESCENARIOS(K - 1).Frequency = Ame.Frequency(K)
             newAME.ESCENARIOS(K - 1).Name = Ame.ScenarioName(K)
             newAME.ESCENARIOS(K - 1).id = K
-            ReDim newAME.ESCENARIOS(K - 1).Malla(Ame.NumIntensities * Ame.NumMoments)
+            ReDim newAME.ESCENARIOS(K - 1).Malla(Ame.NumIntensities * Ame.NumMoments - 1)
             Dim fName As String
             For NumInt As Integer = 1 To Ame.NumIntensities
                 For NumMom As Integer = 1 To Ame.NumMoments
@@ -297,11 +300,11 @@ Public Class AMETortuga
                     ' scenario in order.
                     Dim tmpGrid As ModGRN = Ame.GetIntensityGRN(K, NumInt, NumMom)
                     tmpGrid.WriteToFile(directory & IO.Path.DirectorySeparatorChar & fName, VersionesGRNSoportadas.V8)
-                    cont += 1
                     newAME.ESCENARIOS(K - 1).Malla(cont) = New Malla
                     newAME.ESCENARIOS(K - 1).Malla(cont).fileName = fName
                     newAME.ESCENARIOS(K - 1).Malla(cont).IDIntensidad = NumInt
                     newAME.ESCENARIOS(K - 1).Malla(cont).IDMomento = NumMom
+                    cont += 1
                 Next
             Next
             ' Shared event, because this method has no instance; it is raised once for each
