@@ -43,7 +43,7 @@ Public Class AMETortugaRW
             Me.ESCENARIOS(j - 1).Frequency = T.Frequency(j)
             Me.ESCENARIOS(j - 1).Name = T.ScenarioName(j)
             Me.ESCENARIOS(j - 1).id = j
-            ReDim Me.ESCENARIOS(j - 1).Malla(Me.NumIntensities * Me.NumMoments)
+            ReDim Me.ESCENARIOS(j - 1).Malla(Me.NumIntensities * Me.NumMoments - 1)
             Dim cont As Integer = 0
             ' Grids are stored intensity-major: index = (k - 1) * NumMoments + (m - 1). With 3
             ' moments, intensity 2 and moment 1 land at index 3.
@@ -70,11 +70,14 @@ Public Class AMETortugaRW
         Dim reader As System.IO.StreamReader
         ' A missing file makes this throw before any deserializing starts.
         reader = New StreamReader(fileName)
-        Dim serial As XmlSerializer = New XmlSerializer(GetType(AMETortugaRW))
-        'getting data from file
-        Dim serialTemp As AMETortugaRW = DirectCast(serial.Deserialize(reader), AMETortugaRW)
-        reader.Close()
-        Return serialTemp
+        Try
+            Dim serial As XmlSerializer = New XmlSerializer(GetType(AMETortugaRW))
+            'getting data from file
+            Dim serialTemp As AMETortugaRW = DirectCast(serial.Deserialize(reader), AMETortugaRW)
+            Return serialTemp
+        Finally
+            reader.Close()
+        End Try
     End Function
 
     'Export an XmlFile to specified path
