@@ -136,7 +136,7 @@ Partial Public Class SAIGView
 
             End If
 
-            If ObjVis.Open(ArcASOC) Then
+            If ObjVis IsNot Nothing AndAlso ObjVis.Open(ArcASOC) Then
                 GriNam = NombreRAIZ(NombreFILE(ObjVis.Archivo))
                 GrillPal.Nombre = GriNam
                 ArcGrilla = ArcASOC
@@ -244,8 +244,8 @@ Partial Public Class SAIGView
 
                 k = k + 1
                 ' Preserve can only grow the last dimension, which is why the level index k is the
-                ' second subscript. Each level has room for NumDX*NumDY + 1 points.
-                ReDim Preserve VecCoord(NumDX * NumDY, k)
+                ' second subscript. Each level has room for every cell centre both scans can reach.
+                ReDim Preserve VecCoord((NumDX + 1) * (NumDY + 1), k)
                 ReDim Preserve VecCAM(k), DatIso(k)
 
                 VecCAM(k) = -1
