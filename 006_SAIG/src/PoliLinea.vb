@@ -256,7 +256,7 @@ Partial Public Class Capa
                 Dim Pun As PointF
                 If Me.ShapAso Is Nothing Then
                     ' An index past the end returns the default point (0,0) instead of failing.
-                    If Indice <= Me.Puntos.Length - 1 Then Return Me.Puntos(Indice)
+                    If Indice <= Me.TotalPuntos Then Return Me.Puntos(Indice)
                 Else
                     If Me.ContPun >= 0 Then
                         Dim PunsPol() As Double, Partes() As Integer
@@ -296,9 +296,9 @@ Partial Public Class Capa
                         Dim PunsAux(Me.ContPun) As PointF
                         Me.ShapAso.PointsSHAPE(Me.ID, PunsPol, Partes)
                         If Partes.Length > 1 Then
-                            Hasta = Partes(1)
+                            Hasta = Partes(1) - 1
                         Else
-                            Hasta = Partes.Length - 1
+                            Hasta = Me.ContPun
                         End If
                         For I = 0 To Hasta
                             PunsAux(I).X = PunsPol(2 * I) : PunsAux(I).Y = PunsPol(2 * I + 1)
@@ -328,7 +328,10 @@ Partial Public Class Capa
                 .X = Punto.X
                 .Y = Punto.Y
             End With
-            ' Bounds only widen here, and they start from the values already held.
+            ' The first point sets the bounds; later points only widen them.
+            If Cont = 0 Then
+                Me.LMinX = Punto.X : Me.LMaxX = Punto.X : Me.LMinY = Punto.Y : Me.LMaxY = Punto.Y
+            End If
             If Punto.X < Me.LMinX Then Me.LMinX = Punto.X
             If Punto.X > Me.LMaxX Then Me.LMaxX = Punto.X
             If Punto.Y < Me.LMinY Then Me.LMinY = Punto.Y
@@ -493,9 +496,9 @@ Partial Public Class Capa
                 ' Starting from the infinities lets the first point set every bound.
                 Me.LMaxY = Single.NegativeInfinity : Me.LMaxX = Single.NegativeInfinity
                 Me.LMinY = Single.PositiveInfinity : Me.LMinX = Single.PositiveInfinity
-                ' The loop runs from 0 to ContPun, so ContPun must equal the last index of Puntos.
-                ' With -1, the bounds stay at the infinities.
-                For Ind = 0 To Me.ContPun
+                ' The loop runs over every point of Puntos.
+                ' With no points, the bounds stay at the infinities.
+                For Ind = 0 To Me.TotalPuntos
                     If Me.LMaxY < Me.Puntos(Ind).Y Then Me.LMaxY = Me.Puntos(Ind).Y
                     If Me.LMinY > Me.Puntos(Ind).Y Then Me.LMinY = Me.Puntos(Ind).Y
                     If Me.LMaxX < Me.Puntos(Ind).X Then Me.LMaxX = Me.Puntos(Ind).X
