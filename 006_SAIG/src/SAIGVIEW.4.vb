@@ -133,7 +133,11 @@ Partial Public Class SAIGView
         ' GuardaSTR writes them.
         Seek(Arc, Tamaño - 13) 'Nos vamos al Final del Archivo, hasta atras
 
-        TextLeido = LeerSTR(Arc) 'Leemos el Index
+        Try
+            TextLeido = LeerSTR(Arc) 'Leemos el Index
+        Catch ex As Exception
+            TextLeido = ""
+        End Try
         'Validamos Index del Archivo
         If TextLeido <> "INDEX-SAIG" Then FileClose(Arc) : Return False
 
@@ -143,13 +147,13 @@ Partial Public Class SAIGView
         'Numero de Objetos
         FileGet(Arc, NumObjGrillas) : FileGet(Arc, NumObjCapas)
         If TipObj = TipoDato.Capa Then 'Posicionamiento para Capas
-            If Indice > NumObjCapas Then Return False
+            If Indice > NumObjCapas Then FileClose(Arc) : Return False
             ' Each index entry is 16 bytes: two Longs, start and end. Layer entries
             ' 0..NumObjCapas lie directly before the counts. Example: NumObjCapas = 2 and
             ' Indice = 2 gives Tamaño - 37.
             I = CInt(Tamaño - 21 - (16 * ((NumObjCapas + 1) - Indice)))
         ElseIf TipObj = TipoDato.Grilla Then 'Posicionamiento para Grillas
-            If Indice > NumObjGrillas Then Return False
+            If Indice > NumObjGrillas Then FileClose(Arc) : Return False
             ' Grid entries lie before all layer entries, so the whole layer block is skipped
             ' as well.
             I = CInt(Tamaño - 21 - (16 * ((NumObjCapas + 1) + (NumObjGrillas + 1) - Indice)))
@@ -309,8 +313,8 @@ Partial Public Class SAIGView
         For Indice As Integer = 0 To Puntos.Length - 1
             CambAng = CalAngulo(Origen, Puntos(Indice)) + Angulo
             Distan = CSng((((Puntos(Indice).X - Origen.X) ^ 2) + ((Puntos(Indice).Y - Origen.Y) ^ 2)) ^ 0.5)
-            Puntos(Indice).X = CSng(Distan * Math.Cos(CambAng))
-            Puntos(Indice).Y = CSng(Distan * Math.Sin(CambAng))
+            Puntos(Indice).X = Origen.X + CSng(Distan * Math.Cos(CambAng))
+            Puntos(Indice).Y = Origen.Y + CSng(Distan * Math.Sin(CambAng))
         Next
     End Sub
     Protected Shared Sub EscalarPOL(ByRef Puntos() As PointF, ByRef Origen As PointF, ByVal EscX As Single, Optional ByVal EscY As Object = Nothing)
