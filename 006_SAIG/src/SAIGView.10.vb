@@ -120,9 +120,9 @@ Partial Public Class SAIGView
             End Get
             Set(ByVal Value As Integer)
                 Tp = Value
-                ' Top is kept relative to AreaPlano, so the drawing offset is added here; Left
-                ' gets no such offset.
-                BorPal.Top = Tp + AreaPlano.Top
+                ' Top is kept relative to AreaPlano, the legend's parent, so no offset is added
+                ' here, as with Left.
+                BorPal.Top = Tp
                 CamCONF = True
             End Set
         End Property
@@ -460,11 +460,11 @@ Partial Public Class SAIGView
                             Contador = NumRan
                         End If
 
-                        ' The divisor is the slot span plus one. Anchors 0 (R = 0) and 3 (R = 255)
-                        ' give a step of 63.75, so slots 1 and 2 get R of about 64 and 128.
-                        Interpol_R = (CSng(Brochas(Contador).Color.R) - Brochas(Ptr_Color).Color.R) / (Contador - Ptr_Color + 1)
-                        Interpol_G = (CSng(Brochas(Contador).Color.G) - Brochas(Ptr_Color).Color.G) / (Contador - Ptr_Color + 1)
-                        Interpol_B = (CSng(Brochas(Contador).Color.B) - Brochas(Ptr_Color).Color.B) / (Contador - Ptr_Color + 1)
+                        ' The divisor is the slot span. Anchors 0 (R = 0) and 3 (R = 255)
+                        ' give a step of 85, so slots 1 and 2 get R of 85 and 170.
+                        Interpol_R = (CSng(Brochas(Contador).Color.R) - Brochas(Ptr_Color).Color.R) / (Contador - Ptr_Color)
+                        Interpol_G = (CSng(Brochas(Contador).Color.G) - Brochas(Ptr_Color).Color.G) / (Contador - Ptr_Color)
+                        Interpol_B = (CSng(Brochas(Contador).Color.B) - Brochas(Ptr_Color).Color.B) / (Contador - Ptr_Color)
 
                         For Contador_p = Ptr_Color + 1 To Contador - 1
                             Brochas(Contador_p).Color = Color.FromArgb(Interpol_R * (Contador_p - Ptr_Color) + Brochas(Ptr_Color).Color.R, _
@@ -682,7 +682,9 @@ Partial Public Class SAIGView
             BorPal.Width = UP
             ' The bitmap is oversized, 5× wide and 2× high, to leave room for the description text
             ' drawn below the bars.
+            Dim ImgAnterior As Image = BorPal.Image
             BorPal.Image = New Bitmap(BorPal.Width * 5, BorPal.Height * 2, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+            If Not IsNothing(ImgAnterior) Then ImgAnterior.Dispose()
 
             Dim GRX As Graphics
             GRX = Graphics.FromImage(BorPal.Image)
@@ -781,6 +783,7 @@ Partial Public Class SAIGView
 
             BorPal.BringToFront()
             Lapiz.Dispose()
+            BrTexto.Dispose()
         End Sub
 
 #End Region
@@ -794,6 +797,17 @@ Partial Public Class SAIGView
                 BorPal.Dispose()
             End If
             Rango = Nothing
+            If Not IsNothing(Brochas) Then
+                For Each B As SolidBrush In Brochas
+                    If Not IsNothing(B) Then B.Dispose()
+                Next
+            End If
+            If Not IsNothing(Lapices) Then
+                For Each L As Pen In Lapices
+                    If Not IsNothing(L) Then L.Dispose()
+                Next
+            End If
+            If Not IsNothing(Fuen) Then Fuen.Dispose()
             Brochas = Nothing
             Lapices = Nothing
         End Sub
