@@ -145,6 +145,16 @@ Partial Public Class SAIGView
             FileGet(Archivo, MaxVAL)
             FileGet(Archivo, MinVAL)
             ' Unlike OpenUndo, all brushes and pens are recreated here.
+            If IsNothing(Brochas) = False Then
+                For I = 0 To Brochas.Length - 1
+                    If IsNothing(Brochas(I)) = False Then Brochas(I).Dispose()
+                Next
+            End If
+            If IsNothing(Lapices) = False Then
+                For I = 0 To Lapices.Length - 1
+                    If IsNothing(Lapices(I)) = False Then Lapices(I).Dispose()
+                Next
+            End If
             ReDim Brochas(NumRan)
             ReDim Lapices(NumRan)
             For I = 0 To NumRan
@@ -485,6 +495,10 @@ Partial Public Class SAIGView
                     ' A missing file leaves the previously loaded image in place.
                     If My.Computer.FileSystem.FileExists(ArcFot) = False Then
                         Exit Property
+                    End If
+                    If IsNothing(NewIma) = False Then
+                        NewIma.Dispose()
+                        NewIma = Nothing
                     End If
                     ' At full opacity the image is loaded unchanged, with no per-pixel pass.
                     If TransFondo = 1 Then
