@@ -366,10 +366,10 @@ Partial Public Class SAIGView
                 Return CapFuente
             End Get
             Set(ByVal value As Font)
-                If Not CapFuente Is Nothing Then CapFuente.Dispose()
                 ' Text heights follow the change in font size: going from size 8 to 12 gives K =
                 ' 1.5, so a text 10 units high becomes 15.
-                Dim K As Single = value.Size / CapFuente.Size
+                Dim K As Single = 1
+                If Not CapFuente Is Nothing Then K = value.Size / CapFuente.Size : CapFuente.Dispose()
                 CapFuente = value
                 For I = 0 To CapTextos.Count
                     CapTextos(I).Fuente = value
