@@ -22,6 +22,7 @@ Partial Public Class SAIGView
             If AplicandoDat Then Exit Function
             AplicandoDat = True
             Dim Anterior As Boolean = False
+            Try
             PalCOL.GenEvento = False
             PalESC.GenEvento = False
 
@@ -231,7 +232,7 @@ Sig:
                         ' and maximum of 5 become 5 and 5.5, and 0 and 0 become 0 and 1.
                         If ValMax = ValMin Then
                             If Not ValMax = 0 Then
-                                ValMax = 1.1 * ValMax
+                                ValMax = ValMax + 0.1 * Math.Abs(ValMax)
                             Else
                                 ValMax = 1
                             End If
@@ -257,6 +258,7 @@ Sig:
                 AplicarDatos = True
 
 Salir:
+            Finally
             Try
                 System.GC.WaitForPendingFinalizers()
                 System.GC.Collect()
@@ -274,6 +276,7 @@ Salir:
             EnviarMensaje("")
             AplicandoDat = False
             ActivarREDIB = Anterior
+            End Try
 
 
         End Function
