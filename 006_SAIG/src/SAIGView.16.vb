@@ -270,7 +270,7 @@ Partial Public Class SAIGView
 				'Proceso para reubicar el texto dentro del grafico cuando no son cerradas y que 
 				'se dibuja fuera de la pantallao dentro del mismo poligono
 
-				ScreenPosition.X = CSng(Geo2DibX((Me.LMaxX + Me.LMinX) / 2)) : ScreenPosition.Y = CSng(Geo2DibY((Me.LMaxY + Me.LMinY) / 2))
+				ScreenPosition.X = CSng(Geo2DibX((Me.LMaxX + Me.LMinX) / 2 + Me.RelX)) : ScreenPosition.Y = CSng(Geo2DibY((Me.LMaxY + Me.LMinY) / 2 + Me.RelY))
 
 				' For open lines the label moves to the visible vertex nearest the box centre.
 				' For shapefiles PointsF holds only the last part drawn.
