@@ -11,7 +11,7 @@ Partial Public Class SAIGView
             'Formato de Paleta por Capa
 
             Public Function Redibujar() As Boolean
-                Dim PenBorPAL As Pen = New Pen(Color.Black, 1)
+                Dim PenBorPAL As Pen = Pens.Black
 
                 If Vis = False Then Redibujar = False : Exit Function
                 If IsNothing(Cap) Then Redibujar = False : Exit Function
@@ -131,7 +131,9 @@ Partial Public Class SAIGView
                     PY = BorPal.Height - (SizeT.Height + 2)
                     tGR.DrawString(Desc, Fuen, System.Drawing.Brushes.Black, Dx, PY)
                 End If
+                Dim tViejaImg As Image = BorPal.Image
                 BorPal.Image = tBMP
+                If Not IsNothing(tViejaImg) AndAlso Not tViejaImg Is tBMP Then tViejaImg.Dispose()
 
                 ' Keeps the legend reachable inside the plane. A legend past the right or bottom
                 ' edge is pulled back so that it fits with a margin of 4.
@@ -460,6 +462,7 @@ Partial Public Class SAIGView
             End Sub
 
             Public Sub Dispose()
+                If IsNothing(ACirculos) Then Exit Sub
                 For i As Integer = 0 To UBound(ACirculos)
                     ACirculos(i).Dispose()
                 Next i
