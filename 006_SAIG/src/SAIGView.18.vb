@@ -216,9 +216,10 @@ Partial Public Class SAIGView
 
             Public Sub Clear()
                 If IsNothing(ATextos) = False Then
-                    ' Sets the entries to Nothing without disposing them and keeps the length, so
-                    ' Count still reports the old upper bound.
+                    ' Sets the entries to Nothing without disposing them, then empties the array,
+                    ' so Count returns -1.
                     Array.Clear(ATextos, 0, ATextos.Length)
+                    ReDim ATextos(-1)
                 End If
             End Sub
 
