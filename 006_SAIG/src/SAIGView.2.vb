@@ -47,8 +47,8 @@ Partial Public Class SAIGView
     Private Sub SAIGPlano_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
         Dim X As Single
         Dim Y As Single
-        X = System.Windows.Forms.Control.MousePosition.X - Me.pbAreaGraf.Left
-        Y = System.Windows.Forms.Control.MousePosition.Y - Me.pbAreaGraf.Top
+        X = e.X - Me.pbAreaGraf.Left
+        Y = e.Y - Me.pbAreaGraf.Top
         If Y < 0 Or X < 0 Or Y > Me.pbAreaGraf.Height Or X > Me.pbAreaGraf.Width Then
             Call ApagarMensaje(True)
         End If
@@ -104,9 +104,8 @@ Partial Public Class SAIGView
 #Region "Area de grafico"
 
     Private Sub AreaGraf_Click(ByVal sender As Object, ByVal Mouse As System.EventArgs) Handles pbAreaGraf.Click
-        Dim Lapiz As New Pen(Drawing.Color.Red, 2)
+        Using Lapiz As New Pen(Drawing.Color.Red, 2), Brocha As New SolidBrush(Drawing.Color.Black)
         Dim Punto As New Drawing.Point(0, 0)
-        Dim Brocha As New SolidBrush(Drawing.Color.Black)
         Dim X As Double
         ' These statics are never reassigned, so they keep their initial values on every click.
         Static VelCalcPunto As Single = -0.8
@@ -179,6 +178,7 @@ Partial Public Class SAIGView
         Call DibPunCal()
         RaiseEvent CambioPunto()
         AreaPlano.Refresh()
+        End Using
 
     End Sub
 
