@@ -35,6 +35,7 @@ Partial Public Class SAIGView
                 'si hay escala de referencia hay que desintegrarla
                 Mat = ObjVis.Matriz
                 If Mat Is Nothing Then
+                    ThCr.Priority = Threading.ThreadPriority.Normal
                     Exit Sub
                 End If
 
@@ -286,7 +287,7 @@ Partial Public Class SAIGView
                 'informa avance del redibujado del objeto
                 Cont = FinX - IniX
                 If Cont > 0 Then
-                    EnviarAvance(PtoCX / Cont)
+                    EnviarAvance((PtoCX - IniX) / Cont)
                 End If
 
                 ' The left edge sits half a cell before the column's position.
