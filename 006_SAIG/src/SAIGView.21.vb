@@ -62,9 +62,9 @@ Partial Public Class SAIGView
             ' The range is widened by one cell so that cells at the edge of the visible area are
             ' refined too.
             If IniX - 1 >= 0 Then IniX = IniX - 1
-            If FInX + 1 > NumDX Then FInX = FInX - 1
+            If FInX + 1 <= NumDX Then FInX = FInX + 1
             If IniY - 1 >= 0 Then IniY = IniY - 1
-            If FInY + 1 > NumDY Then FInY = FInY - 1
+            If FInY + 1 <= NumDY Then FInY = FInY + 1
 
             For Dato = 0 To TotCAM
                 If CancelRedraw Then Exit For
@@ -225,8 +225,10 @@ SsIg:
             OrigenInt = ObjVis.Intensidad
             ObjVis.Intensidad = NewInt
 
+            Try
             FileNum = FreeFile()
             FileOpen(FileNum, NomFile, OpenMode.Binary, OpenAccess.Write)
+            Try
             FilePut(FileNum, "DSBB")
 
             FilePut(FileNum, CShort(i))   ' i = numero de columnas
@@ -276,11 +278,14 @@ SsIg:
             FilePut(FileNum, CDbl(ValMinGrilla))  ' Valor minimo de la GRD
             FilePut(FileNum, CDbl(ValMaxGrilla))  ' Valor maximo de la GRD
 
+            Finally
             FileClose(FileNum)
-
+            End Try
+            Finally
             ObjVis.Escenario = OrigenEsc
             ObjVis.Momento = OrigenMom
             ObjVis.Intensidad = OrigenInt
+            End Try
 
             Return True
 
