@@ -191,7 +191,7 @@ Partial Public Class SAIGView
             If Cap Is Nothing Then
                 Return -1
             ElseIf Not Cap.Cargado Then
-                Exit Function
+                Return -1
             ElseIf ACapas Is Nothing Then
                 ReDim ACapas(0)
                 ReDim OrdenRedib(0)
@@ -227,6 +227,7 @@ Partial Public Class SAIGView
 
             Dim Linea As Capa
 
+            If ACapas Is Nothing Then Return False
             For Each Linea In ACapas
                 If Linea Is Cap Then Return True
             Next
@@ -381,7 +382,7 @@ Partial Public Class SAIGView
 
             If ACapas.Length - 2 >= 0 Then
                 ReDim Preserve ACapas(ACapas.Length - 2)
-                ReDim Preserve OrdenRedib(ACapas.Length - 2)
+                ReDim Preserve OrdenRedib(OrdenRedib.Length - 2)
             Else
                 ACapas = Nothing
                 OrdenRedib = Nothing
@@ -612,6 +613,15 @@ Partial Public Class SAIGView
             ' layers read and the result is False. After a full loop NumCapa is Count + 1.
             If NumCapa <= Count Then
                 ReDim Preserve ACapas(NumCapa - 1)
+                Dim PosOrden As Integer = 0
+                Dim IndOrden As Integer
+                For IndOrden = 0 To UBound(OrdenRedib)
+                    If OrdenRedib(IndOrden) < NumCapa Then
+                        OrdenRedib(PosOrden) = OrdenRedib(IndOrden)
+                        PosOrden += 1
+                    End If
+                Next
+                ReDim Preserve OrdenRedib(PosOrden - 1)
                 Return False
             Else
                 Return True
@@ -670,6 +680,7 @@ Partial Public Class SAIGView
 
             Dim Linea As Grilla
 
+            If AGrillas Is Nothing Then Return False
             For Each Linea In AGrillas
                 If Linea Is Grid Then Return True
             Next
