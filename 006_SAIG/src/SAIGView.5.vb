@@ -152,6 +152,7 @@ Partial Public Class SAIGView
         AreaCop.Height = Geo2DibY(Y1) - AreaCop.Y
         AreaPlano.Invalidate(AreaCop)
         Graficos.FillRectangle(Br, AreaCop)
+        Br.Dispose()
         'redibujar objetos de la imagen
         Dim ObjVar() As Object, NumObjVar As Integer
         ' With X1 = X2 and Y1 = Y2 this becomes a single point pick rather than an area search.
@@ -171,14 +172,14 @@ Partial Public Class SAIGView
 
     Protected Shared Function Str2Font(ByVal Cadena As String, Optional ByVal Negrita As Boolean = False) As Font
         Dim P As Integer, L As Integer
-        Dim Fuente As String, Tam As Integer, Fue As Font
+        Dim Fuente As String, Tam As Single, Fue As Font
         ' Expects "Name=" and "Size=" (any case), each followed by a comma; a missing comma gives
         ' a negative length and Mid throws. Example: in "Name=Arial, Size=10," P is 1 and L is 10,
         ' so Mid(Cadena, 6, 5) is "Arial".
         P = InStr(1, Cadena, "Name=", CompareMethod.Text) : L = InStr(P, Cadena, ",", CompareMethod.Text) - 1
         Fuente = Mid(Cadena, P + 5, L - (P + 4))
         P = InStr(1, Cadena, "Size=", CompareMethod.Text) : L = InStr(P, Cadena, ",", CompareMethod.Text) - 1
-        ' Tam is an Integer, so a fractional size such as 8.25 does not keep its fraction.
+        ' Tam is a Single, so a fractional size such as 8.25 keeps its fraction.
         Tam = ValNum(Mid(Cadena, P + 5, L - (P + 4)))
         If Negrita Then
             Fue = New Font(Fuente, Tam, FontStyle.Bold)
