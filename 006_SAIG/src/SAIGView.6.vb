@@ -39,6 +39,7 @@ Partial Public Class SAIGView
         Dim K As Integer
         Dim Temp As Integer
         Dim Temp2 As Double
+        Dim AngT As Double
 
         'Verificar consistencia
         If Partes.Length < 1 Then Return False
@@ -86,7 +87,7 @@ Partial Public Class SAIGView
                 Else
                     'Intersección con la parte super//ior de la poli
                     If PMenAct.Y > Math.Min(PosPunt.Y, CoordP(K).Y) AndAlso PMenAct.Y <= Math.Max(PosPunt.Y, CoordP(K).Y) AndAlso PMenAct.X <= Math.Max(PosPunt.X, CoordP(K).X) AndAlso PMenAct.Y <> CoordP(K).Y Then
-                        Dim x_inter As Double = (PMenAct.Y - PMenAct.Y) * (CoordP(Temp - Partes(I)).X - PMenAct.X) / (CoordP(K).Y - PMenAct.Y) + PMenAct.X
+                        Dim x_inter As Double = (PMenAct.Y - PosPunt.Y) * (CoordP(K).X - PosPunt.X) / (CoordP(K).Y - PosPunt.Y) + PosPunt.X
                         If PMenAct.X = CoordP(K).X Or PMenAct.X <= x_inter Then
                             J = J + 1
                         End If
@@ -122,18 +123,16 @@ Partial Public Class SAIGView
             'Sumatoria de los ángulos
             Temp2 = 0
             For Temp = 0 To CoordP.Length - 1
-                If Temp = CoordP.Length - 1 Then
-                    ' The last sorted vertex pairs with the first, which closes the full turn
-                    ' around the point.
-                    Temp2 = Temp2 + CalAngTriangulo(PMenAct, CoordP(Puntero(Temp)), CoordP(Puntero(0)))
-                Else
-                    Temp2 = Temp2 + CalAngTriangulo(PMenAct, CoordP(Puntero(Temp)), CoordP(Puntero((Temp + 1))))
-                End If
+                ' The last vertex pairs with the first, which closes the ring around the point.
+                If Temp = CoordP.Length - 1 Then Z = 0 Else Z = Temp + 1
+                AngT = CalAngTriangulo(PMenAct, CoordP(Temp), CoordP(Z))
+                If CDbl(CoordP(Temp).X - PMenAct.X) * CDbl(CoordP(Z).Y - PMenAct.Y) - CDbl(CoordP(Temp).Y - PMenAct.Y) * CDbl(CoordP(Z).X - PMenAct.X) < 0 Then AngT = -AngT
+                Temp2 = Temp2 + AngT
             Next
-            ' Sorted by angle around the test point, the triangle angles of consecutive vertices
-            ' add up to 2π when the point is enclosed. A result rounding below 0.0001 counts as
+            ' Signed by the turn direction, the angles between consecutive vertices in ring order
+            ' add up to ±2π when the point is enclosed. A result rounding below 0.0001 counts as
             ' inside.
-            Temp2 = Math.Abs(((2) * Math.PI) - Temp2)
+            Temp2 = Math.Abs(((2) * Math.PI) - Math.Abs(Temp2))
             Dim Estado1, Estado2 As Boolean
             Estado1 = CSng(Math.Round(Temp2, 5)) < 0.0001
             Estado2 = Not ((J Mod 2) = 0)
@@ -453,8 +452,12 @@ Partial Public Class SAIGView
         ' A Bitmap cannot have a zero dimension, so a minimised or zero-size area keeps its old
         ' image. VentVal is still set.
         If AltoGraf > 0 And AnchoGraf > 0 Then
+            Dim ImagenAnt As Image = DiarioImagen.Image
+            Dim GraficosAnt As Graphics = Graficos
             DiarioImagen.Image = New Bitmap(AnchoGraf, AltoGraf, PixelFormat.Format24bppRgb)
             Graficos = Graphics.FromImage(DiarioImagen.Image)
+            If GraficosAnt IsNot Nothing Then GraficosAnt.Dispose()
+            If ImagenAnt IsNot Nothing Then ImagenAnt.Dispose()
             Graficos.Clear(DiarioImagen.BackColor)
         End If
         VentVal = True
@@ -499,8 +502,8 @@ Partial Public Class SAIGView
 
 
     Public Shared Sub Redibujar(Optional ByVal IcluirGrillas As Boolean = True, Optional ByVal IcluirEscala As Boolean = True, Optional ByVal IncluirVisAerea As Boolean = True)
-        Dim brush As New SolidBrush(Color.White)
-        Dim BrushT As New SolidBrush(Color.Black)
+        Dim brush As System.Drawing.Brush = System.Drawing.Brushes.White
+        Dim BrushT As System.Drawing.Brush = System.Drawing.Brushes.Black
 
         Dim FontEscala As New Font("Arial", 8)
         Dim SizeMarca As New SizeF
@@ -513,9 +516,11 @@ Partial Public Class SAIGView
         'Revisar si se permite redimensionar
         CancelRedraw = False
         If Not ActivarREDIB Then
+            FontEscala.Dispose()
             Exit Sub
         End If
         If NoRedibujar Then
+            FontEscala.Dispose()
             Exit Sub
         End If
 
@@ -560,23 +565,24 @@ Partial Public Class SAIGView
             ' no bar is drawn.
             For PosB = 8 To 0 Step -1
                 For PosA = UBound(EscalaBarra) To 0 Step -1
-                    ' LargoBarra is rounded to whole units before it is scaled to pixels. Example:
+                    ' LargoBarra is scaled to pixels and only then rounded to whole pixels. Example:
                     ' at 0.01 px per metre, 5 × 10^3 gives 5000 m and 50 px. That is the first
                     ' candidate under 60 px, since 7500 m would give 75 px. The labels then read
                     ' 0, 5 and "10 Km".
-                    LargoBarra = (10 ^ PosB) * EscalaBarra(PosA) 'LargoBarra = Distancia en pixeles para la barra
-                    LargoBarra = LargoBarra * DistanciaEscala
+                    LargoBarra = (10 ^ PosB) * EscalaBarra(PosA) * DistanciaEscala 'LargoBarra = Distancia en pixeles para la barra
                     If LargoBarra < 60 Then
                         SizeMarca = Graficos.MeasureString("999", FontEscala) '+2
                         Graficos.FillRectangle(brush, AreaPlano.ClientSize.Width - ((2 * LargoBarra) + 23) - 2, AreaPlano.ClientSize.Height - 28 - SizeMarca.Height, ((2 * LargoBarra) + 22), 21 + SizeMarca.Height)
-                        Graficos.DrawRectangle(New Pen(Color.Black), AreaPlano.ClientSize.Width - ((2 * LargoBarra) + 23) - 2, AreaPlano.ClientSize.Height - 28 - SizeMarca.Height, ((2 * LargoBarra) + 22), 21 + SizeMarca.Height)
-                        Graficos.DrawString(My.Resources.ContRes.ContSAIGTxt15, New Font("Arial", 7), BrushT, AreaPlano.ClientSize.Width - ((2 * LargoBarra) + 23), AreaPlano.ClientSize.Height - 26 + 7)
+                        Graficos.DrawRectangle(Pens.Black, AreaPlano.ClientSize.Width - ((2 * LargoBarra) + 23) - 2, AreaPlano.ClientSize.Height - 28 - SizeMarca.Height, ((2 * LargoBarra) + 22), 21 + SizeMarca.Height)
+                        Using FontNota As New Font("Arial", 7)
+                            Graficos.DrawString(My.Resources.ContRes.ContSAIGTxt15, FontNota, BrushT, AreaPlano.ClientSize.Width - ((2 * LargoBarra) + 23), AreaPlano.ClientSize.Height - 26 + 7)
+                        End Using
                         Graficos.FillRectangle(BrushT, AreaPlano.ClientSize.Width - (LargoBarra + 20), AreaPlano.ClientSize.Height - 26, LargoBarra, 6)
                         Graficos.FillRectangle(brush, AreaPlano.ClientSize.Width - ((2 * LargoBarra) + 20), AreaPlano.ClientSize.Height - 26, LargoBarra, 6)
-                        Graficos.DrawLine(New Pen(Color.Black), AreaPlano.ClientSize.Width - (LargoBarra + 20), AreaPlano.ClientSize.Height - 26, AreaPlano.ClientSize.Width - (LargoBarra + 20), AreaPlano.ClientSize.Height - 28)
-                        Graficos.DrawLine(New Pen(Color.Black), AreaPlano.ClientSize.Width - ((2 * LargoBarra) + 20), AreaPlano.ClientSize.Height - 26, AreaPlano.ClientSize.Width - ((2 * LargoBarra) + 20), AreaPlano.ClientSize.Height - 28)
-                        Graficos.DrawLine(New Pen(Color.Black), AreaPlano.ClientSize.Width - 20, AreaPlano.ClientSize.Height - 26, AreaPlano.ClientSize.Width - 20, AreaPlano.ClientSize.Height - 28)
-                        Graficos.DrawRectangle(New Pen(Color.Black), AreaPlano.ClientSize.Width - ((2 * LargoBarra) + 20), AreaPlano.ClientSize.Height - 26, (2 * LargoBarra), 6)
+                        Graficos.DrawLine(Pens.Black, AreaPlano.ClientSize.Width - (LargoBarra + 20), AreaPlano.ClientSize.Height - 26, AreaPlano.ClientSize.Width - (LargoBarra + 20), AreaPlano.ClientSize.Height - 28)
+                        Graficos.DrawLine(Pens.Black, AreaPlano.ClientSize.Width - ((2 * LargoBarra) + 20), AreaPlano.ClientSize.Height - 26, AreaPlano.ClientSize.Width - ((2 * LargoBarra) + 20), AreaPlano.ClientSize.Height - 28)
+                        Graficos.DrawLine(Pens.Black, AreaPlano.ClientSize.Width - 20, AreaPlano.ClientSize.Height - 26, AreaPlano.ClientSize.Width - 20, AreaPlano.ClientSize.Height - 28)
+                        Graficos.DrawRectangle(Pens.Black, AreaPlano.ClientSize.Width - ((2 * LargoBarra) + 20), AreaPlano.ClientSize.Height - 26, (2 * LargoBarra), 6)
                         DistanciaEscala = (10 ^ PosB) * EscalaBarra(PosA)
                         'Marcar la escala
                         Dim Etiq As String
@@ -636,6 +642,7 @@ Partial Public Class SAIGView
         AreaPlano.Enabled = True
         t1.Priority = Threading.ThreadPriority.Normal
         t1 = Nothing
+        FontEscala.Dispose()
         RaiseEvent CambioVentana()
     End Sub
     Public Shared Function Dib2GeoX(ByVal CoordX As Single) As Double
