@@ -15,7 +15,7 @@ Partial Public Class SAIGView
             Dim RecDenLin As New Pen(Color.Black)
             Dim pixCant, pixAlt As Integer
             Dim Imatrx As New ColorMatrix()
-            Dim sAtribImag As New ImageAttributes()
+            Dim sAtribImag As ImageAttributes
 
             If IsNothing(ControlGraf) Then Exit Sub
             If IsNothing(PlanoAereo) Then Exit Sub
@@ -50,6 +50,7 @@ Partial Public Class SAIGView
                 PinTem.FillRectangle(BroRec, recCua)
                 ' Matrix33 scales alpha, so the fill is drawn at 60% opacity over the map.
                 Imatrx.Matrix33 = 0.6F
+                sAtribImag = New ImageAttributes()
                 sAtribImag.SetColorMatrix(Imatrx)
 
                 inix = CInt(dx1)
@@ -74,6 +75,7 @@ Partial Public Class SAIGView
 
             ' Repaint the 10-pixel strip under the map, clearing the coordinate text written by
             ' MouseMove.
+            BroRec.Dispose()
             BroRec = New SolidBrush(Color.FromArgb(CType(255, Byte), CType(255, Byte), CType(255, Byte)))
             recCua = New Rectangle(0, AltGraf, AncGraf, 10)
             GrafAereo.FillRectangle(BroRec, recCua)
@@ -99,11 +101,11 @@ Partial Public Class SAIGView
                 Return ControlGraf
             End Get
             Set(ByVal Valor As PictureBox)
+                ControlGraf = Valor
                 AltGraf = ControlGraf.ClientSize.Height - 10
                 AncGraf = ControlGraf.ClientSize.Width
-                ControlGraf = Valor
                 If AltGraf > 0 And AncGraf > 0 Then
-                    ControlGraf.Image = New Bitmap(AncGraf, AltGraf, PixelFormat.Format24bppRgb)
+                    ControlGraf.Image = New Bitmap(AncGraf, AltGraf + 10, PixelFormat.Format24bppRgb)
                     GrafAereo = Graphics.FromImage(ControlGraf.Image)
                     GrafAereo.Clear(ControlGraf.BackColor)
                 End If
@@ -112,8 +114,8 @@ Partial Public Class SAIGView
 
         Private Sub ControlGraf_MouseMove(ByVal sender As Object, ByVal Mouse As System.Windows.Forms.MouseEventArgs) _
         Handles ControlGraf.MouseMove
-            Dim Lapiz As Brush = New SolidBrush(Color.Black)
-            Dim Brocha As Brush = New SolidBrush(ControlGraf.BackColor)
+            Dim Lapiz As Brush
+            Dim Brocha As Brush
             Dim LonSt, LatSt As String
             Dim PosXX, PosYY As Double
             Dim PosIniXX, PosIniYY As Double
@@ -177,7 +179,8 @@ Partial Public Class SAIGView
             ' 2-unit width gives DecX 50, Log10 about 1.7, CInt rounds it to 2, so 3 digits
             ' ("0.000"). A 1000-unit width gives 0.1, Log10 -1, so 0 digits, raised to the minimum
             ' of 1.
-            DecX = CSng(100 / Math.Abs(AerDib2GeoX(AnchoGraf) - AerDib2GeoX(0)))
+            If AerDib2GeoX(AncGraf) - AerDib2GeoX(0) = 0 Then Exit Sub
+            DecX = CSng(100 / Math.Abs(AerDib2GeoX(AncGraf) - AerDib2GeoX(0)))
             DigX = CInt(Math.Log10(DecX)) + 1
             If DigX < 1 Then DigX = 1
             LonSt = "0." & New String("0"c, CInt(DigX))
@@ -191,6 +194,8 @@ Partial Public Class SAIGView
             If DigY < 1 Then DigY = 1
             LatSt = "0." & New String("0"c, CInt(DigY))
 
+            Lapiz = New SolidBrush(Color.Black)
+            Brocha = New SolidBrush(ControlGraf.BackColor)
             Dim PosGeoStr As String
             PosGeoStr = "LON: " + Format(AerDib2GeoX(Mouse.X), LonSt) + "  LAT: " + Format(AerDib2GeoY(Mouse.Y), LatSt)
             RecTEx = GrafAereo.MeasureString(PosGeoStr, ControlGraf.Font)
