@@ -295,19 +295,21 @@ Partial Public Class Capa
             FR = Graficos.MeasureString(Me.Cadena, FN)
             If FR.Height < AltDib Then
                 Do While FR.Height < AltDib
+                    FN.Dispose()
                     FN = New Font(Me.Fuen.Name, Esc, Me.Fuen.Style)
                     FR = Graficos.MeasureString(Me.Cadena, FN)
                     Esc += 1
                 Loop
             Else
                 Do While (FR.Height > AltDib) And Esc >= 6.0#
+                    FN.Dispose()
                     FN = New Font(Me.Fuen.Name, Esc, Me.Fuen.Style)
                     FR = Graficos.MeasureString(Me.Cadena, FN)
                     Esc -= 1
                 Loop
             End If
             ' A size under 6 points is not drawn, and the text stays not visible.
-            If Esc < 6.0# Then Exit Sub
+            If Esc < 6.0# Then FN.Dispose() : Exit Sub
             ' The configured font size is an upper bound, so zooming further in never enlarges the
             ' letters past Fuen.Size.
             If Esc > Me.Fuen.Size Then Esc = Me.Fuen.Size
@@ -328,6 +330,7 @@ Partial Public Class Capa
             Filas += 1
             ReDim Preserve V(Filas)
             V(Filas) = Tex
+            FN.Dispose()
             FN = New Font(Me.Fuen.Name, Esc, Me.Fuen.Style)
             ' The full string is measured. The \P markers are plain characters here, so FR.Height
             ' is one line's height and is used as the step between rows.
@@ -352,7 +355,8 @@ Partial Public Class Capa
                         Else
                             B = New SolidBrush(Lap.Color)
                         End If
-                        Graficos.DrawString(V(J), FN, Me.Broc, Xs, Ys)
+                        Graficos.DrawString(V(J), FN, B, Xs, Ys)
+                        If B IsNot Broc Then B.Dispose()
                     Else
                         Graficos.DrawString(V(J), FN, Me.Broc, Xs, Ys)
                     End If
@@ -370,9 +374,9 @@ Partial Public Class Capa
         ''' </summary>
         Public Sub Dispose()
             ' After Open, Fuen and Broc can be the same objects as the layer's font and brush, so
-            ' releasing them here releases them for the layer too.
-            Fuen.Dispose()
-            Broc.Dispose()
+            ' those shared objects, and the control's default font, are left to their owners.
+            If Fuen IsNot System.Windows.Forms.Control.DefaultFont AndAlso (Cap Is Nothing OrElse Fuen IsNot Cap.Fuente) Then Fuen.Dispose()
+            If Cap Is Nothing OrElse Broc IsNot Cap.Brocha Then Broc.Dispose()
         End Sub
         ''' <summary>
         ''' Indica si es visible el objeto
@@ -431,6 +435,7 @@ Partial Public Class Capa
             Ancho = Me.Lap.Width
             FilePut(Archivo, B)
             FilePut(Archivo, Ancho)
+            Str = Me.Lap.Color.ToString
             GuardaSTR(Archivo, Str)
         End Sub
         ''' <summary>
