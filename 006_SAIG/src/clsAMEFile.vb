@@ -246,6 +246,7 @@ SalNomEscen:
     End Sub
     Private Sub Leyendo()
         LecFin = False
+        LecOK = False
 
         Try
             ' This runs on the worker thread started by Open, so its error box appears off the UI
@@ -273,6 +274,7 @@ SalNomEscen:
         LecOKTot = False
         If Not ArchivoExiste(Archivo) Then Return False
         NomFile = Archivo
+        LecFin = False
         thRead = New System.Threading.Thread(AddressOf Leyendo)
         thRead.Priority = Threading.ThreadPriority.Normal
         thRead.Start()
