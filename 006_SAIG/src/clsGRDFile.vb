@@ -245,9 +245,9 @@ Public Class clsGRDFile
             Dim pvar As Single
             DisX = (PunX - MinGRDX) / PasoX
             DisY = (PunY - MinGRDY) / PasoY
-            ' Rounds the fractional index up. An exact node index is kept as is.
-            If Int(DisX) < DisX Then PosX = Int(DisX) + 1 Else PosX = Int(DisX)
-            If Int(DisY) < DisY Then PosY = Int(DisY) + 1 Else PosY = Int(DisY)
+            ' Rounds the fractional index down. An exact node index is kept as is.
+            PosX = Int(DisX)
+            PosY = Int(DisY)
             ' Clamped so that PosY + 1 and PosX + 1 stay on the last node index.
             If PosY >= NumFil Then PosY = NumFil - 1
             If PosX >= NumCol Then PosX = NumCol - 1
@@ -364,6 +364,7 @@ Public Class clsGRDFile
         '
         th = New System.Threading.Thread(AddressOf Leyendo)
         th.Priority = System.Threading.ThreadPriority.Normal
+        LecFin = False
         th.Start()
         t1 = DateAndTime.Timer
         '
