@@ -215,7 +215,7 @@ End Property
 ReadOnly Property DBFTabla() As DataTable
     Get
         ' Empty until LlenarTabla has filled the DataSet.
-        If SetDATOS.Tables.Count = 0 Then Return Nothing
+        If IsNothing(SetDATOS) OrElse SetDATOS.Tables.Count = 0 Then Return Nothing
         Return SetDATOS.Tables(0)
     End Get
 End Property
@@ -336,9 +336,9 @@ Function PuntoDentro(ByVal Indice As Integer, ByVal PCen As PointF) As Boolean
                     (PCen.Y <= Math.Max(PuActiv.Y, PuntAF(II).Y)) And _
                     (PCen.X <= Math.Max(PuActiv.X, PuntAF(II).X)) And _
                     (PCen.Y <> PuntAF(II).Y)) Then
-                    Paso = (PCen.Y - PCen.Y) _
-                        * (PuntAF(J - InI).X - PCen.X) / _
-                        (PuntAF(II).Y - PCen.Y) + PCen.X
+                    Paso = (PCen.Y - PuActiv.Y) _
+                        * (PuntAF(II).X - PuActiv.X) / _
+                        (PuntAF(II).Y - PuActiv.Y) + PuActiv.X
                     If PCen.X = PuntAF(II).X Or PCen.X <= Paso Then
                         Esta += 1
                     End If
@@ -375,18 +375,17 @@ Function PuntoDentro(ByVal Indice As Integer, ByVal PCen As PointF) As Boolean
         Next
         'calcular la sumatoria de angulos
         Paso = 0
-        ' Each term is the angle at PCen between two neighbours in that order, with the last
-        ' paired with the first. CalAngTriangulo returns at most π, so the sum only reaches 2π
-        ' when no angular gap around PCen exceeds π.
+        ' Each term is the angle at PCen between two vertices that follow each other in the
+        ' part, with the last paired with the first, signed by the turn direction. The sum is
+        ' ±2π only when the part winds around PCen.
         For J = 0 To PuntAF.Length - 1
-            If J = PuntAF.Length - 1 Then
-                Paso += CalAngTriangulo(PCen, PuntAF(IndAsociado(J)), PuntAF(IndAsociado(0)))
-            Else
-                Paso += CalAngTriangulo(PCen, PuntAF(IndAsociado(J)), PuntAF(IndAsociado(J + 1)))
-            End If
+            If J = PuntAF.Length - 1 Then II = 0 Else II = J + 1
+            ValSHAP = CalAngTriangulo(PCen, PuntAF(J), PuntAF(II))
+            If CDbl(PuntAF(J).X - PCen.X) * CDbl(PuntAF(II).Y - PCen.Y) - CDbl(PuntAF(J).Y - PCen.Y) * CDbl(PuntAF(II).X - PCen.X) < 0 Then ValSHAP = -ValSHAP
+            Paso += ValSHAP
         Next
-        ' The angle test passes when the sum, rounded to five decimals, is within 0.0001 of 2π.
-        Paso = Math.Abs((2 * Math.PI) - Paso)
+        ' The angle test passes when the sum, rounded to five decimals, is within 0.0001 of ±2π.
+        Paso = Math.Abs((2 * Math.PI) - Math.Abs(Paso))
         'Verificarmediante angulos si el punto esta dentro
         DSoles = (CSng(System.Math.Round(Paso, 5)) < 0.0001)
         'Verificar mediante lineas si el punto esta dentro
@@ -431,6 +430,7 @@ End Sub
 'instrucciones para abrir un origen de datos
 Public Function OrigenDatos(ByVal BaseDatos As String) As Boolean
     Dim NomExt As String
+    Dim BaseOrig As String = BaseDatos
 
     'Si el archivo de esta base no existe, salir de la función
     If Not ArchivoExiste(BaseDatos) Then Return False
@@ -474,13 +474,15 @@ Public Function OrigenDatos(ByVal BaseDatos As String) As Boolean
         BaseCon.Open()
         'utilizar a conexión del comando de oledb
         SQLComan.Connection = BaseCon
+        AdaDATOS = New OleDbDataAdapter("SELECT * FROM [" & NomDBF & "]", BaseCon)
+        SetDATOS = New DataSet
         'se define que no hay filtro
         AplicarFILTRO()
     Catch
         'Si no se encontró la base y se puede asociar la base en dbf
         NomExt = Mid(NomArc, 1, Len(NomArc) - 3) & "dbf"
         'comparar la extensión del archivo
-        If UCase(NomExt) <> UCase(BaseDatos) Then
+        If UCase(NomExt) <> UCase(BaseOrig) Then
             'asociar la base de datos en dbf
             OrigenDatos(NomExt)
         End If
@@ -516,6 +518,7 @@ Function UnirTabla(ByVal BaseDatos As String, ByVal Sufijo As String, Optional B
     Dim Conex As String = """" & Carpet & """"
     Conex = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Conex & _
         ";Extended Properties=dBASE IV;User ID=Admin;Password= "
+    Try
     BaseOtrasCon.Close() : BaseOtrasCon.ConnectionString = Conex : BaseOtrasCon.Open()
     BaseOtrasAdap = New OleDbDataAdapter("SELECT * FROM [" & Archiv & "]", BaseOtrasCon)
     BaseOtrasData = New DataSet
@@ -550,10 +553,10 @@ Function UnirTabla(ByVal BaseDatos As String, ByVal Sufijo As String, Optional B
             Fila.BeginEdit()
             'Traspasar la informaci`n
             For I = NumCamBas To SetDATOS.Tables(0).Columns.Count - 1
-                ' Column NumCamBas + k receives source column ColIni + k. Example: with 7 columns
-                ' here and ColIni 1, column 7 gets source column 1 and column 8 gets source column
-                ' 2.
-                Fila(I) = BaseOtrasData.Tables(0).Rows(II)((I - NumCamBas) + ColIni)
+                ' Each added column receives the source column whose name it carries before
+                ' Sufijo.
+                Fila(I) = BaseOtrasData.Tables(0).Rows(II)(Mid(SetDATOS.Tables(0).Columns(I).ColumnName, 1, _
+                    Len(SetDATOS.Tables(0).Columns(I).ColumnName) - Len(Sufijo)))
             Next
             Fila.EndEdit()
             II += 1
@@ -570,6 +573,10 @@ Function UnirTabla(ByVal BaseDatos As String, ByVal Sufijo As String, Optional B
     BaseOtrasCon.Close()
     BaseOtrasCon.Dispose()
     BaseOtrasCon = Nothing
+    Finally
+        If Not IsNothing(BaseOtrasAdap) Then BaseOtrasAdap.Dispose()
+        If Not IsNothing(BaseOtrasCon) Then BaseOtrasCon.Close() : BaseOtrasCon.Dispose()
+    End Try
     Try
         GC.WaitForPendingFinalizers()
         GC.Collect()
@@ -663,6 +670,11 @@ Function Open(ByVal FileShape As String) As Boolean
             ' gives 1000 + 1201.2, stored as 2201.
             TotShps = CInt(TotShps + (1.2 * NumShape))
             ReDim Preserve PosShape(1, TotShps)
+            Dim IndAnt As Integer = IndMaxMinShape.Length
+            ReDim Preserve IndMaxMinShape(TotShps)
+            For K As Integer = IndAnt To TotShps
+                IndMaxMinShape(K) = -1
+            Next
         End If
         'obtener la posición del shape
         Data = Lector.ReadBytes(4)
@@ -828,6 +840,11 @@ Function Open(ByVal FileShape As String, ByRef Capa As Capa) As Boolean
         If NumShape > TotShps Then
             TotShps = CLng(TotShps + (1.2 * NumShape))
             ReDim Preserve PosShape(1, TotShps)
+            Dim IndAnt As Long = IndMaxMinShape.Length
+            ReDim Preserve IndMaxMinShape(TotShps)
+            For K As Long = IndAnt To TotShps
+                IndMaxMinShape(K) = -1
+            Next
             If Tipo_GLOBAL = TipoShape.Point Or Tipo_GLOBAL = TipoShape.PointM Or Tipo_GLOBAL = TipoShape.PointZ Then
                 Capa.CapCirculos.Dimensionar(TotShps)
             Else
@@ -1035,8 +1052,10 @@ Function MaxMinSHAPE(ByVal Ind As Integer, ByRef PMax As PointF, ByRef PMin As P
                 PMin.Y = CSng(Lector.ReadDouble)
                 PMax.X = CSng(Lector.ReadDouble)
                 PMax.Y = CSng(Lector.ReadDouble)
-                ' The part count is skipped; only the point count is kept.
-                Lector.ReadInt32()
+                ' The part count, absent in multipoint records, is skipped; only the point count
+                ' is kept.
+                If Tipo <> TipoShape.MultiPoint And Tipo <> TipoShape.MultiPointZ And _
+                    Tipo <> TipoShape.MultiPointM Then Lector.ReadInt32()
                 TotalPun = Lector.ReadInt32()
                 TotalPun -= 1
             End If
