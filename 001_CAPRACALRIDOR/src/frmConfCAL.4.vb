@@ -375,10 +375,10 @@ Partial Public Class frmConfCAL
         modManFiles.AnchoCombo(cbValProm)
 
         ' The class test is lower <= value < upper, so the field maximum lies on the last upper
-        ' limit and would be left out. Doubling that limit keeps it in the last class. With
-        ' minimum 0, maximum 10 and 5 classes, the last class runs from about 8 to 20 instead of 8
-        ' to 10.
-        Frecs(1, nudNumClases.Value - 1) = 2 * CimIni
+        ' limit and would be left out. Raising that limit by its magnitude keeps it in the last
+        ' class, also for a negative maximum. With minimum 0, maximum 10 and 5 classes, the last
+        ' class runs from about 8 to 20 instead of 8 to 10.
+        Frecs(1, nudNumClases.Value - 1) = CimIni + Math.Abs(CimIni)
 
         'Hacemos los analisis acumulados por cada una de las clases.
         If HayComa Then
