@@ -183,6 +183,7 @@ Public Class EventosVentanaTests
         Assert.Equal({"VAL"}, Prin.cbVarAna.Items.Cast(Of String).ToArray)
         Prin.cbVarAna.SelectedIndex = 0
         Assert.Equal("3", Prin.txMaxEst.Text)
+        Assert.Equal("2", Prin.txPromEst.Text)
         Prin.txMaxEst.Text = ""
         Prin.btRedGraEst.PerformClick()
         Assert.Equal("3", Prin.txMaxEst.Text)

@@ -163,6 +163,8 @@ Public Class VentanasHerramientasTests
             Assert.True(V.Open(Path.Combine(Dir, "bib.DAT")))
             Assert.Equal({"A", "1", "A", "Muro A", Format(0.35, "0.000")}, V.lvFunIndi.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Take(5).Select(Function(S) S.Text))
             Assert.Contains("Creador: Prueba", V.rtbProyPros.Text)
+            ' The human curve of two points has its deviation too (the weighted variance is not divided by the point count)
+            Assert.Equal(Format(0, "0.000"), V.lvFunIndi.Items(0).SubItems(7).Text)
             V.btPlanULT.PerformClick()
             Assert.True(V.lvFunIndi.Items(1).Selected)
             Assert.False(V.lbErrorGraf.Visible)

@@ -336,6 +336,19 @@ Public Class SAIGViewTests
         Assert.Equal(0.0, Gri.Valor(0, 0), 3)
         Assert.Equal(12.0, Gri.Valor(2, 1), 3)
         Assert.Equal(11.0, Gri.Valor(1, 1), 3)
+        ' Between nodes, the nearest node gives the value, also when it lies below the point
+        Assert.Equal(0.0, Gri.Valor(0.2, 0.2), 3)
+    End Sub
+
+    ' A U-shaped polygon: a point in its notch lies outside it, one in an arm or the base inside
+    <Fact>
+    Public Sub PoligonoConcavoNoContieneSuMuesca()
+        Dim Puntos As Double() = {0, 0, 3, 0, 3, 3, 2, 3, 2, 1, 1, 1, 1, 3, 0, 3, 0, 0}
+        Dim Dentro = Function(X As Single, Y As Single) SAIGView.DentroPolilinea(X, Y, {0}, Puntos, New PointF(3, 3), New PointF(0, 0))
+        Assert.False(Dentro(1.5, 2))
+        Assert.True(Dentro(0.5, 2))
+        Assert.True(Dentro(1.5, 0.5))
+        Assert.False(Dentro(4, 1))
     End Sub
 
     <Fact>
