@@ -102,7 +102,7 @@ Public Class AsistenteCalculoTests
         Return Not Wiz.tmFinCal.Enabled
     End Function
 
-    'Trabajo 1: multirriesgo de dos pasos; el .CPR lleva la matriz puesta en la tabla
+    'Multirriesgo de dos pasos; el .CPR lleva la matriz puesta en la tabla
     <Fact>
     Public Sub CalculoMultirriesgoHastaElFinConPausa()
         Preparar(2, 2000)
@@ -143,7 +143,7 @@ Public Class AsistenteCalculoTests
         Assert.Equal(CAPRACALRIDOR.My.Resources.ModVentanas.ConPlayTxt14, Wiz.lbMensaje.Text)
     End Sub
 
-    'Trabajo 1: detener el cálculo no deja resultados
+    'Detener el cálculo no deja resultados
     <Fact>
     Public Sub CalculoDetenidoNoDejaResultados()
         Preparar(1, 2000)
@@ -158,7 +158,7 @@ Public Class AsistenteCalculoTests
         Assert.False(File.Exists(Path.Combine(Dir, "p_Total.res")))
     End Sub
 
-    'Trabajo 2: un escenario de una amenaza
+    'Un escenario de una amenaza
     <Fact>
     Public Sub CalculoDeUnEscenario()
         Preparar(2)
@@ -179,7 +179,7 @@ Public Class AsistenteCalculoTests
         Assert.True(File.Exists(Path.Combine(Dir, "edif_Escenario 2.dbf")))
     End Sub
 
-    'Trabajo 3: estadísticas de un campo de resultados (desviación estándar de la muestra)
+    'Estadísticas de un campo de resultados (desviación estándar de la muestra)
     <Fact>
     Public Sub EstadisticasDeUnCampoDeResultados()
         Preparar(1)
@@ -205,7 +205,7 @@ Public Class AsistenteCalculoTests
         Assert.Equal(1.0, Suma, 4)
     End Sub
 
-    'Trabajo 4: calculadora de campos (SDev es la desviación, no la varianza; un nombre corto deja
+    'Calculadora de campos (SDev es la desviación, no la varianza; un nombre corto deja
     'el primer "[" cerca del comienzo) y agrupación espacial en una capa de polígonos
     <Fact>
     Public Sub CalculadoraDeCamposYAgrupacion()
@@ -227,7 +227,7 @@ Public Class AsistenteCalculoTests
         Assert.Equal({6.0, 6.0}, T.Rows.Cast(Of DataRow).Select(Function(R) CDbl(R("TOT"))).ToArray)
     End Sub
 
-    'Trabajo 5: mapas de amenaza de dos periodos, un escenario y un campo de una capa a grillas;
+    'Mapas de amenaza de dos periodos, un escenario y un campo de una capa a grillas;
     'cada archivo se abre como grilla del mapa
     <Fact>
     Public Sub ExportacionesSeAbrenComoGrillas()
@@ -262,7 +262,7 @@ Public Class AsistenteCalculoTests
         Next
     End Sub
 
-    'Trabajo 6: lo que el asistente revisa antes de calcular y al agregar un periodo de retorno;
+    'Lo que el asistente revisa antes de calcular y al agregar un periodo de retorno;
     'un clic en la lista de capas la quita del cálculo aunque la lista cambie luego su casilla
     '(Mono, en el elemento ya elegido), y la lista Destino la sigue sin guardar la fórmula
     'escrita para la lista anterior
@@ -328,7 +328,7 @@ Public Class AsistenteCalculoTests
         Esperar(AddressOf FinDelCalculo)
     End Sub
 
-    'Asunto 16.1: en el modo probabilístico calcula la amenaza activa en un paso de la matriz aunque
+    'En el modo probabilístico calcula la amenaza activa en un paso de la matriz aunque
     'nada la haya seleccionado, y no calcula si ninguna amenaza está activa
     <Fact>
     Public Sub ProbabilisticoCalculaLasAmenazasActivasEnLaMatriz()
@@ -346,7 +346,7 @@ Public Class AsistenteCalculoTests
         Assert.True(Proyecto.Totalcálculo > 0)
     End Sub
 
-    'Asunto 16.2: "+" muestra la caja del periodo nuevo y agrega lo escrito en ella
+    '"+" muestra la caja del periodo nuevo y agrega lo escrito en ella
     <Fact>
     Public Sub AgregarMuestraLaCajaDelPeriodo()
         Preparar(1)
@@ -361,7 +361,7 @@ Public Class AsistenteCalculoTests
         Assert.Contains("500", Wiz.clbPer.Items.Cast(Of String))
     End Sub
 
-    'Asunto 16.3 y 4: cada botón abre la vulnerabilidad de la amenaza de su panel, y el visor se
+    'Cada botón abre la vulnerabilidad de la amenaza de su panel, y el visor se
     'cierra con su botón
     <Fact>
     Public Sub CadaBotonAbreLaVulnerabilidadDeSuPanel()
@@ -382,7 +382,7 @@ Public Class AsistenteCalculoTests
         Assert.Equal({Otra, Fvu}, Abiertos.ToArray)
     End Sub
 
-    'Asunto 16.5: la bitácora de un escenario dice lo calculado, en su orden
+    'La bitácora de un escenario dice lo calculado, en su orden
     <Fact>
     Public Sub BitacoraDeUnEscenario()
         Preparar(1, 12)
@@ -399,7 +399,7 @@ Public Class AsistenteCalculoTests
         Assert.Equal("Fin de la bitácora.", L(Linea("* CALCULO") - 1))
     End Sub
 
-    'Asunto 16.6: al terminar muestra la fecha de inicio y los tiempos
+    'Al terminar muestra la fecha de inicio y los tiempos
     <Fact>
     Public Sub TiemposDelCalculo()
         Preparar(1)
@@ -421,7 +421,7 @@ Public Class AsistenteCalculoTests
         Return Enumerable.Range(0, C.Width * C.Height).Count(Function(K) Bm.GetPixel(K Mod C.Width, K \ C.Width).GetBrightness < 0.5)
     End Function
 
-    'Asunto 22.9: al abrir el asistente la matriz muestra marcado el paso activo de la primera fila
+    'Al abrir el asistente la matriz muestra marcado el paso activo de la primera fila
     <Fact>
     Public Sub MatrizMuestraElPasoActivo()
         Preparar(1)
@@ -430,7 +430,7 @@ Public Class AsistenteCalculoTests
         Assert.True(Marcado > Tinta(Wiz.dgTempor))
     End Sub
 
-    'Asunto 16.7: el mensaje entero queda en la ayuda emergente y en la etiqueta, que no tapa "Anterior"
+    'El mensaje entero queda en la ayuda emergente y en la etiqueta, que no tapa "Anterior"
     <Fact>
     Public Sub MensajeEnteroYAnteriorLegible()
         Preparar(1)
@@ -445,7 +445,7 @@ Public Class AsistenteCalculoTests
         Assert.True(ConTexto > Tinta(Wiz.btAnterior))
     End Sub
 
-    'Asunto 16.9: los controles del posproceso se usan: la calculadora da la fórmula que se aplica,
+    'Los controles del posproceso se usan: la calculadora da la fórmula que se aplica,
     'y los vínculos abren su diálogo
     <Fact>
     Public Sub PosprocesoUsable()
@@ -461,7 +461,7 @@ Public Class AsistenteCalculoTests
         Assert.Equal(0, Wiz.lbRelTablas.Items.Count)
     End Sub
 
-    'Asunto 16.11: OK de la calculadora deja la fórmula y el asistente sigue atendiendo
+    'OK de la calculadora deja la fórmula y el asistente sigue atendiendo
     <Fact>
     Public Sub CalculadoraDevuelveLaFormulaYLiberaElAsistente()
         Preparar(1)
@@ -479,7 +479,7 @@ Public Class AsistenteCalculoTests
         Assert.True(Wiz.Enabled And FrmPrin.Enabled)
     End Sub
 
-    'Asunto 16.10: Pausar y Detener se pueden usar mientras corre el cálculo
+    'Pausar y Detener se pueden usar mientras corre el cálculo
     <Fact>
     Public Sub PausarYDetenerMientrasCalcula()
         Preparar(1, 2000)
@@ -490,7 +490,7 @@ Public Class AsistenteCalculoTests
         Assert.False(Wiz.btCAPPAUSE.Enabled Or Wiz.btCAPSTOP.Enabled)
     End Sub
 
-    'Asunto 16.12: la agrupación ve los campos de la exposición y suma VALFIS por polígono
+    'La agrupación ve los campos de la exposición y suma VALFIS por polígono
     <Fact>
     Public Sub AgrupacionConLaCalculadora()
         Preparar(1, 12)
@@ -515,7 +515,7 @@ Public Class AsistenteCalculoTests
         Assert.Equal({48.0, 108.0}, T.Rows.Cast(Of DataRow).Select(Function(R) CDbl(R("SUMVF"))).ToArray)
     End Sub
 
-    'Asunto 16.13: "Rehacer bitácora" tras un cálculo rehace y muestra la bitácora
+    '"Rehacer bitácora" tras un cálculo rehace y muestra la bitácora
     <Fact>
     Public Sub RehacerBitacoraTrasElCalculo()
         Preparar(1)
@@ -525,7 +525,7 @@ Public Class AsistenteCalculoTests
         Assert.Equal(CAPRACALRIDOR.My.Resources.ModVentanas.ConfForVis2, Wiz.lbMensaje.Text)
     End Sub
 
-    'Asunto 16.15: Reiniciar borra todo lo que escribió el cálculo
+    'Reiniciar borra todo lo que escribió el cálculo
     <Fact>
     Public Sub ReiniciarBorraLosArchivosDelCalculo()
         Preparar(1)
@@ -537,7 +537,7 @@ Public Class AsistenteCalculoTests
         Assert.Equal({"A1", "edif.dbf", "edif.shp", "f.fvu", "p.cpv"}, Directory.GetFileSystemEntries(Dir).Select(AddressOf Path.GetFileName).OrderBy(Function(X) X, StringComparer.Ordinal).ToArray)
     End Sub
 
-    'Asunto 16.16: al terminar el cálculo los resultados se unen a la capa, y colorear por uno de
+    'Al terminar el cálculo los resultados se unen a la capa, y colorear por uno de
     'ellos desde el árbol del proyecto pinta los puntos con su clase
     <Fact>
     Public Sub ColorearPorResultadosTrasElCalculo()

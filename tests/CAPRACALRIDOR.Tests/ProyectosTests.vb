@@ -11,7 +11,7 @@ Public Class ProyectosTests
         If Proyecto IsNot Nothing AndAlso FrmPrin IsNot Nothing Then Proyecto.Cambios = False : Proyecto.Close()
     End Sub
 
-    '1. Abrir un proyecto, luego otro y otra vez el mismo en la misma sesión: cada capa tiene sus objetos (antes los archivos de las capas cerradas seguían abiertos)
+    'Abrir un proyecto, luego otro y otra vez el mismo en la misma sesión: cada capa tiene sus objetos (antes los archivos de las capas cerradas seguían abiertos)
     <Fact>
     Public Sub ProyectoTrasOtroCargaTodasSusCapas()
         Dim F As frmPrincipal = VentanaPrincipalTests.Ventana()
@@ -39,7 +39,7 @@ Public Class ProyectosTests
         Assert.NotNull(SAIG.SAIGView.Capas(1).ShapeAsoc)
     End Sub
 
-    '2. Configurar página en horizontal: el documento de la vista previa imprime una hoja horizontal y el mapa cabe en sus márgenes
+    'Configurar página en horizontal: el documento de la vista previa imprime una hoja horizontal y el mapa cabe en sus márgenes
     <Fact>
     Public Sub PaginaHorizontalLlegaALaVistaPrevia()
         If Not New Printing.PrinterSettings().IsValid Then Return 'sin impresora no hay página (VistaPreviaDibujaElMapaEnLaPagina)
@@ -79,7 +79,7 @@ Public Class ProyectosTests
         Assert.True(Pagina.Contains(Margen), Pagina.ToString & " " & Margen.ToString)
     End Sub
 
-    '5. Exportar el proyecto a una carpeta no agrega la copia a la lista de proyectos recientes
+    'Exportar el proyecto a una carpeta no agrega la copia a la lista de proyectos recientes
     <Fact>
     Public Sub ExportarDejaLaListaDeRecientesComoEstaba()
         Dim F As frmPrincipal = VentanaPrincipalTests.Ventana()
@@ -106,7 +106,7 @@ Public Class ProyectosTests
         Assert.Equal(Antes, Recientes())
     End Sub
 
-    '6. El proyecto exportado (rutas de otra longitud) abre con todas sus capas y grillas
+    'El proyecto exportado (rutas de otra longitud) abre con todas sus capas y grillas
     <Fact>
     Public Sub ProyectoExportadoAbreConTodasSusCapas()
         Dim F As frmPrincipal = VentanaPrincipalTests.Ventana()
@@ -128,7 +128,7 @@ Public Class ProyectosTests
         Assert.Equal(1, SAIG.SAIGView.Capas(1).CapCirculos.Count)
     End Sub
 
-    '7. Nuevo proyecto tras uno con capas y una grilla: el árbol de capas y la barra de amenaza quedan vacíos, como el mapa
+    'Nuevo proyecto tras uno con capas y una grilla: el árbol de capas y la barra de amenaza quedan vacíos, como el mapa
     <Fact>
     Public Sub NuevoProyectoVaciaElArbolDeCapas()
         Dim F As frmPrincipal = VentanaPrincipalTests.Ventana()
@@ -144,7 +144,7 @@ Public Class ProyectosTests
         Assert.Equal(0, F.tscAMEFile.Items.Count)
     End Sub
 
-    '8. Un proyecto con una grilla abierto con Abrir no tiene cambios sin guardar, tampoco tras Nuevo y Cancelar;
+    'Un proyecto con una grilla abierto con Abrir no tiene cambios sin guardar, tampoco tras Nuevo y Cancelar;
     'cargar una capa sí es un cambio
     <Fact>
     Public Sub ProyectoAbiertoNoTieneCambios()

@@ -75,7 +75,7 @@ Public Class VentanaPrincipalTests
         Return Path.Combine(Dir, Nombre & ".shp")
     End Function
 
-    '2. Archivos de datos: .shp y .grd se cargan como capa y grilla y los paneles de consulta se activan
+    'Archivos de datos: .shp y .grd se cargan como capa y grilla y los paneles de consulta se activan
     <Fact>
     Public Sub CargarArchivosDeDatosActivaLosPaneles()
         Dim F As frmPrincipal = Ventana()
@@ -109,7 +109,7 @@ Public Class VentanaPrincipalTests
         End Try
     End Sub
 
-    '1. Proyectos: abrir desde la lista de recientes, guardar, y abrir un ejemplo del menú
+    'Proyectos: abrir desde la lista de recientes, guardar, y abrir un ejemplo del menú
     <Fact>
     Public Sub ProyectoSeAbreGuardaYSeAbreUnEjemplo()
         Dim F As frmPrincipal = Ventana()
@@ -156,7 +156,7 @@ Public Class VentanaPrincipalTests
         Assert.Empty(Textos)
     End Sub
 
-    '3. Capas: doble clic sobre el nodo de una capa cambia la visibilidad de esa capa
+    'Capas: doble clic sobre el nodo de una capa cambia la visibilidad de esa capa
     <Fact>
     Public Sub DobleClicEnElArbolCambiaLaVisibilidadDeLaCapa()
         Dim F As frmPrincipal = Ventana()
@@ -183,7 +183,7 @@ Public Class VentanaPrincipalTests
         F.GetType().GetMethod(Nombre, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).Invoke(F, Args)
     End Sub
 
-    '4. Mapa: un clic sobre seis objetos abre la lista; elegir el sexto lo selecciona (antes DialogResult 8 fallaba)
+    'Mapa: un clic sobre seis objetos abre la lista; elegir el sexto lo selecciona (antes DialogResult 8 fallaba)
     <Fact>
     Public Sub ClicSobreVariosObjetosSeleccionaElElegido()
         Dim F As frmPrincipal = Ventana()
@@ -233,7 +233,7 @@ Public Class VentanaPrincipalTests
         Return T
     End Function
 
-    '5. Tabla de atributos: Guardar... recién cargada la capa (sin Actualizar) carga la tabla en su pestaña y la exporta a .csv
+    'Tabla de atributos: Guardar... recién cargada la capa (sin Actualizar) carga la tabla en su pestaña y la exporta a .csv
     <Fact>
     Public Sub TablaDeLaCapaSeExportaACsv()
         Dim F As frmPrincipal = Ventana()
@@ -257,7 +257,7 @@ Public Class VentanaPrincipalTests
         InvocaPrivado(F, "tvExpCal_NodeMouseDoubleClick", F.tvExpCal, New TreeNodeMouseClickEventArgs(N, MouseButtons.Left, 2, 0, 0))
     End Sub
 
-    '6. Árbol de cálculo: modo multi-amenaza, amenaza y exposición se eligen con doble clic; un resultado colorea la capa
+    'Árbol de cálculo: modo multi-amenaza, amenaza y exposición se eligen con doble clic; un resultado colorea la capa
     <Fact>
     Public Sub ArbolDeCalculoEligeModoAmenazaYExposicion()
         Dim F As frmPrincipal = Ventana()
@@ -278,7 +278,7 @@ Public Class VentanaPrincipalTests
         Assert.Equal("VALFIS", SAIG.SAIGView.Capas(0).FondoAsoc)
     End Sub
 
-    '6. Descartar resultados con una capa sin shape cargada: pregunta, borra los resultados y deja el proyecto sin cálculo
+    'Descartar resultados con una capa sin shape cargada: pregunta, borra los resultados y deja el proyecto sin cálculo
     <Fact>
     Public Sub DescartarResultadosConCapaSinShape()
         Dim F As frmPrincipal = Ventana()
@@ -297,7 +297,7 @@ Public Class VentanaPrincipalTests
         Assert.False(File.Exists(Path.Combine(Dir, "calc_Total.res")))
     End Sub
 
-    '7. Vista de amenaza: el conjunto se carga, se elige escenario y se ajusta la paleta a los datos de la grilla activa
+    'Vista de amenaza: el conjunto se carga, se elige escenario y se ajusta la paleta a los datos de la grilla activa
     <Fact>
     Public Sub AmenazaEscenarioYPaleta()
         Dim F As frmPrincipal = Ventana()
@@ -323,7 +323,7 @@ Public Class VentanaPrincipalTests
         Assert.Single(Textos)
     End Sub
 
-    '7. Análisis en un punto: la intensidad media de cada escenario en las coordenadas escritas, graficada y copiada
+    'Análisis en un punto: la intensidad media de cada escenario en las coordenadas escritas, graficada y copiada
     <Fact>
     Public Sub AnalisisEnUnPuntoGraficaLosEscenarios()
         Dim F As frmPrincipal = Ventana()
@@ -345,7 +345,7 @@ Public Class VentanaPrincipalTests
         Assert.Contains("0.25", Datos.Replace(",", "."))
     End Sub
 
-    '8. Ventana: el panel de herramientas se desacopla en su ventana y vuelve; el idioma queda en el registro
+    'Ventana: el panel de herramientas se desacopla en su ventana y vuelve; el idioma queda en el registro
     <Fact>
     Public Sub PanelSeDesacoplaYVuelveEIdiomaQuedaGuardado()
         Dim F As frmPrincipal = Ventana()
@@ -366,7 +366,7 @@ Public Class VentanaPrincipalTests
         Assert.Single(Textos)
     End Sub
 
-    '7. Amenaza: al cargar un archivo de amenaza su lista de escenarios se llena sin elegirlo en la barra
+    'Amenaza: al cargar un archivo de amenaza su lista de escenarios se llena sin elegirlo en la barra
     <Fact>
     Public Sub CargarAmenazaLlenaLosEscenarios()
         Dim F As frmPrincipal = Ventana()
@@ -376,7 +376,7 @@ Public Class VentanaPrincipalTests
         Assert.NotEqual(0, F.tscAMEMom.Items.Count)
     End Sub
 
-    '9. Tutor: sus llamadas públicas trabajan sobre la ventana, también desde otro hilo
+    'Tutor: sus llamadas públicas trabajan sobre la ventana, también desde otro hilo
     <Fact>
     Public Sub TutorAmpliaEditaYCierraPorNombre()
         Dim F As frmPrincipal = Ventana()

@@ -71,7 +71,7 @@ Public Class VentanasHerramientasTests
         Return Prog
     End Function
 
-    '1. /R calcula el .cpr, escribe los resultados y el programa termina solo
+    '/R calcula el .cpr, escribe los resultados y el programa termina solo
     <Fact>
     Public Sub LoteCalculaEscribeResultadosYTermina()
         Dim Dir As String = Carpeta()
@@ -105,7 +105,7 @@ Public Class VentanasHerramientasTests
         End Try
     End Sub
 
-    '2. El visor lee los .res del cálculo, dibuja la curva y muestra la prima física o humana
+    'El visor lee los .res del cálculo, dibuja la curva y muestra la prima física o humana
     <Fact>
     Public Sub VisorDeCurvasLeeLosResYMuestraLaPrima()
         Dim Dir As String = Carpeta()
@@ -127,7 +127,7 @@ Public Class VentanasHerramientasTests
         End Using
     End Sub
 
-    '3. El escenario elegido en la lista pasa al proyecto y se vuelve a marcar al abrirla otra vez
+    'El escenario elegido en la lista pasa al proyecto y se vuelve a marcar al abrirla otra vez
     <Fact>
     Public Sub SelectorDeEscenariosGuardaElElegido()
         Dim Antes As Integer = Proyecto.MultiRiesgo
@@ -146,7 +146,7 @@ Public Class VentanasHerramientasTests
         Proyecto.MultiRiesgo = Antes
     End Sub
 
-    '4. La biblioteca .DAT se lista con sus curvas, se recorre y se grafica; un .DAT vacío da su error
+    'La biblioteca .DAT se lista con sus curvas, se recorre y se grafica; un .DAT vacío da su error
     <Fact>
     Public Sub ExploradorDeVulnerabilidadListaYRecorreLaBiblioteca()
         Dim Dir As String = Carpeta()
@@ -176,7 +176,7 @@ Public Class VentanasHerramientasTests
         End Using
     End Sub
 
-    '5. Propiedades de la capa: nombre, campos para los símbolos y colores propios de la paleta
+    'Propiedades de la capa: nombre, campos para los símbolos y colores propios de la paleta
     <Fact>
     Public Sub PropiedadesDeCapaConColoresPropios()
         Dim Dir As String = Carpeta()
@@ -219,7 +219,7 @@ Public Class VentanasHerramientasTests
         End Using
     End Sub
 
-    '6. El editor de metadatos muestra los campos, guarda el cambio y se cierra sin error
+    'El editor de metadatos muestra los campos, guarda el cambio y se cierra sin error
     <Fact>
     Public Sub EditorDeMetadatosGuardaYCierra()
         Dim Arch As String = Path.Combine(Carpeta(), "expo_Riesgo.xml")
@@ -243,7 +243,7 @@ Public Class VentanasHerramientasTests
         Public MinX As Single = 1, MaxX As Single = 3, MinY As Single = 1, MaxY As Single = 3
     End Class
 
-    '7. Varios objetos bajo el clic: anterior/siguiente resaltan uno a la vez sin salirse de la lista
+    'Varios objetos bajo el clic: anterior/siguiente resaltan uno a la vez sin salirse de la lista
     <Fact>
     Public Sub VariosObjetosSeRecorrenYResaltan()
         Dim Objs() As ObjetoPrueba = {New ObjetoPrueba, New ObjetoPrueba, New ObjetoPrueba}

@@ -81,7 +81,7 @@ Public Class EditorTests
     End Function
 #End Region
 
-    '1. El programa arranca: presentación y luego la ventana principal
+    'El programa arranca: presentación y luego la ventana principal
     <Fact>
     Public Sub ArrancaConPresentacionYVentanaPrincipal()
         Dim Presentacion As Boolean = False, Principal As Form = Nothing
@@ -101,7 +101,7 @@ Public Class EditorTests
         Assert.NotNull(Principal)
     End Sub
 
-    '2. Guardar la biblioteca: la curva sin archivo se guarda con otro nombre junto a la biblioteca
+    'Guardar la biblioteca: la curva sin archivo se guarda con otro nombre junto a la biblioteca
     <Fact>
     Public Sub GuardaLaBibliotecaYSeVuelveALeer()
         Dim Dir As String = DirPrueba(), Bib As String = Path.Combine(Dir, "Lib.dat")
@@ -151,7 +151,7 @@ Public Class EditorTests
         Assert.Equal("nueva", Leida.GetElemento("Elegida").Description)
     End Sub
 
-    '3. Exportar la curva actual como XML y como texto
+    'Exportar la curva actual como XML y como texto
     <Fact>
     Public Sub ExportaLaCurvaActualComoXmlYComoTexto()
         Dim Dir As String = DirPrueba()
@@ -201,7 +201,7 @@ Public Class EditorTests
         Assert.Equal("texto.fvu: No es una función de vulnerabilidad: el archivo no es XML", Formas.Principal.tsslMensaje.Text)
     End Sub
 
-    '4. La vista de metadatos de la curva abierta, con sus títulos
+    'La vista de metadatos de la curva abierta, con sus títulos
     <Fact>
     Public Sub MetadatosDeLaCurvaAbiertaConSusTitulos()
         Dim Arch As String = Path.Combine(DirPrueba(), "Meta.fvu")
@@ -226,7 +226,7 @@ Public Class EditorTests
         Assert.Equal("Autor de la función", ComponentModel.TypeDescriptor.GetProperties(Vista)("Creador").Description)
     End Sub
 
-    '5. El cuadro de usuario guarda usuario y clave al conectar y los borra con Escape
+    'El cuadro de usuario guarda usuario y clave al conectar y los borra con Escape
     <Fact>
     Public Sub UsuarioYClaveAlConectarYBorradosConEscape()
         Dim Cuadro As frmUserID = Formas.frmUserID
