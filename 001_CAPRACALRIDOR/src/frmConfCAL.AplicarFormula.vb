@@ -8,10 +8,10 @@ Partial Public Class frmConfCAL
         Dim Tabs() As DataTable
         Dim I, IPos As Integer
         Dim Datasets() As DataSet
-        Dim cmdosDBF() As OleDbDataAdapter
+        Dim AdaptadoresDBF() As OleDbDataAdapter
         Dim conX2s() As OleDbConnection
         Dim ErrorEvaluacion As TipErrorEvaluar
-        Dim CamsoNumX As DataColumn
+        Dim CampoNuevo As DataColumn
         Dim NomCampos(0) As String
         Dim NomCampVar As String
         Dim Numreg As Integer
@@ -117,11 +117,11 @@ Partial Public Class frmConfCAL
         ReDim VecControl(NomCampos.Length - 1)
         ReDim conX2s(NomCampos.Length - 1)
         ReDim Datasets(NomCampos.Length - 1)
-        ReDim cmdosDBF(NomCampos.Length - 1)
+        ReDim AdaptadoresDBF(NomCampos.Length - 1)
         ReDim Tabs(NomCampos.Length - 1)
 
         For I = 0 To NomCampos.Length - 1
-            VecControl(I) = ConectarDBF(NomCampos(I), conX2s(I), Datasets(I), cmdosDBF(I), Tabs(I))
+            VecControl(I) = ConectarDBF(NomCampos(I), conX2s(I), Datasets(I), AdaptadoresDBF(I), Tabs(I))
         Next
 
         ' Identificar si la tabla asociada tiene el campo
@@ -143,9 +143,9 @@ Partial Public Class frmConfCAL
             ' Adding 2 skips the " =" pair itself.
             condicion = Trim(Mid(tbComando.Text, InStr(1, tbComando.Text, " =") + 2))
             ' Crear el campo en la tabla
-            CamsoNumX = New DataColumn(TextoComXY)
-            CamsoNumX.DataType = Type.GetType("System.Double")
-            Tabs(0).Columns.Add(CamsoNumX)
+            CampoNuevo = New DataColumn(TextoComXY)
+            CampoNuevo.DataType = Type.GetType("System.Double")
+            Tabs(0).Columns.Add(CampoNuevo)
 
             FrmPrin.pbProgreso.Value = 0
             FrmPrin.pbProgreso.Visible = True
@@ -395,7 +395,7 @@ Partial Public Class frmConfCAL
                 ' continues.
                 Try
                     ValorF = Evaluar(TextoComXY, 0.0#, ErrorEvaluacion, "X")
-                    Tabs(0).Rows(I)(CamsoNumX) = ValorF
+                    Tabs(0).Rows(I)(CampoNuevo) = ValorF
 
                 Catch
 
@@ -467,7 +467,7 @@ Partial Public Class frmConfCAL
                     ' Tabs(0) is disposed just below.
                     Table2DBF(Tabs(0), NombreRAIZ(NomShaReunion) & ".DBF", True)
                 End If
-                cmdosDBF(IPos).Dispose()
+                AdaptadoresDBF(IPos).Dispose()
                 Tabs(IPos).Dispose()
                 Datasets(IPos).Dispose()
                 conX2s(IPos).Close()
@@ -475,7 +475,7 @@ Partial Public Class frmConfCAL
             End If
         Next
 
-        cmdosDBF = Nothing
+        AdaptadoresDBF = Nothing
         Tabs = Nothing
         Datasets = Nothing
         conX2s = Nothing
@@ -483,7 +483,7 @@ Partial Public Class frmConfCAL
         NomCampos = Nothing
         CamposAgr = Nothing
         Grid_Datos = Nothing
-        CamsoNumX = Nothing
+        CampoNuevo = Nothing
 
         Try
             GC.WaitForPendingFinalizers()

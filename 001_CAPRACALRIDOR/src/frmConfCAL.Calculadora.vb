@@ -10,8 +10,8 @@ Partial Public Class frmConfCAL
         Dim i As Integer
         Dim J As Integer
         Dim cont As Integer
-        Dim Rcan As OleDb.OleDbDataReader
-        Dim Psoc As Object
+        Dim Lector As OleDb.OleDbDataReader
+        Dim ElementoCapa As Object
         Dim UA As Single
         Dim Aux As Single
         Dim DifMin As Single
@@ -59,22 +59,22 @@ Partial Public Class frmConfCAL
                 CadCon = cbDatAnal.Items.Item(cbDatAnal.SelectedIndex)
                 cmd.CommandText = "SELECT [" & CadCon & "] FROM [" & SAIG.modManFiles.NombreRAIZ(SAIG.modManFiles.NombreFILE(BaseResul)) & "]"
             End If
-            Rcan = cmd.ExecuteReader
+            Lector = cmd.ExecuteReader
             ' Rows are paired with shapes by position: row i goes with polyline i, or with circle
             ' i when the layer has no polylines. The loop stops when the layer has neither.
             i = -1
-            Do While Rcan.Read()
+            Do While Lector.Read()
                 i = i + 1
                 If CapaBASE.CapPoliLineas.Count > 0 Then
                     If i > CapaBASE.CapPoliLineas.Count Then
                         Exit Do
                     End If
-                    Psoc = CapaBASE.CapPoliLineas.Item(i)
+                    ElementoCapa = CapaBASE.CapPoliLineas.Item(i)
                 ElseIf CapaBASE.CapCirculos.Count > 0 Then
                     If i > CapaBASE.CapCirculos.Count Then
                         Exit Do
                     End If
-                    Psoc = CapaBASE.CapCirculos.Item(i)
+                    ElementoCapa = CapaBASE.CapCirculos.Item(i)
                 Else
                     Exit Do
                 End If
@@ -93,11 +93,11 @@ Partial Public Class frmConfCAL
                         DivGeo(cont, 3) = Y1
                         ' Lower edges are inclusive and upper edges exclusive, so a centre on an
                         ' edge shared by two cells is counted in only one of them.
-                        DentroElem = (X0 <= Psoc.CentroX) And (Y0 <= Psoc.CentroY)
-                        DentroElem = DentroElem And (X1 > Psoc.CentroX) And (Y1 > Psoc.CentroY)
+                        DentroElem = (X0 <= ElementoCapa.CentroX) And (Y0 <= ElementoCapa.CentroY)
+                        DentroElem = DentroElem And (X1 > ElementoCapa.CentroX) And (Y1 > ElementoCapa.CentroY)
                         If DentroElem Then
                             DivGeo(cont, 4) = DivGeo(cont, 4) + 1
-                            DivGeo(cont, 5) = DivGeo(cont, 5) + Rcan.Item(0)
+                            DivGeo(cont, 5) = DivGeo(cont, 5) + Lector.Item(0)
                         End If
                     Next
                 Next
@@ -117,7 +117,7 @@ Partial Public Class frmConfCAL
                 WinLibre()
                 Throw
             Finally
-            If Rcan IsNot Nothing Then Rcan.Close()
+            If Lector IsNot Nothing Then Lector.Close()
             ' The connection was opened here only in the dBASE branch. The map-layer command uses
             ' the layer's own connection, so that one is left open.
             If Not BaseMapa AndAlso cnx IsNot Nothing Then
@@ -126,7 +126,7 @@ Partial Public Class frmConfCAL
                 cnx.Dispose()
             End If
             End Try
-            Rcan = Nothing
+            Lector = Nothing
             cmd = Nothing
             cnx = Nothing
         End If
@@ -363,8 +363,8 @@ Partial Public Class frmConfCAL
     End Sub
 
     Private Sub btBusdbfVin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btBusdbfVin.Click, btBusdbfPlus.Click
-        Dim ADon1 As Integer
-        Dim Ados As Integer
+        Dim NumAgregados As Integer
+        Dim IdArch As Integer
         Dim I As Integer
 
         pfdVulner.CheckFileExists = True
@@ -381,29 +381,29 @@ Partial Public Class frmConfCAL
         End If
         If pfdVulner.ShowDialog(Me) = DialogResult.OK Then
             If sender Is btBusdbfVin Then
-                ADon1 = 0
-                For Ados = 0 To pfdVulner.FileNames.Length - 1
+                NumAgregados = 0
+                For IdArch = 0 To pfdVulner.FileNames.Length - 1
                     ' A chosen file is skipped when its upper-cased root name matches one already
-                    ' in ArcPosPro or TabVinAdi; only new files are counted in ADon1.
+                    ' in ArcPosPro or TabVinAdi; only new files are counted in NumAgregados.
                     For I = 0 To ArcPosPro.Length - 1
-                        If (SAIG.modManFiles.NombreRAIZ(UCase(ArcPosPro(I))) = SAIG.modManFiles.NombreRAIZ(UCase(pfdVulner.FileNames(Ados)))) Then Exit For
+                        If (SAIG.modManFiles.NombreRAIZ(UCase(ArcPosPro(I))) = SAIG.modManFiles.NombreRAIZ(UCase(pfdVulner.FileNames(IdArch)))) Then Exit For
                     Next
                     If I > ArcPosPro.Length - 1 Then
                         For I = 0 To TabVinAdi.Length - 1
-                            If (SAIG.modManFiles.NombreRAIZ(UCase(TabVinAdi(I))) = SAIG.modManFiles.NombreRAIZ(UCase(pfdVulner.FileNames(Ados)))) Then Exit For
+                            If (SAIG.modManFiles.NombreRAIZ(UCase(TabVinAdi(I))) = SAIG.modManFiles.NombreRAIZ(UCase(pfdVulner.FileNames(IdArch)))) Then Exit For
                         Next
                         If I > TabVinAdi.Length - 1 Then
                             ReDim Preserve TabVinAdi(TabVinAdi.Length)
-                            TabVinAdi(TabVinAdi.Length - 1) = pfdVulner.FileNames(Ados)
-                            lbArcAdi.Items.Add(UCase(SAIG.modManFiles.NomDirCorto(SAIG.modManFiles.NombreFILE(pfdVulner.FileNames(Ados)), 50)))
+                            TabVinAdi(TabVinAdi.Length - 1) = pfdVulner.FileNames(IdArch)
+                            lbArcAdi.Items.Add(UCase(SAIG.modManFiles.NomDirCorto(SAIG.modManFiles.NombreFILE(pfdVulner.FileNames(IdArch)), 50)))
                             ' Added tables also become available as formula destinations.
-                            cbShapeDest.Items.Add(UCase(SAIG.modManFiles.NomDirCorto(SAIG.modManFiles.NombreFILE(pfdVulner.FileNames(Ados)), 50)))
-                            ADon1 = ADon1 + 1
+                            cbShapeDest.Items.Add(UCase(SAIG.modManFiles.NomDirCorto(SAIG.modManFiles.NombreFILE(pfdVulner.FileNames(IdArch)), 50)))
+                            NumAgregados = NumAgregados + 1
                         End If
                     End If
                 Next
-                If ADon1 > 0 Then
-                    lbMensaje.Text = My.Resources.ModVentanas.ConPlayTxt64 & ADon1 & My.Resources.ModVentanas.ConPlayTxt63
+                If NumAgregados > 0 Then
+                    lbMensaje.Text = My.Resources.ModVentanas.ConPlayTxt64 & NumAgregados & My.Resources.ModVentanas.ConPlayTxt63
                 Else
                     lbMensaje.Text = My.Resources.ModVentanas.ConPlayTxt70
                 End If

@@ -641,7 +641,7 @@ Partial Public Class frmConfCAL
         Return True
     End Function
 
-    'Corre una exportación en el hilo TheActual y espera su fin atendiendo la ventana
+    'Corre una exportación en el hilo HiloExportacion y espera su fin atendiendo la ventana
     Private Sub CorrerExportacion(ByVal Trabajo As ThreadStart)
         Cancelar = False
         Finalizado = False
@@ -650,14 +650,14 @@ Partial Public Class frmConfCAL
         MensajeFinal = ""
         WinOcupada()
         lbMensaje.Text = My.Resources.ModVentanas.ConPlayTxt90
-        TheActual = New Thread(Trabajo)
-        TheActual.IsBackground = True
-        TheActual.Start()
-        Do While TheActual.IsAlive
+        HiloExportacion = New Thread(Trabajo)
+        HiloExportacion.IsBackground = True
+        HiloExportacion.Start()
+        Do While HiloExportacion.IsAlive
             Application.DoEvents()
             Thread.Sleep(20)
         Loop
-        TheActual = Nothing
+        HiloExportacion = Nothing
         FrmPrin.pbProgreso.Value = 0
         If ErrCAL Then
             lbMensaje.Text = My.Resources.ModVentanas.ConPlayTxt92 & " " & MensajeFinal
@@ -703,7 +703,7 @@ Partial Public Class frmConfCAL
         CorrerExportacion(AddressOf ExportarMapas)
     End Sub
 
-    'Hilo TheActual: mapas de amenaza para los periodos de retorno elegidos
+    'Hilo HiloExportacion: mapas de amenaza para los periodos de retorno elegidos
     Private Sub ExportarMapas()
         Dim Ame As IAME
         Dim Malla As New Crisis.GeneralClasses.Clases.MallaCalculo
@@ -765,7 +765,7 @@ Partial Public Class frmConfCAL
         CorrerExportacion(AddressOf ExportarEscenario)
     End Sub
 
-    'Hilo TheActual: un escenario, intensidad y momento de la amenaza en una grilla
+    'Hilo HiloExportacion: un escenario, intensidad y momento de la amenaza en una grilla
     Private Sub ExportarEscenario()
         Dim G As SAIGView.Grilla = SAIGView.Grillas(AMEIndx)
         Dim Arch As String = System.IO.Path.Combine(DirSalida, NombreRAIZ(NombreFILE(G.Archivo)) & "_E" & (ESCIndx + 1) & "_I" & (INTIndx + 1) & "_M" & (MOMIndx + 1) & "." & ExtFile)
@@ -807,7 +807,7 @@ Partial Public Class frmConfCAL
         CorrerExportacion(AddressOf ExportarCampos)
     End Sub
 
-    'Hilo TheActual: los campos elegidos de la capa, cada uno en una grilla
+    'Hilo HiloExportacion: los campos elegidos de la capa, cada uno en una grilla
     Private Sub ExportarCampos()
         Dim C As SAIGView.Capa = SAIGView.Capas(AMEIndx)
         Try

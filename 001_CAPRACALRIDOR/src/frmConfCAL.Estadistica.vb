@@ -359,15 +359,15 @@ Partial Public Class frmConfCAL
         LimMax = tbMax.Text
         Dim LimMin As Double
         LimMin = tbMin.Text
-        Dim Hanalis As Double
-        Hanalis = (LimMax - LimMin) / nudNumClases.Value
+        Dim AnchoClase As Double
+        AnchoClase = (LimMax - LimMin) / nudNumClases.Value
         Dim CimIni As Double
         Dim NamCam As String
         CimIni = LimMin - 0.0000000001
         cbValProm.Items.Clear()
         For I As Integer = 0 To nudNumClases.Value - 1
             Frecs(0, I) = CimIni
-            CimIni += Hanalis
+            CimIni += AnchoClase
             Frecs(1, I) = CimIni
             Frecs(2, I) = 0
             cbValProm.Items.Add(Format((Frecs(0, I) + Frecs(1, I)) / 2, "0.00"))

@@ -39,7 +39,7 @@ Partial Public Class frmConfCAL
     ''' on this thread must marshal every update of labels, progress bars or lists back through
     ''' Invoke or BeginInvoke.
     ''' </summary>
-    Private TheActual As System.Threading.Thread 'Este es el hilo secundario que se va a crear para el proceso de expandir las amenazas y las exposiciones
+    Private HiloExportacion As System.Threading.Thread 'Este es el hilo secundario que se va a crear para el proceso de expandir las amenazas y las exposiciones
     ''' <summary>
     ''' Private Const, so its value can only be referenced within this class, and changing it needs
     ''' only this class to be rebuilt.
@@ -65,7 +65,7 @@ Partial Public Class frmConfCAL
     Private PorAME As Single
     Private PorESC As Single
     ''' <summary>
-    ''' Same cross-thread rule as TheActual: code run on this thread must not read or write form
+    ''' Same cross-thread rule as HiloExportacion: code run on this thread must not read or write form
     ''' controls directly.
     ''' </summary>
     Private PROSCalc As System.Threading.Thread

@@ -241,7 +241,7 @@ Public Class frmMetEdit
         Dim PosVer As Integer = 10
         Dim ETag As Label
         Dim NT, TNod As XmlNode
-        Dim GChd As Boolean
+        Dim ConHijos As Boolean
 
         With GBox
             .Parent = pConExt
@@ -255,19 +255,19 @@ Public Class frmMetEdit
         NumCont = 0
         For Each NT In ListaXml
             NomSrch = NT.Name
-            GChd = False
+            ConHijos = False
             If NT.HasChildNodes Then
                 If NT.ChildNodes.Count > 1 Then
 
-                    GChd = True
+                    ConHijos = True
                 ElseIf NT.ChildNodes(0).HasChildNodes Then
-                    GChd = True
+                    ConHijos = True
                 End If
             End If
 
             ' Entries with nested content are skipped here because they are reachable as tree
             ' nodes.
-            If GChd = False And Not IsNothing(NT.ChildNodes(0)) Then
+            If ConHijos = False And Not IsNothing(NT.ChildNodes(0)) Then
                 TNod = NT.ChildNodes(0)
                 If TNod.Name <> "#text" Then NomSrch = NomSrch & "/" & TNod.Name
 

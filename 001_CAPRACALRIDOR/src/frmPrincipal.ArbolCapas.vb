@@ -43,7 +43,7 @@ Partial Public Class frmPrincipal
         Dim I As Integer
         Dim IND As Integer
         Dim CapInd As saigView.Capa
-        Dim tdbgas As DataGrid
+        Dim TablaCapa As DataGrid
         Dim frm As frmObjMul
         Dim C1 As Integer
         Dim IdObj2 As Integer
@@ -52,7 +52,7 @@ Partial Public Class frmPrincipal
 
         Dim PosMouse As Drawing.Point
 
-        Dim tbpI As TabPage
+        Dim Pestana As TabPage
 
 
         LI = 0
@@ -92,9 +92,9 @@ Partial Public Class frmPrincipal
             IdObj(LI).Seleccionada = saigView.TipoSelección.Inicio
             IdObj2 = IdObj(LI).ID
 
-            tdbgas = CapInd.TablaAsociada
+            TablaCapa = CapInd.TablaAsociada
             ' A layer without an associated table has no row to select, so the search ends here.
-            If IsNothing(tdbgas) Then
+            If IsNothing(TablaCapa) Then
                 EstadoMensaje.Text = My.Resources.ModPrin.PrinBusResCan
                 pbProgreso.Visible = False
                 Me.Enabled = True
@@ -103,9 +103,9 @@ Partial Public Class frmPrincipal
             End If
 
             'Busco el tabpage que contiene a este TableGrid
-            For Each tbpI In tabDatos.TabPages
-                If tdbgas.Parent Is tbpI Then
-                    tabDatos.SelectedTab = tbpI
+            For Each Pestana In tabDatos.TabPages
+                If TablaCapa.Parent Is Pestana Then
+                    tabDatos.SelectedTab = Pestana
                     btActDat_Click(Nothing, Nothing)
 
                     GoTo CalculosTablaGrid
@@ -125,21 +125,21 @@ Partial Public Class frmPrincipal
 
 CalculosTablaGrid:
             WinOcupada()
-            tdbgas.CurrentRowIndex = 1
-            tdbgas.Select(1)
+            TablaCapa.CurrentRowIndex = 1
+            TablaCapa.Select(1)
             ' The row count comes from the currency manager of the grid's data source and member,
             ' not from the grid itself.
-            C1 = tdbgas.BindingContext.Item(tdbgas.DataSource, tdbgas.DataMember).Count
+            C1 = TablaCapa.BindingContext.Item(TablaCapa.DataSource, TablaCapa.DataMember).Count
             For IND = 0 To C1 - 1
                 ' The first column of the bound table must hold the object ID. All other rows are
                 ' unselected, so only the matching row stays selected.
-                If (IdObj2 = tdbgas(IND, 0)) Then
-                    tdbgas.CurrentRowIndex = IND
-                    tdbgas.Select(IND)
+                If (IdObj2 = TablaCapa(IND, 0)) Then
+                    TablaCapa.CurrentRowIndex = IND
+                    TablaCapa.Select(IND)
                     ' q keeps the index of the last matching row.
                     q = IND
                 Else
-                    tdbgas.UnSelect(IND)
+                    TablaCapa.UnSelect(IND)
                 End If
                 ' IND stays below C1, so the value stays below 100. For example, row 50 of 200
                 ' gives 25.

@@ -148,12 +148,12 @@ Partial Public Class frmPrincipal
 #Region "CAPRA - Proyectos"
     '-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=
     Public Sub CrearArbolProyectos()
-        Dim prytmp(,) As String
+        Dim DatosProy(,) As String
         Dim TN As TreeNode
         Dim TNA() As String
         Dim CHD As TreeNode
         Dim grunew As String
-        Dim gtim As Date
+        Dim FechaCreacion As Date
         Dim i As Integer
         Dim j As Integer
         Dim k As Integer
@@ -181,29 +181,29 @@ Partial Public Class frmPrincipal
                 k = k + 1
                 ' ReDim Preserve can only grow the last dimension, so each project is a column k
                 ' and each field a row 0 to 8.
-                ReDim Preserve prytmp(8, k), Proyectos(k)
+                ReDim Preserve DatosProy(8, k), Proyectos(k)
 
                 ' Column 0 holds the 1-based position in Proyectos. Node names "PROY_n", tags,
                 ' PROY_SEL and the registry slot PROY n all use this number, so Proyectos(n - 1)
                 ' is the matching file.
-                prytmp(0, k) = k + 1
+                DatosProy(0, k) = k + 1
                 If cnproy.Pais = "" Then
-                    prytmp(1, k) = My.Resources.ModPrin.PrinProyPais
+                    DatosProy(1, k) = My.Resources.ModPrin.PrinProyPais
                 Else
-                    prytmp(1, k) = cnproy.Pais
+                    DatosProy(1, k) = cnproy.Pais
                 End If
 
                 atxt = NombreFILE(cnproy.Archivo)
-                prytmp(2, k) = atxt
-                prytmp(3, k) = cnproy.Descrip
-                prytmp(4, k) = cnproy.Archivo
+                DatosProy(2, k) = atxt
+                DatosProy(3, k) = cnproy.Descrip
+                DatosProy(4, k) = cnproy.Archivo
                 Proyectos(k) = cnproy.Archivo
-                prytmp(5, k) = cnproy.Usuar
+                DatosProy(5, k) = cnproy.Usuar
                 ' Dates are kept in the string array as OLE Automation numbers and turned back
                 ' into Date with FromOADate when the nodes are built.
-                prytmp(6, k) = cnproy.Creacion.ToOADate
-                prytmp(7, k) = cnproy.Edicion.ToOADate
-                prytmp(8, k) = cnproy.Totalcálculo
+                DatosProy(6, k) = cnproy.Creacion.ToOADate
+                DatosProy(7, k) = cnproy.Edicion.ToOADate
+                DatosProy(8, k) = cnproy.Totalcálculo
             Else
 
                 'CORREJORAMA DE HUECOS, OVERWRITE DE POSICION I + 1 --> POSICION I
@@ -227,12 +227,12 @@ Partial Public Class frmPrincipal
             For j = 0 To totpaises
                 ' Countries are grouped case-insensitively; the first spelling met becomes the
                 ' node text.
-                If UCase(TNA(j)) = UCase(prytmp(1, i)) Then Exit For
+                If UCase(TNA(j)) = UCase(DatosProy(1, i)) Then Exit For
             Next
 
             If j > totpaises Then
                 ReDim Preserve TNA(j)
-                TNA(j) = prytmp(1, i)
+                TNA(j) = DatosProy(1, i)
                 totpaises = j
             End If
         Next
@@ -246,62 +246,62 @@ Partial Public Class frmPrincipal
             TN.NodeFont = New Font(tvExpProy.Font, FontStyle.Bold)
 
             For j = 0 To k
-                If UCase(TNA(i)) = UCase(prytmp(1, j)) Then
-                    CHD = TN.Nodes.Add(prytmp(2, j))
-                    CHD.Name = "PROY_" & prytmp(0, j)
-                    CHD.Tag = prytmp(0, j)
+                If UCase(TNA(i)) = UCase(DatosProy(1, j)) Then
+                    CHD = TN.Nodes.Add(DatosProy(2, j))
+                    CHD.Name = "PROY_" & DatosProy(0, j)
+                    CHD.Tag = DatosProy(0, j)
                     CHD.NodeFont = New Font(twExpDatos.Font, FontStyle.Regular)
-                    CHD.ToolTipText = prytmp(3, j)
+                    CHD.ToolTipText = DatosProy(3, j)
                     CHD.ImageIndex = 42
                     CHD.SelectedImageIndex = 42
 
                     'USUARIO
-                    CHDetail = CHD.Nodes.Add("USU: " & prytmp(5, j))
+                    CHDetail = CHD.Nodes.Add("USU: " & DatosProy(5, j))
                     CHDetail.Name = CHD.Name & "_USUR"
                     CHDetail.ImageIndex = 45
                     CHDetail.SelectedImageIndex = 45
-                    CHDetail.Tag = prytmp(0, j)
+                    CHDetail.Tag = DatosProy(0, j)
                     CHDetail.NodeFont = New Font(twExpDatos.Font.FontFamily, twExpDatos.Font.SizeInPoints - 1, FontStyle.Regular)
                     CHDetail.ToolTipText = My.Resources.ModPrin.PrinCreArbUsu
 
                     'FECHA CREACION
-                    CHDetail = CHD.Nodes.Add(UCase(prytmp(6, j)))
+                    CHDetail = CHD.Nodes.Add(UCase(DatosProy(6, j)))
                     CHDetail.Name = CHD.Name & "_FECH_CREA"
                     CHDetail.ImageIndex = 54
                     CHDetail.SelectedImageIndex = 54
-                    gtim = Date.FromOADate(prytmp(6, j))
+                    FechaCreacion = Date.FromOADate(DatosProy(6, j))
                     ' The tag keeps only the day as "dd/MM/yy"; the double-click handler converts
                     ' it back to a Date for the calendar.
-                    CHDetail.Tag = Format(gtim, "dd/MM/yy")
-                    CHDetail.Text = "CRE: " & Format(gtim, "dd/MM/yy hh:mm")
+                    CHDetail.Tag = Format(FechaCreacion, "dd/MM/yy")
+                    CHDetail.Text = "CRE: " & Format(FechaCreacion, "dd/MM/yy hh:mm")
                     CHDetail.NodeFont = New Font(twExpDatos.Font.FontFamily, twExpDatos.Font.SizeInPoints - 1, FontStyle.Regular)
                     CHDetail.ToolTipText = My.Resources.ModPrin.PrinCreArbFec
 
 
                     'FECHA EDICION
-                    CHDetail = CHD.Nodes.Add(UCase(prytmp(7, j)))
+                    CHDetail = CHD.Nodes.Add(UCase(DatosProy(7, j)))
                     CHDetail.Name = CHD.Name & "_FECH_EDIT"
                     CHDetail.ImageIndex = 54
                     CHDetail.SelectedImageIndex = 54
-                    gtim = Date.FromOADate(prytmp(7, j))
-                    CHDetail.Tag = Format(gtim, "dd/MM/yy")
-                    CHDetail.Text = "EDI : " & Format(gtim, "dd/MM/yy hh:mm")
+                    FechaCreacion = Date.FromOADate(DatosProy(7, j))
+                    CHDetail.Tag = Format(FechaCreacion, "dd/MM/yy")
+                    CHDetail.Text = "EDI : " & Format(FechaCreacion, "dd/MM/yy hh:mm")
                     CHDetail.NodeFont = New Font(twExpDatos.Font.FontFamily, twExpDatos.Font.SizeInPoints - 1, FontStyle.Regular)
                     CHDetail.ToolTipText = My.Resources.ModPrin.PrinCreArbEdi
 
                     'FECHA PROCESAMIENTO TOTAL
-                    CHDetail = CHD.Nodes.Add(UCase(prytmp(8, j)))
+                    CHDetail = CHD.Nodes.Add(UCase(DatosProy(8, j)))
                     CHDetail.Name = CHD.Name & "_CORR"
                     CHDetail.ImageIndex = 44
                     CHDetail.SelectedImageIndex = 44
                     CHDetail.Text = "COR: "
                     ' A total run time of zero or less is shown as "-".
-                    If CDbl(prytmp(8, j)) > 0 Then
-                        CHDetail.Text = CHDetail.Text & Timer2Str(UCase(prytmp(8, j)))
+                    If CDbl(DatosProy(8, j)) > 0 Then
+                        CHDetail.Text = CHDetail.Text & Timer2Str(UCase(DatosProy(8, j)))
                     Else
                         CHDetail.Text = CHDetail.Text & "-"
                     End If
-                    CHDetail.Tag = prytmp(0, j)
+                    CHDetail.Tag = DatosProy(0, j)
                     CHDetail.NodeFont = New Font(twExpDatos.Font.FontFamily, twExpDatos.Font.SizeInPoints - 1, FontStyle.Regular)
                     CHDetail.ToolTipText = My.Resources.ModPrin.PrinCreArbTot
                 End If
@@ -349,14 +349,14 @@ Partial Public Class frmPrincipal
         'Si no es un nodo padre
 
         'Nunca va a seleccionar atributos del proyecto...
-        Dim thynam As String
+        Dim NomNodoProy As String
         ' Reduces a detail-node name to its project node name. For "PROY_12_FECH_CREA" the search
         ' from position 6 finds "_" at 8, 8 - 5 = 3, Mid(name, 5, 3) = "_12", giving "PROY_12".
         ' For "PROY_3" there is no later "_", so the whole name is used.
         If InStr(6, e.Node.Name, "_") - 5 > 0 Then
-            thynam = Mid(e.Node.Name, 1, 4) & Mid(e.Node.Name, 5, InStr(6, e.Node.Name, "_") - 5)
+            NomNodoProy = Mid(e.Node.Name, 1, 4) & Mid(e.Node.Name, 5, InStr(6, e.Node.Name, "_") - 5)
         Else
-            thynam = e.Node.Name
+            NomNodoProy = e.Node.Name
         End If
 
         '-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=
@@ -368,7 +368,7 @@ Partial Public Class frmPrincipal
         ' being contiguous from 1. The selected project is coloured red and all others black.
         Do
             TN = BuscaNodoNombre(tvExpProy.Nodes, "PROY_" & i)
-            If Not TN Is Nothing And thynam = "PROY_" & i Then
+            If Not TN Is Nothing And NomNodoProy = "PROY_" & i Then
                 TN.ForeColor = Color.Red
                 PROY_SEL = i
             ElseIf Not TN Is Nothing Then
@@ -412,37 +412,37 @@ Partial Public Class frmPrincipal
         Static m As New frmVistaProy
         Dim i As Integer
         Dim j As Integer
-        Dim omismo As Boolean
+        Dim MismoProy As Boolean
         Dim p As Point
 
 
-        Dim thytn As TreeNode
-        omismo = False
+        Dim NodoProy As TreeNode
+        MismoProy = False
 
         '-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=
         For i = 0 To tvExpProy.Nodes.Count - 1
             ' Only second-level nodes, the projects, are hit-tested; their detail nodes never show
             ' a preview.
-            For Each thytn In tvExpProy.Nodes(i).Nodes
-                With thytn.Bounds
+            For Each NodoProy In tvExpProy.Nodes(i).Nodes
+                With NodoProy.Bounds
                     If e.X > .X And e.X <= .X + .Width Then
                         If e.Y > .Y And e.Y <= .Y + .Height Then
                             '-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=
-                            If InStr(thytn.Name, "PROY_") > 0 Then
+                            If InStr(NodoProy.Name, "PROY_") > 0 Then
                                 '-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=-=
 
-                                j = ValNum(Mid(thytn.Name, 6)) - 1
+                                j = ValNum(Mid(NodoProy.Name, 6)) - 1
                                 If j >= 0 And j < Proyectos.Length Then
                                     If UCase(r.Archivo) = UCase(Proyectos(j)) Then
-                                        omismo = True
+                                        MismoProy = True
                                     End If
 
                                     ' When r does not yet hold this file it is opened here, and
                                     ' the form is hidden for this move. The preview is shown on a
                                     ' later move once r.Archivo matches.
-                                    If Not omismo Then r.Open(Proyectos(j), False)
+                                    If Not MismoProy Then r.Open(Proyectos(j), False)
 
-                                    If omismo Then
+                                    If MismoProy Then
                                         p = e.Location
                                         p.X = sender.left + sender.Width + 80
                                         p.Y = .Top + sender.top + 150

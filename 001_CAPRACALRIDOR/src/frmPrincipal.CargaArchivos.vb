@@ -16,7 +16,7 @@ Partial Public Class frmPrincipal
         Dim NomLayer As String
         Dim NomsEsc() As String
         Dim lpunto As Point
-        Dim PROC31 As System.Diagnostics.Process
+        Dim ProcesoExterno As System.Diagnostics.Process
         Dim Ex As Exception
 
         If Mid(e.Node.Name, 1, 12) = "MULTI-RIESGO" Then
@@ -132,18 +132,18 @@ Partial Public Class frmPrincipal
             End If
         ElseIf e.Node.Name = "FILE_RESULTADOS" Then
             EstadoMensaje.Text = My.Resources.ModPrin.PrinExpCAL4
-            PROC31 = New Process
+            ProcesoExterno = New Process
             WinOcupada()
             Try
                 ' The tag holds the result file path, which opens with the program associated with
                 ' its type.
-                PROC31.Start(e.Node.Tag)
+                ProcesoExterno.Start(e.Node.Tag)
                 EstadoMensaje.Text = My.Resources.ModPrin.PrinExpCAL5
             Catch Ex
                 MsgBox(FormatStr(Ex.Message, 50), MsgBoxStyle.Critical)
                 EstadoMensaje.Text = My.Resources.ModPrin.PrinExpCAL6
             End Try
-            PROC31.Dispose()
+            ProcesoExterno.Dispose()
             WinLibre()
             Me.Enabled = True
         ElseIf Mid(e.Node.Name, 1, 10) = "RESULTADOS" Then

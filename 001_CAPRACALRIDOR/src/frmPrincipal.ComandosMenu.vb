@@ -151,19 +151,19 @@ Partial Public Class frmPrincipal
             Else
                 '********************
                 'BUSCAR LAS HERRAMIENTAS
-                Dim aherrcalc() As String = New String() {"HERR_CALC", "HERR_AMEN", "HYPERLINK"}
-                For i = 0 To UBound(aherrcalc)
+                Dim PrefijosHerr() As String = New String() {"HERR_CALC", "HERR_AMEN", "HYPERLINK"}
+                For i = 0 To UBound(PrefijosHerr)
                     ' InStr = 1 means the item name starts with the prefix; the icon is then
                     ' looked up in ilApliExtra by the full item name, so the image key must equal
                     ' the menu name.
-                    If InStr(sender.name, aherrcalc(i)) = 1 Then
+                    If InStr(sender.name, PrefijosHerr(i)) = 1 Then
                         imgMenu = ilApliExtra.Images(sender.name)
                         Exit For
                     End If
                 Next
                 ' When no prefix matched, the loop ends with i one past UBound, so the item gets
                 ' no icon.
-                If i > UBound(aherrcalc) Then imgMenu = Nothing
+                If i > UBound(PrefijosHerr) Then imgMenu = Nothing
             End If
 
             ' Icons are drawn only for enabled items and centred vertically, e.g. height 25 and a
@@ -560,11 +560,11 @@ Partial Public Class frmPrincipal
             Exit Sub
         End If
 
-        Dim frmconfh5 As New frmConfCAL()
+        Dim FrmAsistente As New frmConfCAL()
 
-        frmconfh5.ContHOJA = 4
+        FrmAsistente.ContHOJA = 4
 
-        frmconfh5.ShowDialog(Me)
+        FrmAsistente.ShowDialog(Me)
 
         modPrincipal.WinLibre()
 
@@ -630,10 +630,10 @@ Partial Public Class frmPrincipal
         '*****************************************************************************************
         'Determinar si la ruta es la de la aplicación
         'Si es así hay que poner uno que tenga la ruta con la secuencia
-        Dim Carpera As Boolean = UCase(sfdSaveFile.InitialDirectory) = UCase(SAIG.modManFiles.NombreDIR(Application.ExecutablePath))
-        Carpera = Carpera Or sfdSaveFile.InitialDirectory = ""
+        Dim EnCarpetaApp As Boolean = UCase(sfdSaveFile.InitialDirectory) = UCase(SAIG.modManFiles.NombreDIR(Application.ExecutablePath))
+        EnCarpetaApp = EnCarpetaApp Or sfdSaveFile.InitialDirectory = ""
         Dim NumProy As Integer
-        If Carpera Then
+        If EnCarpetaApp Then
             'Buscar una ruta que sea posible
             NumProy = 1
             Dim rutap As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\Proyectos CAPRA\ProyCapra"

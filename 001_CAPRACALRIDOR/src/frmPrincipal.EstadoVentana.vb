@@ -145,10 +145,10 @@ Partial Public Class frmPrincipal
                 'guarda una copia de las tablas
 
                 'retira de la lista para no generar error por "Columnas ya Existen"
-                Dim datasoruce As Object
+                Dim OrigenTabla As Object
                 For esc = 0 To ConDatGrid
                     If DataGrids(esc).Tag = cap Then
-                        datasoruce = DataGrids(esc).DataSource
+                        OrigenTabla = DataGrids(esc).DataSource
                         DataGrids(esc).DataSource = Nothing
                         Exit For
                     End If
@@ -188,7 +188,7 @@ Partial Public Class frmPrincipal
                 For esc = 0 To ConDatGrid
                     ' The same grid that was detached above gets its data source back.
                     If DataGrids(esc).Tag = cap Then
-                        DataGrids(esc).DataSource = datasoruce
+                        DataGrids(esc).DataSource = OrigenTabla
                         Exit For
                     End If
                 Next
@@ -539,18 +539,18 @@ Partial Public Class frmPrincipal
     End Sub
 
     Private Sub btUbiReg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btUbiReg.Click
-        Dim xhg As Integer, y As Integer, cap As Integer
+        Dim IndPestana As Integer, y As Integer, cap As Integer
         Dim v As SAIG.SAIGView.Capa, tabb As Data.DataTable
         Dim fila As Integer
 
 
         If tabDatos.Visible = False Then Exit Sub
-        xhg = tabDatos.SelectedIndex
-        If xhg > ConDatGrid Then Exit Sub
-        If Not DataGridsLoad(xhg) Then Exit Sub
+        IndPestana = tabDatos.SelectedIndex
+        If IndPestana > ConDatGrid Then Exit Sub
+        If Not DataGridsLoad(IndPestana) Then Exit Sub
 
         ' The tab's Tag holds the index of the layer whose table it shows.
-        y = CInt(ValNum(CStr(tabDatos.TabPages(xhg).Tag)))
+        y = CInt(ValNum(CStr(tabDatos.TabPages(IndPestana).Tag)))
         If IsNothing(Capas(y).TablaAsociada) Then Exit Sub
 
 
@@ -574,16 +574,16 @@ Partial Public Class frmPrincipal
     End Sub
 
     Private Sub btAnuSelReg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAnuSelReg.Click
-        Dim xhg As Integer, y As Integer
+        Dim IndPestana As Integer, y As Integer
         Dim v As SAIG.SAIGView.Capa
         Dim tabb As Data.DataTable
 
         If tabDatos.Visible = False Then Exit Sub
-        xhg = tabDatos.SelectedIndex
-        If xhg > ConDatGrid Then Exit Sub
-        If Not DataGridsLoad(xhg) Then Exit Sub
+        IndPestana = tabDatos.SelectedIndex
+        If IndPestana > ConDatGrid Then Exit Sub
+        If Not DataGridsLoad(IndPestana) Then Exit Sub
 
-        y = CInt(ValNum(CStr(tabDatos.TabPages(xhg).Tag)))
+        y = CInt(ValNum(CStr(tabDatos.TabPages(IndPestana).Tag)))
 
         v = Capas(y)
         tabb = v.TablaObjetos

@@ -441,8 +441,8 @@ Public Class MiniGRAPH
         ' 0 maps to 20 + (0-10)*200/(-10) = 220, the bottom of the frame.
         L = RectangleF.FromLTRB(Xlo, Yhi, Xhi, Ylo)
 
-        Dim usarnegro As New Pen(ColorEje)
-        usarnegro.Width = 1
+        Dim LapizEje As New Pen(ColorEje)
+        LapizEje.Width = 1
         ' Dibuja las marcas principales del eje Y
         Dim j As Integer
         For j = 1 To Ny
@@ -452,7 +452,7 @@ Public Class MiniGRAPH
 
             Dim p1 As Point = Escala(PL, Pix, L)
             Dim p2 As Point = Escala(pB, Pix, L)
-            G.DrawLine(usarnegro, p1, p2)
+            G.DrawLine(LapizEje, p1, p2)
         Next j
 
         ' and X axis
@@ -465,7 +465,7 @@ Public Class MiniGRAPH
 
             Dim p1 As Point = Escala(PL, Pix, L)
             Dim p2 As Point = Escala(pB, Pix, L)
-            G.DrawLine(usarnegro, p1, p2)
+            G.DrawLine(LapizEje, p1, p2)
         Next i
 
         'Enumera las Marcas de los ejes
@@ -537,12 +537,12 @@ Public Class MiniGRAPH
         G.DrawString(tituloGeneral, newFont, Brushes.Brown, startx, starty)
 
         'Dibuja los ejes 
-        usarnegro.Width = AnchoEje
+        LapizEje.Width = AnchoEje
 
         ' The frame is drawn after the 1-pixel gridlines and with the AnchoEje width, so it covers
         ' the outer gridlines.
-        G.DrawRectangle(usarnegro, Pix)
-        usarnegro.Dispose()
+        G.DrawRectangle(LapizEje, Pix)
+        LapizEje.Dispose()
 
         'Dibuja curva(s)
         For i = 1 To NumCurvas

@@ -318,7 +318,7 @@ Public Class AMEAnidado
         Dim bbox As BoundingBox
         Dim coordenada As PointType
         Dim varale As WELTEZO.RandomFunctions.VariableAleatoria
-        Dim intensityScreenage As Double
+        Dim nivelIntensidad As Double
         Dim factorIntensity As Double
 
         Dim maxNumIntensity, maxGrabGrid As Integer
@@ -399,11 +399,11 @@ Public Class AMEAnidado
 
                             ' limitamos inferiormente el punto desde el cual evaluamos
                             For k = 1 To NumIntensityPoints ' vamos a asignar no la intensidad media al evento, si no su distribución
-                                intensityScreenage = intensidadesEscenario.IntensityLevel(k)
+                                nivelIntensidad = intensidadesEscenario.IntensityLevel(k)
                                 ' Each scenario adds its exceedance probability times its
                                 ' frequency. The frequency is the master's, which the
                                 ' compatibility check makes equal across files.
-                                AmenazaTotal(i, j, k) = AmenazaTotal(i, j, k) + varale.ProbEx(intensityScreenage) * Me.currentScenarioFrequency
+                                AmenazaTotal(i, j, k) = AmenazaTotal(i, j, k) + varale.ProbEx(nivelIntensidad) * Me.currentScenarioFrequency
                             Next k ' Cada punto
                         End If
                     Next j

@@ -76,7 +76,7 @@ Public Class AMEStuart
         Dim Reader As New System.IO.BinaryReader(mvarFs)
 
         Try
-            Dim pepe As String = Reader.ReadString
+            Dim NombreClase As String = Reader.ReadString
             mvarMetaDatos.leerBinario(Reader)
             mvarNumScenarios = Reader.ReadInt32
         Catch

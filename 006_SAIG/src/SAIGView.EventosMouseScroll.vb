@@ -464,9 +464,9 @@ Partial Public Class SAIGView
                     Return
                 End If
 
-                Dim TxtMens12 As String
+                Dim MsgObjetos As String
                 If cNumCapas >= 0 Then
-                    TxtMens12 = ""
+                    MsgObjetos = ""
 
                     ' cNumCapas is the last index, so the count shown is one more than it. A value
                     ' of -1 means nothing lies under the pointer.
@@ -476,16 +476,16 @@ Partial Public Class SAIGView
                     For Ind = 0 To cNumCapas
                         ' At most five features are listed (indexes 0 to 4), then "..." is added.
                         If Ind = 5 Then
-                            TxtMens12 = TxtMens12 & "..."
+                            MsgObjetos = MsgObjetos & "..."
                             Exit For
                         End If
-                        Dim TxtMens13 As String
-                        TxtMens13 = ""
+                        Dim MsgObjeto As String
+                        MsgObjeto = ""
 
                         Dim CapAct As Capa = CType(cObjsUbi(Ind).capapadre, Capa)
 
-                        TxtMens13 = TxtMens13 & NomDirCorto(CapAct.Nombre, 15) & Chr(13) & Chr(10)
-                        TxtMens13 = TxtMens13 & Chr(9) & "Id: " & cObjsUbi(Ind).id & Chr(13) & Chr(10)
+                        MsgObjeto = MsgObjeto & NomDirCorto(CapAct.Nombre, 15) & Chr(13) & Chr(10)
+                        MsgObjeto = MsgObjeto & Chr(9) & "Id: " & cObjsUbi(Ind).id & Chr(13) & Chr(10)
 
                         ' These are five associated field names. Empty names are skipped, and each
                         ' other one shows its value from the feature's data.
@@ -500,17 +500,17 @@ Partial Public Class SAIGView
 
                         For Ind2 = 0 To 4
                             If lFondosAsoc(Ind2) <> "" Then
-                                TxtMens13 = TxtMens13 & Chr(9) & NomDirCorto(lFondosAsoc(Ind2), 15) & ": " & cObjsUbi(Ind).Datos(lFondosAsoc(Ind2)) & Chr(13) & Chr(10)
+                                MsgObjeto = MsgObjeto & Chr(9) & NomDirCorto(lFondosAsoc(Ind2), 15) & ": " & cObjsUbi(Ind).Datos(lFondosAsoc(Ind2)) & Chr(13) & Chr(10)
                             End If
                         Next
-                        TxtMens12 = TxtMens12 & Chr(13) & Chr(10) & TxtMens13 & "     "
+                        MsgObjetos = MsgObjetos & Chr(13) & Chr(10) & MsgObjeto & "     "
                     Next
 
-                    ttMensaje.Show(TxtMens12, pbAreaGraf, LastMousePosX, LastMousePosY)
+                    ttMensaje.Show(MsgObjetos, pbAreaGraf, LastMousePosX, LastMousePosY)
                 Else
-                    TxtMens12 = My.Resources.ContRes.ContSAIGTxt5
+                    MsgObjetos = My.Resources.ContRes.ContSAIGTxt5
                     ' The "nothing here" message closes itself after 3000 ms.
-                    ttMensaje.Show(TxtMens12, pbAreaGraf, LastMousePosX, LastMousePosY, 3000)
+                    ttMensaje.Show(MsgObjetos, pbAreaGraf, LastMousePosX, LastMousePosY, 3000)
                 End If
 
                 tmEvenInfo.Enabled = True

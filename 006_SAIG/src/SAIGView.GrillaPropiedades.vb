@@ -39,7 +39,7 @@ Partial Public Class SAIGView
                 ' A Static local in an instance method is kept per instance. It stops re-entry
                 ' into this setter while other grids are hidden and the on/off events are raised
                 ' below.
-                Static bUSBcamb As Boolean = False
+                Static EnCambio As Boolean = False
                 If IsNothing(ObjVis) Then Exit Property
 
                 ' A grid with no file loaded is forced hidden. It returns before the undo and
@@ -51,8 +51,8 @@ Partial Public Class SAIGView
 
                 ' A nested call from the code below returns here without changing anything,
                 ' including CamCONF.
-                If bUSBcamb Then Exit Property
-                bUSBcamb = True
+                If EnCambio Then Exit Property
+                EnCambio = True
                 BoolSaveUndo = True
                 Vis = (VV <> SiNO.No)
                 GrillPal.Visible = VV
@@ -69,7 +69,7 @@ Partial Public Class SAIGView
                 Else
                     Call GrillaApagada(Me)
                 End If
-                bUSBcamb = False
+                EnCambio = False
 
                 CamCONF = True
             End Set

@@ -327,8 +327,8 @@ Partial Public Class SAIGView
 				Dim DX As Single, DY As Single
 				Dim Parts() As Integer
 				Dim PointsD() As Double
-				Dim PointsFFF() As PointF
-				Dim Ait As Integer, it As Integer
+				Dim PuntosParte() As PointF
+				Dim IdParte As Integer, it As Integer
 				Dim LimInf As Integer, LimSup As Integer
 
 				'Condiciones para "RE-DIBUJAR"
@@ -350,38 +350,38 @@ Partial Public Class SAIGView
 				If Vis = False Then Exit Sub
 
 				'Creacion temporal de puntos en Single
-				ReDim PointsFFF(Me.ContPun)
+				ReDim PuntosParte(Me.ContPun)
 
 				'Obtener puntos y partes
 				Me.ShapAso.PointsSHAPE(Me.ID, PointsD, Parts)
 
 				'Recorre todas las partes
-				For Ait = 0 To (Parts.Length - 1)
+				For IdParte = 0 To (Parts.Length - 1)
 
-					LimInf = Parts(Ait)
+					LimInf = Parts(IdParte)
 					' The last part ends at ContPun, since no closing index is appended here.
-					If Ait + 1 > Parts.Length - 1 Then
+					If IdParte + 1 > Parts.Length - 1 Then
 						LimSup = Me.ContPun
 					Else
-						LimSup = Parts(Ait + 1) - 1
+						LimSup = Parts(IdParte + 1) - 1
 					End If
 
 					' Replaces the earlier allocation with one sized for this part.
-					ReDim PointsFFF(LimSup - LimInf)
+					ReDim PuntosParte(LimSup - LimInf)
 
 					'Calcula puntos y partes
 					For it = LimInf To LimSup
-						PointsFFF(it - LimInf).X = CSng(Geo2DibX(PointsD(2 * it)))
-						PointsFFF(it - LimInf).Y = CSng(Geo2DibY(PointsD((2 * it) + 1)))
+						PuntosParte(it - LimInf).X = CSng(Geo2DibX(PointsD(2 * it)))
+						PuntosParte(it - LimInf).Y = CSng(Geo2DibY(PointsD((2 * it) + 1)))
 					Next
 
 					If Me.Suav <> 0 Then
-						Graficos.DrawCurve(Lapiz, PointsFFF, CType(Me.Suav, Single))
+						Graficos.DrawCurve(Lapiz, PuntosParte, CType(Me.Suav, Single))
 					Else
-						Graficos.DrawLines(Lapiz, PointsFFF)
+						Graficos.DrawLines(Lapiz, PuntosParte)
 					End If
 
-				Next Ait
+				Next IdParte
 			End Sub
 
 			''' <summary>
@@ -796,7 +796,7 @@ Partial Public Class SAIGView
 #Region "Funciones Propias PaletaEscala"
 
 			Protected Friend Sub ExpRan()
-				Dim Mides As Single
+				Dim PasoRango As Single
 				Dim GO As Integer
 
 				' Splits MinVAL..MaxVAL into NumRan equal steps. For example, 0..100 with
@@ -804,10 +804,10 @@ Partial Public Class SAIGView
 				Rango(NumRan) = MaxVAL
 				Rango(0) = MinVAL
 
-				Mides = (Rango(NumRan) - Rango(0)) / NumRan
+				PasoRango = (Rango(NumRan) - Rango(0)) / NumRan
 
 				For GO = 1 To NumRan - 1
-					Rango(GO) = Mides * GO + Rango(0)
+					Rango(GO) = PasoRango * GO + Rango(0)
 				Next
 			End Sub
 

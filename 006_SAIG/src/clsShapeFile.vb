@@ -762,7 +762,7 @@ Function Open(ByVal FileShape As String, ByRef Capa As Capa) As Boolean
     Dim PorAnt As Single
     Dim Rels As Integer  'variable que indica la ralación ARCH/SHP
     Dim MaxM As PointF : Dim MinM As PointF
-    Dim PopiSHAP As Integer = -1
+    Dim UltPunto As Integer = -1
     Dim CarpP As String
     Dim ShapT As TipoShape
     'Variable Para Establecer La Prioridad del Thread
@@ -861,13 +861,13 @@ Function Open(ByVal FileShape As String, ByRef Capa As Capa) As Boolean
         PosShape(1, NumShape) = IntBIG2IntLIT(Data)
         'Armar el vector del mapa
         'Revision del tipo de capa que se esta creando
-        ShapT = MaxMinSHAPE(NumShape, MaxM, MinM, PopiSHAP)
+        ShapT = MaxMinSHAPE(NumShape, MaxM, MinM, UltPunto)
         If Tipo_GLOBAL = TipoShape.Point Or Tipo_GLOBAL = TipoShape.PointM Or Tipo_GLOBAL = TipoShape.PointZ Then
             Capa.CapCirculos(NumShape) = New SAIGView.Capa.Circulo(Capa, NumShape, MinM, 0.001)
         Else
             Capa.CapPoliLineas(NumShape) = New SAIGView.Capa.PoliLinea(Capa, NumShape, MinM.X, MaxM.X, MinM.Y, MaxM.Y, ShapT)
             ' ContPun receives the last point index (point count minus one) from MaxMinSHAPE.
-            Capa.CapPoliLineas(NumShape).ContPun = PopiSHAP
+            Capa.CapPoliLineas(NumShape).ContPun = UltPunto
         End If
         Avance = CSng(NumShape / TotShps)
         If Math.Abs(PorAnt - Avance) > 0.05 Then
@@ -1447,7 +1447,7 @@ End Function
 Protected Function ArchivoExiste(ByVal ArcBus As String) As Boolean
 
     'Si el archivo de esta base no existe, salir de la función
-    Dim HanNumRef As Integer = -1
+    Dim NumArch As Integer = -1
     ' Opening and closing the file shows it can be read as well as found; any failure returns
     ' False.
     Try
@@ -1455,13 +1455,13 @@ Protected Function ArchivoExiste(ByVal ArcBus As String) As Boolean
             Return False
         End If
         If My.Computer.FileSystem.FileExists(ArcBus) Then
-            HanNumRef = FreeFile()
-            FileOpen(HanNumRef, ArcBus, OpenMode.Input)
-            FileClose(HanNumRef)
+            NumArch = FreeFile()
+            FileOpen(NumArch, ArcBus, OpenMode.Input)
+            FileClose(NumArch)
             Return True
         End If
     Catch ex As Exception
-        If HanNumRef > 0 Then FileClose(HanNumRef)
+        If NumArch > 0 Then FileClose(NumArch)
     End Try
     Return False
 End Function
