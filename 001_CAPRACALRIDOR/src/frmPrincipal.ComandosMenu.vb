@@ -264,7 +264,7 @@ Partial Public Class frmPrincipal
     End Sub
 
     Private Sub mnuContAyuda_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbAyuda.Click, mnuContAyuda.Click
-        Help.ShowHelp(CType(Me, Control), hpAyuda.HelpNamespace, HelpNavigator.TopicId, "32")
+        Help.ShowHelp(Me, hpAyuda.HelpNamespace, HelpNavigator.TopicId, "32")
     End Sub
 
     Private Sub SubmnuTutor_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuTutor.Click
@@ -304,7 +304,7 @@ Partial Public Class frmPrincipal
         Dim Arch As String = NombreDIR(Application.ExecutablePath) & "\" & "Tutor CAPRA-Vulner.chm"
         ' The help file is opened before the window list is read so the help window can be found
         ' in it.
-        Help.ShowHelp(CType(Me, Control), Arch, HelpNavigator.TopicId, "Listatutoriales")
+        Help.ShowHelp(Me, Arch, HelpNavigator.TopicId, "Listatutoriales")
 
         TutoresWin = New WindowsTools
 

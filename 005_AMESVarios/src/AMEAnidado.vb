@@ -68,7 +68,7 @@ Public Class AMEAnidado
         For J = 1 To Me.NumSubAMEs() ' procedemos en orden de prioridad decreciente
             ' Each sub-AME keeps its own current scenario, so it is re-read only when it differs.
             ' The master's scenario number says nothing about where the secondaries stand.
-            If NumScenario <> DirectCast(mvarSubAmes(J), AMEGeneral).CurrentScenarioNumber Then mvarSubAmes(J).ReadScenario(NumScenario)
+            If NumScenario <> mvarSubAmes(J).CurrentScenarioNumber Then mvarSubAmes(J).ReadScenario(NumScenario)
             ' A sub-grid whose header has Zhi of zero or less counts as empty and is skipped even
             ' when it covers the point.
             If TieneInfoAME(mvarSubAmes(J), NumInt, NumMoment) Then
@@ -258,7 +258,7 @@ Public Class AMEAnidado
     Public ReadOnly Property BoundsXY() As BoundingBox Implements IAME.BoundsXY
         Get
             ' These are the master's bounds; compatible secondaries always lie within them.
-            Return DirectCast(Me.mvarSubAmes(0), AMEGeneral).BoundsXY
+            Return Me.mvarSubAmes(0).BoundsXY
         End Get
     End Property
     ''' <summary>
@@ -456,23 +456,23 @@ Public Class AMEAnidado
         Get
             ' Frequency, scenario names and counts here and below come from the master; the
             ' compatibility check in OpenRead makes them equal in every file.
-            Return DirectCast(mvarSubAmes(0), AMEGeneral).currentScenarioFrequency
+            Return mvarSubAmes(0).currentScenarioFrequency
         End Get
     End Property
     Public ReadOnly Property currentScenarioName() As String Implements IAME.currentScenarioName
         Get
-            Return DirectCast(mvarSubAmes(0), AMEGeneral).currentScenarioName
+            Return mvarSubAmes(0).currentScenarioName
         End Get
     End Property
 
     Public ReadOnly Property CurrentScenarioNumber() As Integer Implements IAME.CurrentScenarioNumber
         Get
-            Return DirectCast(mvarSubAmes(0), AMEGeneral).CurrentScenarioNumber
+            Return mvarSubAmes(0).CurrentScenarioNumber
         End Get
     End Property
 
     Public Sub DisplayMetadata() Implements IAME.DisplayMetadata
-        DirectCast(mvarSubAmes(0), AMEGeneral).DisplayMetadata()
+        mvarSubAmes(0).DisplayMetadata()
 
     End Sub
     Public Sub DrawBitMap(ByRef grafWELTEZO As Crisis.Graph2.GraficaWELTEZO, numEscenario As Integer, numIntensity As Integer, numMoment As Integer, ce As Crisis.Graph2.ColorStructure) Implements IAME.DrawBitMap
@@ -499,7 +499,7 @@ Public Class AMEAnidado
     End Property
     Public ReadOnly Property Frequency(ByVal index As Integer) As Double Implements IAME.Frequency
         Get
-            Return DirectCast(Me.mvarSubAmes(0), AMEGeneral).Frequency(index)
+            Return Me.mvarSubAmes(0).Frequency(index)
         End Get
     End Property
 
@@ -619,7 +619,7 @@ Public Class AMEAnidado
     ''' <remarks></remarks>
     Public ReadOnly Property HazardType() As TipoAmenaza Implements IAME.HazardType
         Get
-            Return DirectCast(mvarSubAmes(0), AMEGeneral).HazardType
+            Return mvarSubAmes(0).HazardType
         End Get
     End Property
 
@@ -630,7 +630,7 @@ Public Class AMEAnidado
     ''' <remarks></remarks>
     Public ReadOnly Property Metadata As WELTEZO.MetadatosCAPRA.MetaDatosCAPRA Implements IAME.Metadata
         Get
-            Return DirectCast(mvarSubAmes(0), AMEGeneral).Metadata
+            Return mvarSubAmes(0).Metadata
         End Get
     End Property
 
@@ -642,31 +642,31 @@ Public Class AMEAnidado
 
     Public ReadOnly Property NumIntensities() As Integer Implements IAME.NumIntensities
         Get
-            Return DirectCast(mvarSubAmes(0), AMEGeneral).NumIntensities
+            Return mvarSubAmes(0).NumIntensities
         End Get
     End Property
 
     Public ReadOnly Property NumMoments() As Integer Implements IAME.NumMoments
         Get
-            Return DirectCast(mvarSubAmes(0), AMEGeneral).NumMoments
+            Return mvarSubAmes(0).NumMoments
         End Get
     End Property
 
     Public ReadOnly Property NumScenarios() As Integer Implements IAME.NumScenarios
         Get
-            Return DirectCast(mvarSubAmes(0), AMEGeneral).NumScenarios
+            Return mvarSubAmes(0).NumScenarios
         End Get
     End Property
 
     Public ReadOnly Property RandomVariableType() As WELTEZO.RandomFunctions.TipoDistribucion Implements IAME.RandomVariableType
         Get
-            Return DirectCast(mvarSubAmes(0), AMEGeneral).RandomVariableType
+            Return mvarSubAmes(0).RandomVariableType
         End Get
     End Property
 
     Public ReadOnly Property ScenarioName(ByVal index As Integer) As String Implements IAME.ScenarioName
         Get
-            Return DirectCast(Me.mvarSubAmes(0), AMEGeneral).ScenarioName(index)
+            Return Me.mvarSubAmes(0).ScenarioName(index)
         End Get
     End Property
 

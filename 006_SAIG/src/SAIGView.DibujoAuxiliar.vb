@@ -363,9 +363,9 @@ Partial Public Class SAIGView
         VOr.X = CType(X - (UltPos + PenCur.Width), Integer)
         VOr.Width = CType(2 * (UltPos + PenCur.Width), Integer)
         VOr.Y = 0
-        VOr.Height = CType(AltoGraf, Integer)
+        VOr.Height = AltoGraf
         VAV.X = 0
-        VAV.Width = CType(AnchoGraf, Integer)
+        VAV.Width = AnchoGraf
         VAV.Y = CType(Y - (UltPos + PenCur.Width), Integer)
         VAV.Height = CType(2 * (UltPos + PenCur.Width), Integer)
 
@@ -393,11 +393,11 @@ Partial Public Class SAIGView
         VentanaROJA.X = CType(LastMousePosX - (UltPos + PenCur.Width), Integer)
         VentanaROJA.Width = CType(2 * (UltPos + PenCur.Width), Integer)
         VentanaROJA.Y = 0
-        VentanaROJA.Height = CType(AltoGraf, Integer)
+        VentanaROJA.Height = AltoGraf
         pbAreaGraf.Invalidate(VentanaROJA)
 
         VentanaROJA.X = 0
-        VentanaROJA.Width = CType(AnchoGraf, Integer)
+        VentanaROJA.Width = AnchoGraf
         VentanaROJA.Y = CType(LastMousePosY - (UltPos + PenCur.Width), Integer)
         VentanaROJA.Height = CType(2 * (UltPos + PenCur.Width), Integer)
         DibPunCal()

@@ -197,8 +197,8 @@ Partial Public Class SAIGView
 					' A nonzero Suav is used as the spline tension. DrawLines and DrawCurve do
 					' not join the last point back to the first.
 					If (Suav <> 0) Then
-						If bandBro Then Graficos.FillClosedCurve(Broc, PointsF, FillMode.Winding, CType(Suav, Single))
-						If bandLap Then Graficos.DrawCurve(Lapiz, PointsF, CType(Suav, Single))
+						If bandBro Then Graficos.FillClosedCurve(Broc, PointsF, FillMode.Winding, Suav)
+						If bandLap Then Graficos.DrawCurve(Lapiz, PointsF, Suav)
 					Else
 						If bandBro Then Graficos.FillPolygon(Broc, PointsF)
 						If bandLap Then Graficos.DrawLines(Lapiz, PointsF)
@@ -236,9 +236,9 @@ Partial Public Class SAIGView
 							' Only the first part is filled; later parts are drawn as outlines
 							' only.
 							If bandBro And ParNum = 0 Then
-								Graficos.FillClosedCurve(Broc, PointsF, FillMode.Winding, CType(Me.Suav, Single))
+								Graficos.FillClosedCurve(Broc, PointsF, FillMode.Winding, Me.Suav)
 							End If
-							If bandLap Then Graficos.DrawCurve(Lapiz, PointsF, CType(Me.Suav, Single))
+							If bandLap Then Graficos.DrawCurve(Lapiz, PointsF, Me.Suav)
 						Else
 							If bandBro And ParNum = 0 Then
 								Graficos.FillPolygon(Broc, PointsF)
@@ -376,7 +376,7 @@ Partial Public Class SAIGView
 					Next
 
 					If Me.Suav <> 0 Then
-						Graficos.DrawCurve(Lapiz, PuntosParte, CType(Me.Suav, Single))
+						Graficos.DrawCurve(Lapiz, PuntosParte, Me.Suav)
 					Else
 						Graficos.DrawLines(Lapiz, PuntosParte)
 					End If
