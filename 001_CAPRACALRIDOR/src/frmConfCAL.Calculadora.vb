@@ -32,8 +32,8 @@ Partial Public Class frmConfCAL
 
         If CapDiv IsNot CapaBASE Or ColCal <> cbDatAnal.Text Then
             Resp = MsgBox(SAIG.modManFiles.FormatStr(My.Resources.ModVentanas.ConPlayTxt59, 50), MsgBoxStyle.Question + MsgBoxStyle.YesNo)
-            ' 6 is the Yes result of MsgBox; any other answer keeps the current grid.
-            If Resp <> 6 Then Exit Sub
+            ' Any answer but Yes keeps the current grid.
+            If Resp <> MsgBoxResult.Yes Then Exit Sub
             WinOcupada()
             lbMensaje.Text = My.Resources.ModVentanas.ConPlayTxt60
             Me.Refresh()

@@ -52,9 +52,9 @@ Partial Public Class frmPrincipal
         End If
 
         If VerCambios Then
-            ' A result of 2 from ProyLISTO cancels the open.
+            ' Cancel from ProyLISTO cancels the open.
             Resp = ProyLISTO()
-            If Resp = 2 Then Exit Sub
+            If Resp = MsgBoxResult.Cancel Then Exit Sub
         End If
 
         WinOcupada()
@@ -211,15 +211,15 @@ Partial Public Class frmPrincipal
         If sender Is tsbAMEBaj Then
             Grillas(ind).Refinado = 1
             Grillas(ind).Ponderado = 1
-            Grillas(ind).RefVista = 0
+            Grillas(ind).RefVista = SAIGView.SiNO.No
         ElseIf sender Is tsbAMEMed Then
             Grillas(ind).Refinado = CV
             Grillas(ind).Ponderado = 3
-            Grillas(ind).RefVista = 0
+            Grillas(ind).RefVista = SAIGView.SiNO.No
         ElseIf sender Is tsbAMEAlt Then
             Grillas(ind).Refinado = CV
             Grillas(ind).Ponderado = 3
-            Grillas(ind).RefVista = True
+            Grillas(ind).RefVista = SAIGView.SiNO.Si
         End If
 
         saigConPLANO_GrillaON(Nothing)

@@ -45,8 +45,8 @@ Partial Public Class frmPrincipal
                     ReDim Preserve Proyecto.EfecSitio(Proyecto.EfecSitio.Length)
                     Proyecto.EfecSitio(Proyecto.EfecSitio.Length - 1) = ofdOpenFile.FileNames(i)
 
-                    ' The value 2 is Cancel; it skips the grid question for this and every later file.
-                    If ResMGrilla <> 2 Then
+                    ' Cancel skips the grid question for this and every later file.
+                    If ResMGrilla <> vbCancel Then
                         For gk = 0 To SAIGView.Grillas.Count
                             If UCase(SAIGView.Grillas(gk).Archivo) = UCase(MFile) Then Exit For
                         Next
@@ -78,7 +78,7 @@ Partial Public Class frmPrincipal
                             EstadoMensaje.Text = My.Resources.ModPrin.ProyPrinTxt16
                         End If
                     End If
-                    If ResMGrilla <> 2 Then ResMGrilla = 7
+                    If ResMGrilla <> vbCancel Then ResMGrilla = vbNo
                 End If
             End If
         Next

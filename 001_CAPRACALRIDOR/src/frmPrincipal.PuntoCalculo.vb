@@ -500,7 +500,7 @@ SalirApli:
 			GrillaActiva.Intensidad = TempIntens
 			GrillaActiva.Momento = TempMoment
 			If Not (GrillaActiva.Visible) Then
-				GrillaActiva.Visible = -1
+				GrillaActiva.Visible = SAIGView.SiNO.Si
 			End If
 		End If
 		

@@ -340,8 +340,8 @@ ScanPrimaFis:     Cadena = LineInput(NV) 'Lee hasta que encuentre la cabecera y 
             Resp = FrmPrin.sfdSaveFile.ShowDialog()
             NomRes = FrmPrin.sfdSaveFile.FileName
 
-            ' 1 is DialogResult.OK, and any other answer leaves without copying.
-            If Resp <> 1 Then Exit Sub
+            ' Any answer but OK leaves without copying.
+            If Resp <> DialogResult.OK Then Exit Sub
             ' CopyFile without overwrite throws when the target exists, so an existing file is
             ' deleted first.
             If My.Computer.FileSystem.FileExists(NomRes) Then

@@ -362,7 +362,7 @@ Partial Public Class frmVenConf
 
         ' Display quality levels: 1 when Refinado and Ponderado are 1 and RefVista is 0; 3 when
         ' RefVista is -1; 2 otherwise.
-        If GrillaEdit.Refinado = 1 And GrillaEdit.Ponderado = 1 And GrillaEdit.RefVista = 0 Then
+        If GrillaEdit.Refinado = 1 And GrillaEdit.Ponderado = 1 And GrillaEdit.RefVista = SAIGView.SiNO.No Then
             tbAMECalVis.Value = 1
         ElseIf GrillaEdit.RefVista = -1 Then
             tbAMECalVis.Value = 3

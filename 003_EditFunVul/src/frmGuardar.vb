@@ -51,8 +51,7 @@ Public Class frmGuardar
                     ' Opcion -1 means not yet asked. The question is asked once, at the first
                     ' curve with no file, and that answer is applied to every later curve.
                     If Opcion = -1 Then
-                        ' OkCancel (1) Or AbortRetryIgnore (2) gives 3, the Yes/No/Cancel buttons.
-                        Opcion = MsgBox(FormatStr(My.Resources.MultIdioma.String129 & NombreRAIZ(NombreFILE(FunVuls(i11).Funcion.FileName)) & My.Resources.MultIdioma.String130, 50), MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Exclamation, Principal.Text)
+                        Opcion = MsgBox(FormatStr(My.Resources.MultIdioma.String129 & NombreRAIZ(NombreFILE(FunVuls(i11).Funcion.FileName)) & My.Resources.MultIdioma.String130, 50), MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Exclamation, Principal.Text)
                         If Opcion = MsgBoxResult.Cancel Then
                             Principal.tsslMensaje.Text = My.Resources.MultIdioma.String57
                             ' Skips writing the library and updating Archivo. Curves already saved

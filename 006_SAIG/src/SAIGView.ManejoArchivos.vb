@@ -406,9 +406,8 @@ Partial Public Class SAIGView
 
         ' The prompt is reached only when the loop ran through every folder without returning.
         If Indice > DirBusqueda.Length - 1 And BuscarFiles Then
-            ' Information (64) plus AbortRetryIgnore (2) Or OkCancel (1) gives 3, which is
-            ' YesNoCancel. That is why the answer is compared with Yes and Cancel.
-            Indice = MsgBox(FormatStr(My.Resources.ContRes.ContSAIGTxt8 & NomDirCorto(OrigenDatos, 40) & " " & My.Resources.ContRes.ContSAIGTxt9 & vbNewLine & My.Resources.ContRes.ContSAIGTxt10, 80), MsgBoxStyle.Information Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.OkCancel)
+            ' The answer is compared with Yes and Cancel.
+            Indice = MsgBox(FormatStr(My.Resources.ContRes.ContSAIGTxt8 & NomDirCorto(OrigenDatos, 40) & " " & My.Resources.ContRes.ContSAIGTxt9 & vbNewLine & My.Resources.ContRes.ContSAIGTxt10, 80), MsgBoxStyle.Information Or MsgBoxStyle.YesNoCancel)
             If Indice = MsgBoxResult.Yes Then
                 Dim Filtro As String
                 DLG = New OpenFileDialog
