@@ -141,9 +141,7 @@ Module modManFiles
         Return Retorno
     End Function
     Function AnchoTxt(ByVal Texto As String, ByVal Fuente As System.Drawing.Font) As Integer
-        Dim Ancho As Integer
-        Ancho = GrfTmp.MeasureString(Texto, Fuente).Width
-        Return Ancho
+        Return GrfTmp.MeasureString(Texto, Fuente).Width
     End Function
 
     ''' <summary>

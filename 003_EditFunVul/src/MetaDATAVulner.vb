@@ -249,8 +249,7 @@ Public Class MetaDATAVulner
         End Sub
 
         Protected Overrides Function GetLocalizedString(ByVal value As String) As String
-            Dim b As String = My.Resources.MultIdioma.ResourceManager.GetString(Category)
-            Return b
+            Return My.Resources.MultIdioma.ResourceManager.GetString(Category)
         End Function
     End Class
 

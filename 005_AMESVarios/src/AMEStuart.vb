@@ -108,10 +108,8 @@ Public Class AMEStuart
     ''' generated last.
     ''' </summary>
     Public Overrides Function GetIntensidad(ByVal NumScenario As Integer, ByVal NumInt As Integer, ByVal NumMoment As Integer, ByVal Posicion As PointType, ByVal Argumentos() As Double) As Double
-        Dim DummyZ As Double
         If mvarMom(NumMoment).InsideGrid(Posicion) Then
-            DummyZ = mvarMom(NumMoment).GetZValue(Posicion)
-            Return DummyZ
+            Return mvarMom(NumMoment).GetZValue(Posicion)
         Else
             Return Double.NaN
         End If

@@ -73,8 +73,7 @@ Public Class AMETortugaRW
         Try
             Dim serial As XmlSerializer = New XmlSerializer(GetType(AMETortugaRW))
             'getting data from file
-            Dim serialTemp As AMETortugaRW = DirectCast(serial.Deserialize(reader), AMETortugaRW)
-            Return serialTemp
+            Return DirectCast(serial.Deserialize(reader), AMETortugaRW)
         Finally
             reader.Close()
         End Try
