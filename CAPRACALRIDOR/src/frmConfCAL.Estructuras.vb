@@ -34,16 +34,16 @@ Partial Public Class frmConfCAL
     Private Sub btFindPath_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         '*** Permite determinar la ruta en el Árbol de control de un objeto para poder ejecutar un control remoto
 
-        Dim FoundPath As New AnimeOBJs, DirO As String
+        Dim Anime As New AnimeOBJs, RutaControl As String
 
-        FoundPath.Ventana = Me
-        DirO = FoundPath.PathControl
+        Anime.Ventana = Me
+        RutaControl = Anime.PathControl
 
         ' Clipboard.SetText throws on an empty string, so the copy only runs when a path came
         ' back; an empty result is reported as not found.
-        If DirO <> "" Then
-            My.Computer.Clipboard.SetText(DirO)
-            MsgBox("Direccion del control copiada al portapapeles" & vbCrLf & DirO, MsgBoxStyle.Exclamation)
+        If RutaControl <> "" Then
+            My.Computer.Clipboard.SetText(RutaControl)
+            MsgBox("Direccion del control copiada al portapapeles" & vbCrLf & RutaControl, MsgBoxStyle.Exclamation)
         Else
             MsgBox("Objecto no encontrado!!", MsgBoxStyle.Exclamation)
         End If

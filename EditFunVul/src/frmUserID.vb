@@ -70,10 +70,10 @@ Public Class frmUserID
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         'Buscar el PATH del control
-        Dim bbb As New AnimeOBJs
-        bbb.Ventana = Me
+        Dim Anime As New AnimeOBJs
+        Anime.Ventana = Me
 
-        Dim MiPath As String = bbb.PathControl
+        Dim MiPath As String = Anime.PathControl
         My.Computer.Clipboard.Clear()
         Try
             My.Computer.Clipboard.SetText(MiPath)
