@@ -509,6 +509,13 @@ Partial Public Class SAIGView
         End If
         Return Coss
     End Function
+    ''' <summary>
+    ''' CalAngTriangulo signed by the turn from P1 to P2 around PC: negative when it is clockwise.
+    ''' </summary>
+    Protected Friend Shared Function CalAngGirado(ByVal PC As PointF, ByVal P1 As PointF, ByVal P2 As PointF) As Double
+        CalAngGirado = CalAngTriangulo(PC, P1, P2)
+        If CDbl(P1.X - PC.X) * CDbl(P2.Y - PC.Y) - CDbl(P1.Y - PC.Y) * CDbl(P2.X - PC.X) < 0 Then CalAngGirado = -CalAngGirado
+    End Function
     Protected Shared Function CalAngulo(ByVal P1 As PointF, ByVal P2 As PointF) As Double
         Dim Dx, Dy, Angulo As Double
         ' Rounding to 7 decimals makes tiny float differences count as exact zero, so

@@ -39,7 +39,6 @@ Partial Public Class SAIGView
         Dim K As Integer
         Dim Temp As Integer
         Dim Temp2 As Double
-        Dim AngT As Double
 
         'Verificar consistencia
         If Partes.Length < 1 Then Return False
@@ -125,9 +124,7 @@ Partial Public Class SAIGView
             For Temp = 0 To CoordP.Length - 1
                 ' The last vertex pairs with the first, which closes the ring around the point.
                 If Temp = CoordP.Length - 1 Then Z = 0 Else Z = Temp + 1
-                AngT = CalAngTriangulo(PMenAct, CoordP(Temp), CoordP(Z))
-                If CDbl(CoordP(Temp).X - PMenAct.X) * CDbl(CoordP(Z).Y - PMenAct.Y) - CDbl(CoordP(Temp).Y - PMenAct.Y) * CDbl(CoordP(Z).X - PMenAct.X) < 0 Then AngT = -AngT
-                Temp2 = Temp2 + AngT
+                Temp2 = Temp2 + CalAngGirado(PMenAct, CoordP(Temp), CoordP(Z))
             Next
             ' Signed by the turn direction, the angles between consecutive vertices in ring order
             ' add up to ±2π when the point is enclosed. A result rounding below 0.0001 counts as

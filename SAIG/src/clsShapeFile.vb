@@ -380,9 +380,7 @@ Function PuntoDentro(ByVal Indice As Integer, ByVal PCen As PointF) As Boolean
         ' ±2π only when the part winds around PCen.
         For J = 0 To PuntAF.Length - 1
             If J = PuntAF.Length - 1 Then II = 0 Else II = J + 1
-            ValSHAP = CalAngTriangulo(PCen, PuntAF(J), PuntAF(II))
-            If CDbl(PuntAF(J).X - PCen.X) * CDbl(PuntAF(II).Y - PCen.Y) - CDbl(PuntAF(J).Y - PCen.Y) * CDbl(PuntAF(II).X - PCen.X) < 0 Then ValSHAP = -ValSHAP
-            Paso += ValSHAP
+            Paso += SAIGView.CalAngGirado(PCen, PuntAF(J), PuntAF(II))
         Next
         ' The angle test passes when the sum, rounded to five decimals, is within 0.0001 of ±2π.
         Paso = Math.Abs((2 * Math.PI) - Math.Abs(Paso))
@@ -1393,24 +1391,6 @@ Private Function CalAreaPoligono(ByVal Puntos() As PointF) As Double
     Next
     'devolver el resultado
     Return 0.5 * Math.Abs(AreaSum)
-End Function
-'permite calcular el angulo de un triangulo conocidos sus 3 vértices
-Private Function CalAngTriangulo(ByVal PC As PointF, ByVal P1 As PointF, _
-        ByVal P2 As PointF) As Double
-    ' Angle at PC between P1 and P2 by the law of cosines, from 0 to π; a vertex at PC returns 0
-    ' instead of dividing by zero. Example: PC (0,0), P1 (1,0), P2 (0,1) give G1 = G2 = 1, L = √2
-    ' and an angle of π/2.
-    Dim G1 As Double
-    Dim G2 As Double
-    Dim L As Double
-    'Calcualar las longitudes de los 3 lados del triangulo
-    L = (((P1.X - P2.X) ^ 2) + ((P1.Y - P2.Y) ^ 2)) ^ 0.5
-    G1 = (((P1.X - PC.X) ^ 2) + ((P1.Y - PC.Y) ^ 2)) ^ 0.5
-    G2 = (((P2.X - PC.X) ^ 2) + ((P2.Y - PC.Y) ^ 2)) ^ 0.5
-    'revisar que no se forme un segmento con una distancia de 0
-    If G1 = 0 Or G2 = 0 Then Return 0
-    'Calcular el ángulo
-    Return Math.Acos(((G1 ^ 2) + (G2 ^ 2) - (L ^ 2)) / (2 * G1 * G2))
 End Function
 'calcular el angulo de 2 puntos
 Protected Shared Function CalAngulo(ByVal P1 As PointF, ByVal P2 As PointF) As Double
