@@ -668,11 +668,7 @@ Function Open(ByVal FileShape As String) As Boolean
             ' gives 1000 + 1201.2, stored as 2201.
             TotShps = CInt(TotShps + (1.2 * NumShape))
             ReDim Preserve PosShape(1, TotShps)
-            Dim IndAnt As Integer = IndMaxMinShape.Length
-            ReDim Preserve IndMaxMinShape(TotShps)
-            For K As Integer = IndAnt To TotShps
-                IndMaxMinShape(K) = -1
-            Next
+            AmpliarIndMaxMin(TotShps)
         End If
         'obtener la posición del shape
         Data = Lector.ReadBytes(4)
@@ -838,11 +834,7 @@ Function Open(ByVal FileShape As String, ByRef Capa As Capa) As Boolean
         If NumShape > TotShps Then
             TotShps = CLng(TotShps + (1.2 * NumShape))
             ReDim Preserve PosShape(1, TotShps)
-            Dim IndAnt As Long = IndMaxMinShape.Length
-            ReDim Preserve IndMaxMinShape(TotShps)
-            For K As Long = IndAnt To TotShps
-                IndMaxMinShape(K) = -1
-            Next
+            AmpliarIndMaxMin(TotShps)
             If Tipo_GLOBAL = TipoShape.Point Or Tipo_GLOBAL = TipoShape.PointM Or Tipo_GLOBAL = TipoShape.PointZ Then
                 Capa.CapCirculos.Dimensionar(TotShps)
             Else
@@ -1392,6 +1384,14 @@ Private Function CalAreaPoligono(ByVal Puntos() As PointF) As Double
     'devolver el resultado
     Return 0.5 * Math.Abs(AreaSum)
 End Function
+'Grows the bounds index to Total; the new entries are marked as not read yet (-1)
+Private Sub AmpliarIndMaxMin(ByVal Total As Integer)
+    Dim IndAnt As Integer = IndMaxMinShape.Length
+    ReDim Preserve IndMaxMinShape(Total)
+    For K As Integer = IndAnt To Total
+        IndMaxMinShape(K) = -1
+    Next
+End Sub
 'calcular el angulo de 2 puntos
 Protected Shared Function CalAngulo(ByVal P1 As PointF, ByVal P2 As PointF) As Double
     ' Direction from P1 to P2 in radians, from 0 up to 2π, counterclockwise from +X. The deltas
