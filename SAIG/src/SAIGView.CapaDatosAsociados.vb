@@ -145,16 +145,7 @@ Partial Public Class SAIGView
             FileGet(Archivo, MaxVAL)
             FileGet(Archivo, MinVAL)
             ' Unlike OpenUndo, all brushes and pens are recreated here.
-            If IsNothing(Brochas) = False Then
-                For I = 0 To Brochas.Length - 1
-                    If IsNothing(Brochas(I)) = False Then Brochas(I).Dispose()
-                Next
-            End If
-            If IsNothing(Lapices) = False Then
-                For I = 0 To Lapices.Length - 1
-                    If IsNothing(Lapices(I)) = False Then Lapices(I).Dispose()
-                Next
-            End If
+            LiberarBrochas()
             ReDim Brochas(NumRan)
             ReDim Lapices(NumRan)
             For I = 0 To NumRan

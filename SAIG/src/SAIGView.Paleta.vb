@@ -797,6 +797,16 @@ Partial Public Class SAIGView
                 BorPal.Dispose()
             End If
             Rango = Nothing
+            LiberarBrochas()
+            If Not IsNothing(Fuen) Then Fuen.Dispose()
+            Brochas = Nothing
+            Lapices = Nothing
+        End Sub
+
+        ''' <summary>
+        ''' Releases the palette's brushes and pens; the arrays keep their (disposed) entries.
+        ''' </summary>
+        Private Sub LiberarBrochas()
             If Not IsNothing(Brochas) Then
                 For Each B As SolidBrush In Brochas
                     If Not IsNothing(B) Then B.Dispose()
@@ -807,9 +817,6 @@ Partial Public Class SAIGView
                     If Not IsNothing(L) Then L.Dispose()
                 Next
             End If
-            If Not IsNothing(Fuen) Then Fuen.Dispose()
-            Brochas = Nothing
-            Lapices = Nothing
         End Sub
 
         ''' <summary>
