@@ -2094,17 +2094,15 @@ End Sub
   '------------------------------------------------------------
   Public Function DentroPolilinea(ByRef Puntos() As Double, ByVal X1 As Single, ByVal Y1 As Single) As Boolean
     Static NumVert As Integer
-    ' Point-in-polygon by angle sum. Puntos holds flattened x,y pairs. The vertices are sorted by
-    ' their polar angle around the point. The signed angles the point subtends between neighbouring
-    ' vertices in ring order are added, wrapping from the last back to the first. The point counts
-    ' as inside only when the absolute total is within 1e-6 of 2π. Fewer than two doubles gives False.
+    ' Point-in-polygon by angle sum. Puntos holds flattened x,y pairs. The signed angles the point
+    ' subtends between neighbouring vertices in ring order are added, wrapping from the last back to
+    ' the first. The point counts as inside only when the absolute total is within 1e-6 of 2π.
+    ' Fewer than two doubles gives False.
     Dim SumaAng As Double
-    Dim Angulo() As Single
     Dim PP As  System.Drawing.PointF
     Dim P() As  System.Drawing.PointF
     Dim AngT As Double
     Dim I, J As Integer
-    Dim NV() As Integer
     PP = New  System.Drawing.PointF(X1, Y1)
 
     If Puntos.Length < 2 Then Return False
@@ -2113,28 +2111,10 @@ End Sub
     NumVert = Puntos.Length / 2 - 1
 
     ReDim P(NumVert)
-    ReDim NV(NumVert)
-    ReDim Angulo(NumVert)
     'Coloca los puntos en el esquema requerido  System.Drawing.PointF
     For I = 0 To NumVert
       P(I).X = Puntos(2 * I)
       P(I).Y = Puntos(2 * I + 1)
-      NV(I) = I
-      Angulo(I) = CalAngulo(PP, P(I))
-    Next
-    'Organiza los puntos en orden creciente de Angulo
-    For I = 0 To NumVert
-      For J = I + 1 To P.Length - 1
-        'compara los puntos para poner los puntos en orden
-        If Angulo(I) > Angulo(J) Then
-          AngT = Angulo(J)
-          Angulo(J) = Angulo(I)
-          Angulo(I) = AngT
-          AngT = NV(J)
-          NV(J) = NV(I)
-          NV(I) = AngT
-        End If
-      Next
     Next
     'Estudia el ángulo y la localidad relativa de los puntos
     SumaAng = 0
@@ -2147,8 +2127,6 @@ End Sub
     Next
     SumaAng = Math.Abs(2 * Math.PI - Math.Abs(SumaAng))
     P = Nothing
-    NV = Nothing
-    Angulo = Nothing
 
     'Si es una practicamente 2*P SI está dentro del polígono
     If SumaAng < 0.000001 Then Return True
@@ -2177,45 +2155,6 @@ End Sub
     Else
       AngT = ((PAC) ^ 2 + (PBC ^ 2) - ParA ^ 2) / (2 * PAC * PBC)
       AngT = Math.Acos(AngT)
-    End If
-    Return AngT
-  End Function
-
-  '-----------------------------------------------------------------------------
-  'Función que calcula el ángulo que forma P2 respecto a P1 con la coordenada X
-  '-----------------------------------------------------------------------------
-  Public Function CalAngulo(ByVal P1 As  System.Drawing.PointF, ByVal P2 As  System.Drawing.PointF) As Double
-    Dim X As Double
-    Dim Y As Double
-    Dim AngT As Double
-
-    ' The offsets are rounded to 7 decimals, so differences below that count as exactly on an axis
-    ' and take the fixed axis angles below.
-    X = Math.Round((P2.X - P1.X) * 10000000, 0) / 10000000
-    Y = Math.Round((P2.Y - P1.Y) * 10000000, 0) / 10000000
-
-    AngT = 0
-    If Not X = 0 Then
-      AngT = Math.Atan(Y / X)
-    End If
-    ' The result lies in [0, 2π), measured from +X. For example, an offset of (−1,−1) gives
-    ' atan(1) + π = 5π/4. An offset of (1,−1) gives −π/4 + 2π = 7π/4. A positive X with Y = 0
-    ' keeps atan(0) = 0.
-    If X = 0 And Y = 0 Then
-      AngT = 0
-    ElseIf X < 0 And Y = 0 Then
-      AngT = Math.PI
-    ElseIf X = 0 And Y > 0 Then
-      AngT = Math.PI / 2
-    ElseIf X = 0 And Y < 0 Then
-      AngT = Math.PI * 1.5
-    ElseIf X > 0 And Y > 0 Then
-    ElseIf X < 0 And Y > 0 Then
-      AngT = AngT + Math.PI
-    ElseIf X < 0 And Y < 0 Then
-      AngT = AngT + Math.PI
-    ElseIf X > 0 And Y < 0 Then
-      AngT = AngT + 2 * Math.PI
     End If
     Return AngT
   End Function

@@ -32,9 +32,7 @@ Partial Public Class SAIGView
         'Verificar si las cordenadas dadas en pantalla pertenecen a una polilinea
         Dim PosPunt As PointF = New PointF(X, Y)
         Dim CoordP() As PointF
-        Dim Puntero() As Integer
         Dim PMenAct As PointF = New PointF(X, Y)
-        Dim Angulos() As Double
         Dim I, J, Z As Integer
         Dim K As Integer
         Dim Temp As Integer
@@ -65,8 +63,6 @@ Partial Public Class SAIGView
             'Definir arreglos a utilizar
             K = Z - Temp
             ReDim CoordP(0 To K)
-            ReDim Puntero(K)
-            ReDim Angulos(K)
             J = 0
             K = 0
             'Obtensión de coordenadas
@@ -79,8 +75,6 @@ Partial Public Class SAIGView
                     vDistAux = (CoordP(K).X - CoordP(K - 1).X) ^ 2 + (CoordP(K).Y - CoordP(K - 1).Y) ^ 2
                     If vDistAux < MaxDist Then Continue For 'No se toman puntos a menos de 'MaxDist'
                 End If
-                Puntero(K) = K
-                Angulos(K) = CalAngulo(PMenAct, CoordP(K))
                 If Temp = Partes(I) Then
                     PosPunt = CoordP(K)
                 Else
@@ -97,28 +91,10 @@ Partial Public Class SAIGView
                 ' test reads as outside.
                 If Intervalo(2) Then If KeyStatus(Keys.Escape) Then Return False
                 K = K + 1
-            Next ' Ordenar de menor a mayor
+            Next
             K = K - 1
             'Dimensionar Area a Utilizar
             ReDim Preserve CoordP(0 To K)
-            ReDim Preserve Puntero(K)
-            ReDim Preserve Angulos(K)
-            ' This exchange sort orders Angulos ascending and moves Puntero with it, so Puntero(n)
-            ' gives the CoordP index of the n-th smallest angle.
-            For Temp = 0 To CoordP.Length - 1
-                For Z = Temp + 1 To CoordP.Length - 1
-                    If Angulos(Temp) > Angulos(Z) Then
-                        Temp2 = Angulos(Z)
-                        Angulos(Z) = Angulos(Temp)
-                        Angulos(Temp) = Temp2
-                        Temp2 = Puntero(Z)
-                        Puntero(Z) = Puntero(Temp)
-                        Puntero(Temp) = Temp2
-                    End If
-
-                Next
-                If Intervalo(2) Then If KeyStatus(Keys.Escape) Then Return False
-            Next
             'Sumatoria de los ángulos
             Temp2 = 0
             For Temp = 0 To CoordP.Length - 1

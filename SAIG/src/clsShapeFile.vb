@@ -274,9 +274,7 @@ Function PuntoDentro(ByVal Indice As Integer, ByVal PCen As PointF) As Boolean
     Dim TotPun As Integer
     Dim PuActiv As New PointF(PCen.X, PCen.Y)
     Dim PuntAF() As PointF
-    Dim SOLU() As Double
     Dim Paso As Double
-    Dim IndAsociado() As Integer
     Dim ConBoard As Boolean
 
     ' A missing cached array forces a reload; the arrays are reloaded whenever IndPre differs from
@@ -306,10 +304,8 @@ Function PuntoDentro(ByVal Indice As Integer, ByVal PCen As PointF) As Boolean
         InI = PartesShp(I)
         InF = PartesShp(I + 1) - 1
         TotPPart = InF - InI
-        ' The arrays are sized for every vertex of the part and trimmed after thinning.
+        ' The array is sized for every vertex of the part and trimmed after thinning.
         ReDim PuntAF(TotPPart)
-        ReDim IndAsociado(TotPPart)
-        ReDim SOLU(TotPPart)
         Esta = 0
         II = 0
         'extraer el vector de direcciones del shape
@@ -323,10 +319,6 @@ Function PuntoDentro(ByVal Indice As Integer, ByVal PCen As PointF) As Boolean
                     ((PuntAF(II).Y - PuntAF(II - 1).Y) ^ 2))
                 If ValSHAP < DisSHAP Then Continue For
             End If
-            'vincular el indice si es de un punto despreciado
-            IndAsociado(II) = II
-            'Encontrar el angulo en el centroide/PuntAF
-            SOLU(II) = CalAngulo(PCen, PuntAF(II))
             'Revisar la existencia de ciclos al pasar por el centroide
             If J = InI Then
                 PuActiv = PuntAF(II)
@@ -357,22 +349,6 @@ Function PuntoDentro(ByVal Indice As Integer, ByVal PCen As PointF) As Boolean
         'Elminar los vertices en la misma posición que el centroide
         II -= 1
         ReDim Preserve PuntAF(II)
-        ReDim Preserve IndAsociado(II)
-        ReDim Preserve SOLU(II)
-        'ordenar los angulos de menor a mayor
-        For J = 0 To PuntAF.Length - 1
-            For JJ = J + 1 To PuntAF.Length - 1
-                If SOLU(J) > SOLU(JJ) Then
-                    Paso = SOLU(JJ) : SOLU(JJ) = SOLU(J) : SOLU(J) = Paso
-                    Paso = IndAsociado(JJ) : IndAsociado(JJ) = IndAsociado(J) : IndAsociado(J) = CInt(Paso)
-                End If
-            Next
-            If modManFiles.Intervalo(2) Then
-                If modManFiles.KeyStatus(Windows.Forms.Keys.Escape) Then
-                    Return False
-                End If
-            End If
-        Next
         'calcular la sumatoria de angulos
         Paso = 0
         ' Each term is the angle at PCen between two vertices that follow each other in the
@@ -1392,37 +1368,6 @@ Private Sub AmpliarIndMaxMin(ByVal Total As Integer)
         IndMaxMinShape(K) = -1
     Next
 End Sub
-'calcular el angulo de 2 puntos
-Protected Shared Function CalAngulo(ByVal P1 As PointF, ByVal P2 As PointF) As Double
-    ' Direction from P1 to P2 in radians, from 0 up to 2π, counterclockwise from +X. The deltas
-    ' are rounded to 7 decimals so tiny differences fall into the axis cases. Example: a delta of
-    ' (−1, −1) gives Atan(1) + π = 5π/4, and (1, −1) gives −π/4 + 2π = 7π/4.
-    Dim DA As Double
-    Dim DG As Double
-    Dim AngRst As Double
-    'Calcular el ángulo
-    DA = Math.Round(CDbl((P2.X - P1.X) * 10000000), 0) / 10000000
-    DG = Math.Round(CDbl((P2.Y - P1.Y) * 10000000), 0) / 10000000
-    AngRst = 0
-    If DA <> 0 Then AngRst = Math.Atan(DG / DA)
-    If ((DA = 0) And (DG = 0)) Then
-        AngRst = 0
-    ElseIf (DA < 0) And (DG = 0) Then
-        AngRst = Math.PI
-    ElseIf DA = 0 And DG > 0 Then
-        AngRst = Math.PI / 2
-    ElseIf DA = 0 And DG < 0 Then
-        AngRst = (3 * Math.PI) / 2
-    ElseIf (DA > 0) And (DG > 0) Then
-    ElseIf (DA < 0) And (DG > 0) Then
-        AngRst += Math.PI
-    ElseIf (DA < 0) And (DG < 0) Then
-        AngRst += Math.PI
-    ElseIf (DA > 0) And (DG < 0) Then
-        AngRst += (2 * Math.PI)
-    End If
-    Return AngRst
-End Function
 
 Protected Function ArchivoExiste(ByVal ArcBus As String) As Boolean
 
