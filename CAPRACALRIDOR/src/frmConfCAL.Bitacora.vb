@@ -332,10 +332,12 @@ Partial Public Class frmConfCAL
                         TitCol(1) = Format(ObjInf.LastWriteTime, "dd/MM/yy hh:mm:ss")
                         PrintLine(MiLog, FilaTabla(TitCol, TamFila))
 
-                        TitCol(0) = NomDirCorto(NombreFILE(SAIGView.Grillas.Item(dia).Vulnerabilidad), 25)
-                        ObjInf = My.Computer.FileSystem.GetFileInfo(SAIGView.Grillas.Item(dia).Vulnerabilidad)
-                        TitCol(1) = Format(ObjInf.LastWriteTime, "dd/MM/yy hh:mm:ss")
-                        PrintLine(MiLog, FilaTabla(TitCol, TamFila))
+                        If SAIGView.Grillas.Item(dia).Vulnerabilidad <> "" Then
+                            TitCol(0) = NomDirCorto(NombreFILE(SAIGView.Grillas.Item(dia).Vulnerabilidad), 25)
+                            ObjInf = My.Computer.FileSystem.GetFileInfo(SAIGView.Grillas.Item(dia).Vulnerabilidad)
+                            TitCol(1) = Format(ObjInf.LastWriteTime, "dd/MM/yy hh:mm:ss")
+                            PrintLine(MiLog, FilaTabla(TitCol, TamFila))
+                        End If
 
                         NomLOG = New String("-", [LONG])
                         PrintLine(MiLog, NomLOG)

@@ -130,7 +130,7 @@ Partial Public Class frmPrincipal
             ReDim ArchivosShape(0)
             ArchivosShape(0) = NombreRAIZ(NombreFILE(CapActual.ShapeAsoc.Archivo)) & ".*"
             For Each TBLName In My.Computer.FileSystem.GetFiles(NombreDIR(CapActual.ShapeAsoc.Archivo), FileIO.SearchOption.SearchTopLevelOnly, ArchivosShape)
-                If UCase(NombreEXT(TBLName)) <> "DBF" Then My.Computer.FileSystem.CopyFile(TBLName, NombreDIR(FileProc) & "\" & NombreRAIZ(NombreFILE(FileProc)) & "." & NombreEXT(TBLName))
+                If UCase(NombreEXT(TBLName)) <> "DBF" Then My.Computer.FileSystem.CopyFile(TBLName, NombreDIR(FileProc) & "\" & NombreRAIZ(NombreFILE(FileProc)) & "." & NombreEXT(TBLName), True)
             Next
             EstadoMensaje.Text = My.Resources.ModPrin.ProyPrinTxt43
             Me.Refresh()

@@ -523,6 +523,11 @@ Public Class AsistenteCalculoTests
         Llama(Wiz, "btResLog_Click")
         Assert.Contains("* FIN", Wiz.rtbProyPros.Text)
         Assert.Equal(CAPRACALRIDOR.My.Resources.ModVentanas.ConfForVis2, Wiz.lbMensaje.Text)
+        'Una amenaza sin función de vulnerabilidad: la bitácora se rehace igual, hasta su fin
+        File.Delete(Path.Combine(Dir, "p.log"))
+        SAIGView.Grillas(0).Vulnerabilidad = ""
+        Llama(Wiz, "btResLog_Click")
+        Assert.Contains(CAPRACALRIDOR.My.Resources.ModVentanas.ConfCreaLog10, Wiz.rtbProyPros.Text)
     End Sub
 
     'Reiniciar borra todo lo que escribió el cálculo

@@ -188,6 +188,10 @@ Public Class EventosVentanaTests
         Prin.btRedGraEst.PerformClick()
         Assert.Equal("3", Prin.txMaxEst.Text)
         Assert.NotNull(Prin.pbGrafEst.Image)
+        'Un clic en el título de la lista de tablas la recorre (aquí de una sola tabla)
+        Dim Clic As Reflection.MethodInfo = GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Clic.Invoke(Prin.lbTabAna, {New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0)})
+        Assert.Equal(0, Prin.cbTablasDisp2.SelectedIndex)
     End Sub
 
     'Una herramienta de la vista aérea a la vez; ninguna al desmarcar la última

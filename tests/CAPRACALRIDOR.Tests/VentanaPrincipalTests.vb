@@ -252,6 +252,38 @@ Public Class VentanaPrincipalTests
         Assert.Contains("2000", Lineas(2))
     End Sub
 
+    'Tabla de atributos: Guardar... como shape (con su .prj), dos veces al mismo nombre; la segunda se confirma y reemplaza
+    <Fact>
+    Public Sub CapaSeExportaAShapeSobreUnoExistente()
+        Dim F As frmPrincipal = Ventana()
+        Dim Dir As String = Carpeta()
+        F.LoadFiles({Capa(Dir)})
+        File.WriteAllText(Path.Combine(Dir, "expo.prj"), "GEOGCS[""WGS 84""]")
+        SAIG.SAIGView.Capas(0).VerTabla = SAIG.SAIGView.SiNO.Sí
+        F.Actual_PLANO()
+        F.tabDatos.SelectedIndex = 0
+        Dim Shp As String = Path.Combine(Dir, "copia.shp")
+        Dim Si As New Timer With {.Interval = 200}
+        AddHandler Si.Tick, Sub()
+                                For Each M As Form In Application.OpenForms
+                                    Dim B As Button = M.Controls.OfType(Of Button).FirstOrDefault(Function(X) X.Text = "OK")
+                                    If M.Modal AndAlso B IsNot Nothing Then B.PerformClick() : Exit For
+                                Next
+                            End Sub
+        Si.Start()
+        For Vez As Integer = 1 To 2
+            Dim T As Timer = ResponderArchivo(Shp)
+            F.tsmSoloShape.PerformClick()
+            T.Stop()
+        Next
+        Si.Stop()
+        F.saigConPLANO.Select() 'el foco deja la tabla, como con un clic en el mapa
+        Assert.Equal(File.ReadAllBytes(Path.Combine(Dir, "expo.shp")), File.ReadAllBytes(Shp))
+        Assert.Equal("GEOGCS[""WGS 84""]", File.ReadAllText(Path.Combine(Dir, "copia.prj")))
+        Assert.Equal(2, LeeTabla(Path.Combine(Dir, "copia.dbf")).Rows.Count)
+        Assert.Equal(Global.CAPRACALRIDOR.My.Resources.ModPrin.ProyPrinTxt43, F.EstadoMensaje.Text)
+    End Sub
+
     Private Shared Sub DobleClicCalculo(ByVal F As frmPrincipal, ByVal Nombre As String)
         Dim N As TreeNode = F.tvExpCal.Nodes.Cast(Of TreeNode).SelectMany(Function(D) D.Nodes.Cast(Of TreeNode).Concat(D.Nodes.Cast(Of TreeNode).SelectMany(Function(H) H.Nodes.Cast(Of TreeNode)))).Concat(F.tvExpCal.Nodes.Cast(Of TreeNode)).First(Function(X) X.Name.StartsWith(Nombre))
         InvocaPrivado(F, "tvExpCal_NodeMouseDoubleClick", F.tvExpCal, New TreeNodeMouseClickEventArgs(N, MouseButtons.Left, 2, 0, 0))
