@@ -87,7 +87,7 @@ Partial Public Class frmConfCAL
                     ' Checks whether the text just before "[" is a function name. If so, the
                     ' stored token grows to the whole call, such as "Prom([3|x!Alt])", so the
                     ' later substitution replaces the call and not only the bracket.
-                    If UCase(Mid(lbComAgrup.Items.Item(iapp), Aux - Len(funciones(NumFun)), Len(funciones(NumFun)))) = UCase(funciones(NumFun)) Then
+                    If Aux > Len(funciones(NumFun)) AndAlso UCase(Mid(lbComAgrup.Items.Item(iapp), Aux - Len(funciones(NumFun)), Len(funciones(NumFun)))) = UCase(funciones(NumFun)) Then
                         ListaEstad(iapp).Campos(ListaEstad(iapp).Campos.Length - 1).NomComp = _
                              funciones(NumFun) + ListaEstad(iapp).Campos(ListaEstad(iapp).Campos.Length - 1).NomComp + ")"
                         Exit For
@@ -319,7 +319,7 @@ Partial Public Class frmConfCAL
                                                 Next
                                                 If cont > 1 Then
                                                     VCampo = Math.Sqrt(AuxAcum / (cont - 1))
-                                                Else : cont = 0
+                                                Else : VCampo = 0
                                                 End If
                                             End If
                                             ListaEstad(Aux).Campos(NumFun).Estad(EstShpCA) = VCampo

@@ -360,7 +360,7 @@ Partial Public Class frmConfCAL
 
                         ' ***********All**************
 
-                        If ConfVinc(0, Numreg) = 0 Then
+                        If Numreg >= 0 AndAlso ConfVinc(0, Numreg) = 0 Then
                             If I < Tabs(CamposAgr(1, IPos)).Rows.Count Then
                                 TextoComXY = BuscaReemplaza(TextoComXY, CamposAgr(0, IPos), Tabs(CamposAgr(1, IPos)).Rows(I)(CamposAgr(2, IPos)))
                             End If

@@ -290,7 +290,7 @@ Partial Public Class frmConfCAL
             MinDat = SQLComa.Item("MINIMO")
             MaxDat = SQLComa.Item("MAXIMO")
             tbMax.Text = Format(MaxDat, "0.00")
-            tbMin.Text = Format(MinDat, "0.00")
+            tbMin.Text = MinDat
             tbDesSt.Text = Format(Math.Sqrt(SQLComa.Item("VARIANZA")), "0.00")
             If SQLComa.Item("CONTAR") > 0 Then
                 NumDat = SQLComa.Item("CONTAR")
@@ -354,8 +354,9 @@ Partial Public Class frmConfCAL
         'eficiente de los mismos.
         Dim LimMax As Double
         ' The range comes from the text boxes, not from MinDat and MaxDat, so edited limits are
-        ' honoured. Those boxes hold values rounded to two decimals, and they are parsed with the
-        ' current culture.
+        ' honoured. The maximum box holds its value rounded to two decimals (the last class is
+        ' widened below), the minimum box the whole value, and both are parsed with the current
+        ' culture.
         LimMax = tbMax.Text
         Dim LimMin As Double
         LimMin = tbMin.Text

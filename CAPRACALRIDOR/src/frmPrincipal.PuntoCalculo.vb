@@ -430,6 +430,9 @@ Partial Public Class frmPrincipal
 			ReDim Preserve ArPuCalNum(2, PosArch)
 			ArPuntos(0, PosArch) = ArPuntos(0, PosArch - 1)
 			ArPuntos(1, PosArch) = ArPuntos(1, PosArch - 1)
+			For TempP = 0 To 2
+				ArPuCalNum(TempP, PosArch) = ArPuCalNum(TempP, PosArch - 1)
+			Next
 		Else
 			ReDim Preserve ArPuntos(1, PosArch)
 			ReDim Preserve ArPuCalNum(2, PosArch)

@@ -361,6 +361,9 @@ Salir:
 
         Code = BuscaReemplaza(Code, "PI()", Math.PI)
         Code = BuscaReemplaza(Code, "RND()", Rnd())
+        ' Numbers put in as text (PI(), RND(), field values) carry the culture's decimal
+        ' separator, which the tokenizer below only knows as ".".
+        Code = BuscaReemplaza(Code, Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator, ".")
         ' Rewrites scientific notation into plain operators, e.g. "1.5E-3" becomes
         ' "1.5*(10^(-3))". A sign is accepted only directly after the E; an E that does not follow
         ' a number's digit and lead an exponent belongs to a name (EXP, AREA).

@@ -6,7 +6,7 @@ Partial Public Class SAIGView
 Partial Public Class Capa
     Partial Public Class Texto
         ''' <summary>
-        ''' Rotation angle in the same units as the constructor's Angulo; 0 means unrotated text.
+        ''' Rotation angle in degrees, counterclockwise, as the constructor's Angulo; 0 means unrotated text.
         ''' </summary>
         Private TAng As Single = 0
         Private InX As Single
@@ -355,7 +355,11 @@ Partial Public Class Capa
                         Else
                             B = New SolidBrush(Lap.Color)
                         End If
-                        Graficos.DrawString(V(J), FN, B, Xs, Ys)
+                        ' The rows turn about the insertion point, TAng degrees counterclockwise.
+                        Graficos.TranslateTransform(Xs, Geo2DibY(InY + RelY))
+                        Graficos.RotateTransform(-Me.TAng)
+                        Graficos.DrawString(V(J), FN, B, 0, Ys - Geo2DibY(InY + RelY))
+                        Graficos.ResetTransform()
                         If B IsNot Broc Then B.Dispose()
                     Else
                         Graficos.DrawString(V(J), FN, Me.Broc, Xs, Ys)

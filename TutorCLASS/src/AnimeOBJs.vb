@@ -422,8 +422,6 @@ Partial Public Class AnimeOBJs
                 Loop
             Catch
             End Try
-
-            RaiseEvent FinalizaAnimacion()
         End If
 
         CanAni = False

@@ -179,13 +179,14 @@ Public Class AsistenteCalculoTests
         Assert.True(File.Exists(Path.Combine(Dir, "edif_Escenario 2.dbf")))
     End Sub
 
-    'Estadísticas de un campo de resultados (desviación estándar de la muestra)
+    'Estadísticas de un campo de resultados (desviación estándar de la muestra); un mínimo
+    'de tres decimales queda dentro de la primera clase
     <Fact>
     Public Sub EstadisticasDeUnCampoDeResultados()
         Preparar(1)
         Wiz.Close()
         ArchivosDePrueba.EscribeExposicion(Path.Combine(Dir, "edif_Riesgo"), {New PointType(1, 1, 0), New PointType(2, 2, 0), New PointType(3, 3, 0), New PointType(4, 4, 0)},
-                                           {"PAEFIS"}, {New Object() {2.0}, New Object() {4.0}, New Object() {6.0}, New Object() {8.0}})
+                                           {"PAEFIS"}, {New Object() {2.006}, New Object() {4.0}, New Object() {6.0}, New Object() {8.0}})
         Wiz = New frmConfCAL With {.ContHOJA = 2}
         Wiz.Show()
         Assert.Equal(1, Wiz.cbArcResul.Items.Count)
@@ -193,7 +194,7 @@ Public Class AsistenteCalculoTests
         Assert.Contains("PAEFIS", Wiz.cbDatAnal.Items.Cast(Of String))
         Wiz.cbDatAnal.SelectedItem = "PAEFIS"
         Assert.Equal(8.0, CDbl(Wiz.tbMax.Text))
-        Assert.Equal(2.0, CDbl(Wiz.tbMin.Text))
+        Assert.Equal(2.006, CDbl(Wiz.tbMin.Text))
         Assert.Equal(5.0, CDbl(Wiz.tbProm.Text))
         Assert.Equal(Math.Round(Math.Sqrt(20 / 3), 2), CDbl(Wiz.tbDesSt.Text))
         Dim Frecs(,) As Single = Campo(Wiz, "Frecs")
@@ -217,14 +218,33 @@ Public Class AsistenteCalculoTests
         Dim T As DataTable = SAIGView.Capas(0).TablaObjetos
         Assert.True(SAIGView.Capas(0).ShapeAsoc.CambiosDBF)
         Assert.Equal({6.0, 10.0, 14.0}, T.Rows.Cast(Of DataRow).Select(Function(R) CDbl(R("VF2"))).ToArray)
+        'Una tabla añadida sin vínculo con la capa no detiene la fórmula (la fórmula lee
+        'la tabla por su nombre en mayúsculas: aquí, relativo a la carpeta actual)
+        ArchivosDePrueba.EscribeExposicion(Path.Combine(Dir, "otra"), {New PointType(1, 1, 0)}, {"X"}, {New Object() {5.0}})
+        File.Move(Path.Combine(Dir, "otra.dbf"), Path.Combine(Dir, "OTRA.DBF"))
+        Wiz.GetType.GetField("TabVinAdi", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Wiz, {"OTRA.DBF"})
+        Wiz.tbComando.Text = "VF3 = [1|OTRA!X] + 1"
+        Environment.CurrentDirectory = Dir
+        Try
+            Llama(Wiz, "btAplicarFun1_Click")
+        Finally
+            Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+        End Try
+        Assert.True(SAIGView.Capas(0).TablaObjetos.Columns.Contains("VF3"))
 
         Dim Pol As String = Path.Combine(Dir, "zonas")
         EscribePoligonos(Pol, {New RectangleF(0, 0, 2.5, 10), New RectangleF(2.5, 0, 7.5, 10)})
         Wiz.GetType.GetField("NomShaReunion2", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Wiz, Pol & ".shp")
         Wiz.lbComAgrup.Items.Add("TOT = Suma([0|EDIF.DBF!VALFIS])")
+        Wiz.lbComAgrup.Items.Add("N = [0|ZONAS!ID] + 1")
+        Wiz.lbComAgrup.Items.Add("DS = SDev([0|EDIF.DBF!VALFIS])")
         Llama(Wiz, "btAplicarFun2_Click")
         T = ArchivosDePrueba.LeeTabla(Pol & ".dbf")
         Assert.Equal({6.0, 6.0}, T.Rows.Cast(Of DataRow).Select(Function(R) CDbl(R("TOT"))).ToArray)
+        Assert.Equal({1.0, 2.0}, T.Rows.Cast(Of DataRow).Select(Function(R) CDbl(R("N"))).ToArray)
+        'Con un solo punto en la zona no hay desviación
+        Assert.Equal(Math.Sqrt(2), CDbl(T.Rows(0)("DS")), 4)
+        Assert.Equal(0.0, CDbl(T.Rows(1)("DS")))
     End Sub
 
     'Mapas de amenaza de dos periodos, un escenario y un campo de una capa a grillas;

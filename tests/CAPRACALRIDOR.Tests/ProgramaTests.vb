@@ -75,6 +75,15 @@ Public Class ProgramaTests
         Evaluar("POB", 0, ErrPOB)
         Assert.Equal(TipErrorEvaluar.Numero_Invalido, Err)
         Assert.Equal(ErrPOB, Err)
+        'Con coma decimal en la cultura, PI() sigue siendo un número
+        Dim Cultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
+        Try
+            Assert.Equal(Math.PI * 2, Evaluar("PI() * 2", 0, Err), 12)
+            Assert.Equal(TipErrorEvaluar.Ninguno, Err)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Cultura
+        End Try
     End Sub
 
     'Un error que escapa de la ventana principal (Main lo atrapa así) llega al informe

@@ -375,6 +375,13 @@ Public Class VentanaPrincipalTests
         Dim Datos As String = Clipboard.GetText()
         Assert.Contains("0.5", Datos.Replace(",", "."))
         Assert.Contains("0.25", Datos.Replace(",", "."))
+        'Un solo escenario: el punto se repite con sus códigos
+        F.cbEscAME.SelectedIndex = 1
+        InvocaPrivado(F, "btApliPunCal_Click", F.btApliPunCal, EventArgs.Empty)
+        InvocaPrivado(F, "btCopDatAme_Click", F.btCopDatAme, EventArgs.Empty)
+        Dim Filas() As String = Clipboard.GetText().Split({vbCrLf}, StringSplitOptions.None)
+        Assert.Equal(Filas(Filas.Length - 2), Filas(Filas.Length - 1))
+        Assert.StartsWith("2" & vbTab & "1" & vbTab & "1" & vbTab, Filas(Filas.Length - 1))
     End Sub
 
     'Ventana: el panel de herramientas se desacopla en su ventana y vuelve; el idioma queda en el registro

@@ -273,6 +273,17 @@ Public Class SAIGViewTests
         Dim Img As New Bitmap(Vista.Imagen(False, False))
         ' The right side of the first square (x = 1) is drawn; the gap at x = 1.5 is not
         Assert.True(Trazo(Img, 1, 0.5)) : Assert.False(Trazo(Img, 1.5, 0.5))
+        ' A text at 90 degrees stands upright in the gap between the squares
+        Cap.CapTextos.Add(New SAIGView.Capa.Texto("MMMMMMMM", 1.5, 0.1, 90, 0.3))
+        SAIGView.Redibujar()
+        Img = New Bitmap(Vista.Imagen(False, False))
+        Dim Tinta As New List(Of Point)
+        For X As Integer = CInt(SAIGView.Geo2DibX(1.1)) To CInt(SAIGView.Geo2DibX(1.9))
+            For Y As Integer = 0 To Img.Height - 1
+                If Img.GetPixel(X, Y).GetBrightness < 0.5 Then Tinta.Add(New Point(X, Y))
+            Next
+        Next
+        Assert.True(Tinta.Max(Function(P) P.Y) - Tinta.Min(Function(P) P.Y) > 2 * (Tinta.Max(Function(P) P.X) - Tinta.Min(Function(P) P.X)))
         ' Zoom in keeps 80 % of the width; zoom out widens it to 120 %
         Dim A0 As Double = Ancho()
         Vista.Herramienta = SAIGView.Comandos.ZoomMas

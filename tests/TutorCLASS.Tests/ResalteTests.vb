@@ -24,8 +24,8 @@ Public Class ResalteTests
             Anime.AniTime = 0.001
             Anime.Ventana = Ventana
             Anime.AddControl("pnBase.btAceptar")
-            Dim Termino As Boolean = False
-            AddHandler Anime.FinalizaAnimacion, Sub() Termino = True
+            Dim Termino As Integer = 0
+            AddHandler Anime.FinalizaAnimacion, Sub() Termino += 1
             ' El resalte pulsa hasta que el usuario mueve el ratón sobre él
             Cursor.Position = New Point(200, 150)
             Dim Mover As New Timer() With {.Interval = 500}
@@ -42,10 +42,11 @@ Public Class ResalteTests
             Assert.InRange(Anime.CentroControl(0).X, Centro.X - 1, Centro.X + 1)
             Assert.InRange(Anime.CentroControl(0).Y, Centro.Y - 1, Centro.Y + 1)
             Dim Limite As Date = Now.AddSeconds(20)
-            Do While Not Termino And Now < Limite
+            Do While Termino = 0 And Now < Limite
                 Application.DoEvents()
             Loop
-            Assert.True(Termino)
+            ' El fin se avisa una sola vez
+            Assert.Equal(1, Termino)
         End Using
     End Sub
 End Class
